@@ -1,0 +1,17 @@
+Option Strict Off
+Option Explicit On
+
+Namespace Programming.NeedDataSource
+    
+    Partial Public MustInherit Class DefaultVB
+        
+        '''<summary>
+        '''RadGrid1 control.
+        '''</summary>
+        '''<remarks>
+        '''Auto-generated field.
+        '''To modify move field declaration from designer file to code-behind file.
+        '''</remarks>
+        Protected WithEvents RadGrid1 As Global.Telerik.WebControls.RadGrid
+    End Class
+End Namespace

@@ -1,0 +1,50 @@
+using System;
+using System.Web;
+using System.Web.Security;
+using System.Web.UI;
+using System.Web.UI.HtmlControls;
+using System.Web.UI.WebControls;
+using System.Web.UI.WebControls.WebParts;
+using Telerik.WebControls;
+
+namespace Telerik.GridExamplesCSharp.Hierarchy.HierarchyLoadModeClient
+{
+	public abstract class DefaultCS : Telerik.QuickStart.XhtmlPage
+	{	
+        protected RadGrid RadGrid1;
+        protected Button Button1;
+
+		protected override void OnInit(System.EventArgs e)
+		{
+			//
+			// CODEGEN: he following call is required by the ASP.NET Web Form Designer.
+			//
+			InitializeComponent();
+			base.OnInit(e);
+
+		}
+		
+		/// <summary>
+		/// Required method for Designer support - do not modify
+		/// the contents of this method with the code editor
+		/// </summary>
+		private void InitializeComponent()
+		{   
+			this.RadGrid1.NeedDataSource += new GridNeedDataSourceEventHandler(RadGrid1_NeedDataSource);            
+		}
+
+        private void RadGrid1_NeedDataSource(object source, GridNeedDataSourceEventArgs e)
+        {            
+            // Detail tables take the full Orders and Order Details sets, and the grid matches them
+            // to parent rows. This differs from the per-parent query in the DetailTableDataBind
+            // pages.
+            if (!e.IsFromDetailTable)                
+                RadGrid1.DataSource = QuickStart.DataSourceHelperCS.GetDataTable("SELECT * FROM Customers");
+            // Needs the nested detail tables declared in the markup; if they are missing, the
+            // indexer throws.
+            RadGrid1.MasterTableView.DetailTables[0].DataSource = QuickStart.DataSourceHelperCS.GetDataTable("SELECT * FROM Orders");
+            RadGrid1.MasterTableView.DetailTables[0].DetailTables[0].DataSource = QuickStart.DataSourceHelperCS.GetDataTable("SELECT * FROM [Order Details]");
+        }       
+	}
+
+}
