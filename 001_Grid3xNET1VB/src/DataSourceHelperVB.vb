@@ -1,5 +1,5 @@
 Imports System.Web
-Imports System.Data.OleDb
+Imports JetOleDb
 
 Public Class DataSourceHelperVB
     ''' <summary>

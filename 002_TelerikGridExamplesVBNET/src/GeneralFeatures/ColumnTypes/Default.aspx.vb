@@ -27,9 +27,9 @@ Partial Public MustInherit Class DefaultVB
 
         ' Server.MapPath turns the app-relative path into a physical file path for the Jet
         ' provider.
-        Dim myConnection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb"))
-        Dim myAdapter As New OleDb.OleDbDataAdapter()
-        myAdapter.SelectCommand = New OleDb.OleDbCommand("SELECT CustomerID, CompanyName, ContactName, ContactTitle, Address, PostalCode, Bool FROM Customers", myConnection)
+        Dim myConnection As New JetOleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb"))
+        Dim myAdapter As New JetOleDb.OleDbDataAdapter()
+        myAdapter.SelectCommand = New JetOleDb.OleDbCommand("SELECT CustomerID, CompanyName, ContactName, ContactTitle, Address, PostalCode, Bool FROM Customers", myConnection)
         Dim tbl As New DataTable
         ' Open is outside the Try, so Close in Finally runs only after Open has succeeded.
         myConnection.Open()

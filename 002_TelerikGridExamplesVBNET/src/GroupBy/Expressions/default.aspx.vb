@@ -8,7 +8,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
 Imports Telerik.WebControls
-Imports System.Data.OleDb
+Imports JetOleDb
 
 
 Namespace GroupBy.Expressions
@@ -67,8 +67,8 @@ Public Class [DefaultVB]
             vbTab & vbTab & vbTab & vbTab & "Group By Customers.CustomerID, Country, City, CompanyName, ContactName" & vbCrLf & _
             vbTab & vbTab & vbTab & "  "
 
-        Dim Connection As New System.Data.OleDb.OleDbConnection(provider)
-        Dim Adapter As New System.Data.OleDb.OleDbDataAdapter
+        Dim Connection As New JetOleDb.OleDbConnection(provider)
+        Dim Adapter As New JetOleDb.OleDbDataAdapter
 
         Adapter.SelectCommand = New OleDbCommand(SelectCommand, Connection)
         Dim DataSet1 As New DataSet

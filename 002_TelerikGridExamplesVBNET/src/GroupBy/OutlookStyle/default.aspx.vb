@@ -8,7 +8,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
 Imports Telerik.WebControls
-Imports System.Data.OleDb
+Imports JetOleDb
 
 Namespace GroupBy.OutlookStyle
     Public Class [DefaultVB]
@@ -51,8 +51,8 @@ Namespace GroupBy.OutlookStyle
 
             Dim SelectCommand As String = "SELECT CustomerID, Country, City, CompanyName, ContactName, ContactTitle, PostalCode FROM Customers"
 
-            Dim Connection As New System.Data.OleDb.OleDbConnection(provider)
-            Dim Adapter As New System.Data.OleDb.OleDbDataAdapter
+            Dim Connection As New JetOleDb.OleDbConnection(provider)
+            Dim Adapter As New JetOleDb.OleDbDataAdapter
 
             Adapter.SelectCommand = New OleDbCommand(SelectCommand, Connection)
             Dim DataSet1 As New DataSet

@@ -1,5 +1,5 @@
 Imports System.Data
-Imports System.Data.OleDb
+Imports JetOleDb
 Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports JetOleDb
 Imports Telerik.WebControls
 
 Namespace Programming.Sort

@@ -3,9 +3,9 @@ Imports System
 Imports System.Web
 
 Imports System.Data
-Imports System.Data.OleDb
+Imports JetOleDb
 
-Namespace Global.Telerik.QuickStart
+Namespace Global.Telerik.QuickStart.Grid
 	''' <summary>
 	''' Summary description for DataSourceHelperVB
 	''' </summary>

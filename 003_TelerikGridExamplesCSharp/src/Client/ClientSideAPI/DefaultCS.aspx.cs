@@ -7,7 +7,7 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using Telerik.QuickStart;
 using Telerik.WebControls;
-using System.Data.OleDb;
+using JetOleDb;
 
 namespace Telerik.GridExamplesCSharp.Client.ClientSideAPI
 {

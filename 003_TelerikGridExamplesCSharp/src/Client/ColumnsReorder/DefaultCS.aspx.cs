@@ -7,7 +7,7 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using Telerik.WebControls;
 using Telerik.QuickStart;
-using System.Data.OleDb;
+using JetOleDb;
 
 namespace Telerik.GridExamplesCSharp.Client.ColumnsReorder
 {

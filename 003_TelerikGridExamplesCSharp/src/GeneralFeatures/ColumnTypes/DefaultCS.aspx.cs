@@ -40,10 +40,10 @@ namespace Telerik.GridExamplesCSharp.GeneralFeatures.ColumnTypes
 		
 		private void RadGrid1_NeedDataSource(object source, Telerik.WebControls.GridNeedDataSourceEventArgs e)
 		{
-			System.Data.OleDb.OleDbConnection MyConnection = new System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb"));
-			System.Data.OleDb.OleDbDataAdapter MyCommand = new System.Data.OleDb.OleDbDataAdapter();
+			JetOleDb.OleDbConnection MyConnection = new JetOleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb"));
+			JetOleDb.OleDbDataAdapter MyCommand = new JetOleDb.OleDbDataAdapter();
 
-			MyCommand.SelectCommand = new System.Data.OleDb.OleDbCommand("SELECT CustomerID, CompanyName, ContactName, ContactTitle, Address, PostalCode, Bool FROM Customers", MyConnection);
+			MyCommand.SelectCommand = new JetOleDb.OleDbCommand("SELECT CustomerID, CompanyName, ContactName, ContactTitle, Address, PostalCode, Bool FROM Customers", MyConnection);
 			
 			DataTable dt = new DataTable();
 			// The connection is opened before the try so that Close in the finally only runs for a

@@ -1,5 +1,5 @@
 using System;
-using System.Data.OleDb;
+using JetOleDb;
 using System.Data;
 using System.Web.UI;
 using System.Web.UI.WebControls;

@@ -7,7 +7,7 @@ using System.Web.UI;
 using System.Web.UI.HtmlControls;
 using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
-using System.Data.OleDb;
+using JetOleDb;
 using Telerik.WebControls;
 
 using Telerik.QuickStart;

@@ -7,7 +7,7 @@ namespace Telerik.GridExamplesCSharp.Programming.SelectRowWithCheckBox
 	using System.Web.UI.HtmlControls;
 	using Telerik.WebControls;
 	using Telerik.QuickStart;
-	using System.Data.OleDb;
+	using JetOleDb;
 		
 	public abstract class DefaultCS : Telerik.QuickStart.XhtmlPage
 	{

@@ -1,6 +1,6 @@
 Imports Telerik.WebControls
 Imports Telerik.QuickStart
-Imports System.Data.OleDb
+Imports JetOleDb
 
 
 Namespace Styles.ColorSchemes.Lime

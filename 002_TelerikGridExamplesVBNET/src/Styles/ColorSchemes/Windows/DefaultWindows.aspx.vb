@@ -1,7 +1,7 @@
 Imports Telerik.WebControls
 Imports Telerik.QuickStart
 Imports System.Data
-Imports System.Data.OleDb
+Imports JetOleDb
 
 
 Namespace Styles.ColorSchemes.Windows

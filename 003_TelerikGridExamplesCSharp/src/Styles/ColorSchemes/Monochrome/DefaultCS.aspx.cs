@@ -5,7 +5,7 @@ namespace Telerik.GridExamplesCSharp.Styles.ColorSchemes.Monochrome
 	using System.Web;
 	using System.Web.UI.WebControls;
 	using System.Web.UI.HtmlControls;
-	using System.Data.OleDb;
+	using JetOleDb;
 	using Telerik.WebControls;
 	using Telerik.QuickStart;
 		

@@ -8,7 +8,7 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using Telerik.WebControls;
 using Telerik.QuickStart;
-using System.Data.OleDb;
+using JetOleDb;
 namespace QuickStart.GridExamples.Client.GridInModalDialogs
 {
     /// <summary>

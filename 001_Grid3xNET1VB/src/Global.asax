@@ -1,0 +1,1 @@
+<%@ Application Inherits="Grid3xNET1VB.Global" %>

@@ -1,0 +1,84 @@
+// Stand-in for System.Data.OleDb.OleDbCommand (Jet SQL): runs the statement on SQLite, with Jet's
+// "SELECT TOP n" (also "TOP n,") turned into "LIMIT n" and the parameters bound by position.
+using System.Data;
+using System.Data.Common;
+using System.Text.RegularExpressions;
+using Mono.Data.Sqlite;
+
+namespace JetOleDb
+{
+    public sealed class OleDbCommand : DbCommand
+    {
+        static readonly Regex top = new Regex(@"^(\s*SELECT\s+)TOP\s+(\d+)\s*,?", RegexOptions.IgnoreCase);
+
+        OleDbConnection connection;
+        readonly OleDbParameterCollection parameters = new OleDbParameterCollection();
+
+        public OleDbCommand(string cmdText, OleDbConnection connection)
+        {
+            CommandText = cmdText;
+            this.connection = connection;
+            CommandType = CommandType.Text;
+        }
+
+        public override string CommandText { get; set; }
+        public override int CommandTimeout { get; set; }
+        public override CommandType CommandType { get; set; }
+        public override bool DesignTimeVisible { get; set; }
+        public override UpdateRowSource UpdatedRowSource { get; set; }
+        protected override DbTransaction DbTransaction { get; set; }
+
+        protected override DbConnection DbConnection
+        {
+            get { return connection; }
+            set { connection = (OleDbConnection)value; }
+        }
+
+        public new OleDbParameterCollection Parameters { get { return parameters; } }
+
+        protected override DbParameterCollection DbParameterCollection { get { return parameters; } }
+
+        protected override DbParameter CreateDbParameter()
+        {
+            return new OleDbParameter();
+        }
+
+        protected override DbDataReader ExecuteDbDataReader(CommandBehavior behavior)
+        {
+            return ToSqlite().ExecuteReader(behavior);
+        }
+
+        public override int ExecuteNonQuery()
+        {
+            using (SqliteCommand command = ToSqlite())
+                return command.ExecuteNonQuery();
+        }
+
+        public override object ExecuteScalar()
+        {
+            using (SqliteCommand command = ToSqlite())
+                return command.ExecuteScalar();
+        }
+
+        public override void Prepare()
+        {
+        }
+
+        public override void Cancel()
+        {
+        }
+
+        SqliteCommand ToSqlite()
+        {
+            string sql = CommandText;
+            Match match = top.Match(sql);
+            if (match.Success)
+                sql = match.Groups[1].Value + sql.Substring(match.Length).TrimEnd().TrimEnd(';') + " LIMIT " + match.Groups[2].Value;
+            SqliteCommand command = new SqliteCommand(sql, connection.Inner);
+            // Unnamed SQLite parameters fill the statement's placeholders in order, whatever the names here.
+            foreach (OleDbParameter parameter in parameters)
+                command.Parameters.Add(new SqliteParameter { Value = parameter.Value });
+            return command;
+        }
+    }
+}

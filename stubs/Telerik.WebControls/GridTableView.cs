@@ -1,0 +1,421 @@
+// Stand-in for the grid control library's table view (namespace Telerik.WebControls): the master table
+// and each detail table. Controls(0) is a Table whose rows are the items; settings not set on the view
+// fall back on the grid's. The rows shown are kept in view state so that a postback recreates them.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.Data;
+using System.IO;
+using System.Web;
+using System.Web.UI;
+using System.Web.UI.WebControls;
+
+namespace Telerik.WebControls
+{
+	public class GridTableViewCollection : Collection<GridTableView>
+	{
+		private readonly GridTableView _owner;
+		internal GridTableViewCollection(GridTableView owner) { _owner = owner; }
+		protected override void InsertItem(int index, GridTableView item)
+		{
+			item.ParentTableView = _owner;
+			base.InsertItem(index, item);
+		}
+	}
+
+	/// <summary>The key field values of each data item, by item index.</summary>
+	public class GridDataKeyArray : ReadOnlyCollectionBase
+	{
+		internal void Add(Hashtable keys) { InnerList.Add(keys); }
+		internal void Clear() { InnerList.Clear(); }
+		public Hashtable this[int index] { get { return (Hashtable)InnerList[index]; } }
+	}
+
+	[ParseChildren(true), PersistChildren(false)]
+	public class GridTableView : WebControl, INamingContainer
+	{
+		private RadGrid _ownerGrid;
+		private readonly Table _table = new Table();
+		private readonly GridColumnCollection _columns;
+		private readonly GridTableViewCollection _detailTables;
+		private readonly GridSortExpressionCollection _sortExpressions = new GridSortExpressionCollection();
+		private readonly GridGroupByExpressionCollection _groupByExpressions = new GridGroupByExpressionCollection();
+		private readonly List<GridColumn> _autoColumns = new List<GridColumn>();
+		private readonly List<GridItem> _dataItems = new List<GridItem>();
+		private readonly GridDataKeyArray _dataKeyValues = new GridDataKeyArray();
+		private readonly TableItemStyle[] _styles;
+		private readonly GridPagerStyle _pagerStyle = new GridPagerStyle();
+		internal readonly List<int> EditIndexSet = new List<int>();
+		internal readonly List<int> SelectedIndexSet = new List<int>();
+		internal readonly List<int> ExpandedIndexSet = new List<int>();
+		private object _persisted;
+		private GridPagingManager _pagingManager;
+
+		public GridTableView()
+		{
+			_columns = new GridColumnCollection(this);
+			_detailTables = new GridTableViewCollection(this);
+			_styles = new TableItemStyle[] { new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle() };
+			Controls.Add(_table);
+		}
+
+		public GridTableView(RadGrid ownerGrid) : this() { _ownerGrid = ownerGrid; }
+
+		public RadGrid OwnerGrid { get { return _ownerGrid ?? (ParentTableView != null ? ParentTableView.OwnerGrid : null); } internal set { _ownerGrid = value; } }
+		public GridTableView ParentTableView { get; internal set; }
+		public GridDataItem ParentItem { get; internal set; }
+		private bool IsMaster { get { return OwnerGrid != null && OwnerGrid.MasterTableView == this; } }
+
+		private T Setting<T>(string key, T defaultValue)
+		{
+			object value = ViewState[key];
+			if (value != null) return (T)value;
+			return OwnerGrid != null ? OwnerGrid.GetSetting(key, defaultValue) : defaultValue;
+		}
+
+		private T Own<T>(string key, T defaultValue)
+		{
+			object value = ViewState[key];
+			return value == null ? defaultValue : (T)value;
+		}
+
+		public int PageSize { get { return Setting("PageSize", 10); } set { ViewState["PageSize"] = value; } }
+		public bool AllowPaging { get { return Setting("AllowPaging", false); } set { ViewState["AllowPaging"] = value; } }
+		public bool AllowSorting { get { return Setting("AllowSorting", false); } set { ViewState["AllowSorting"] = value; } }
+		public bool AllowCustomPaging { get { return Setting("AllowCustomPaging", false); } set { ViewState["AllowCustomPaging"] = value; } }
+		public bool AllowCustomSorting { get { return Setting("AllowCustomSorting", false); } set { ViewState["AllowCustomSorting"] = value; } }
+		public bool AllowMultiColumnSorting { get { return Setting("AllowMultiColumnSorting", false); } set { ViewState["AllowMultiColumnSorting"] = value; } }
+		public bool AllowFilteringByColumn { get { return Setting("AllowFilteringByColumn", false); } set { ViewState["AllowFilteringByColumn"] = value; } }
+		public bool AutoGenerateColumns { get { return Setting("AutoGenerateColumns", true); } set { ViewState["AutoGenerateColumns"] = value; } }
+		public bool ShowHeader { get { return Setting("ShowHeader", true); } set { ViewState["ShowHeader"] = value; } }
+		public bool ShowFooter { get { return Setting("ShowFooter", false); } set { ViewState["ShowFooter"] = value; } }
+		public bool GroupsDefaultExpanded { get { return Setting("GroupsDefaultExpanded", true); } set { ViewState["GroupsDefaultExpanded"] = value; } }
+		public int CurrentPageIndex { get { return Own("CurrentPageIndex", 0); } set { ViewState["CurrentPageIndex"] = value; } }
+		public int VirtualItemCount { get { return Own("VirtualItemCount", 0); } set { ViewState["VirtualItemCount"] = value; } }
+		public string DataMember { get { return Own("DataMember", ""); } set { ViewState["DataMember"] = value; } }
+		public string FilterExpression { get { return Own("FilterExpression", ""); } set { ViewState["FilterExpression"] = value; } }
+		public bool IsItemInserted { get { return Own("IsItemInserted", false); } set { ViewState["IsItemInserted"] = value; } }
+		public GridDataSourcePersistenceMode DataSourcePersistenceMode { get { return Own("DataSourcePersistenceMode", GridDataSourcePersistenceMode.ViewState); } set { ViewState["DataSourcePersistenceMode"] = value; } }
+		[TypeConverter(typeof(StringArrayConverter))]
+		public string[] DataKeyNames { get { return Own("DataKeyNames", new string[0]); } set { ViewState["DataKeyNames"] = value; } }
+
+		[Browsable(false)] public object DataSource { get; set; }
+
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridColumnCollection Columns { get { return _columns; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridTableViewCollection DetailTables { get { return _detailTables; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridSortExpressionCollection SortExpressions { get { return _sortExpressions; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridGroupByExpressionCollection GroupByExpressions { get { return _groupByExpressions; } }
+		[PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridPagerItem))] public ITemplate PagerTemplate { get; set; }
+
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle ItemStyle { get { return _styles[0]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle AlternatingItemStyle { get { return _styles[1]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return _styles[2]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle FooterStyle { get { return _styles[3]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle GroupHeaderItemStyle { get { return _styles[4]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle EditItemStyle { get { return _styles[5]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle SelectedItemStyle { get { return _styles[6]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)]
+		public GridPagerStyle PagerStyle
+		{
+			get
+			{
+				if (OwnerGrid != null) _pagerStyle.Fallback = OwnerGrid.PagerStyle;
+				return _pagerStyle;
+			}
+		}
+
+		public GridDataItemCollection Items { get { return new GridDataItemCollection(_dataItems.FindAll(i => i is GridDataItem)); } }
+		public GridColumn[] AutoGeneratedColumns { get { return _autoColumns.ToArray(); } }
+		public GridDataKeyArray DataKeyValues { get { return _dataKeyValues; } }
+		internal GridPagingManager PagingManager { get { return _pagingManager; } }
+
+		/// <summary>The declared columns, then the generated ones.</summary>
+		internal List<GridColumn> RenderColumns
+		{
+			get
+			{
+				var list = new List<GridColumn>(_columns);
+				list.AddRange(_autoColumns);
+				return list;
+			}
+		}
+
+		public GridColumn GetColumn(string uniqueName)
+		{
+			foreach (GridColumn column in RenderColumns) if (column.UniqueName == uniqueName) return column;
+			throw new GridException("No column with UniqueName '" + uniqueName + "'");
+		}
+
+		public GridItem[] GetItems(GridItemType itemType)
+		{
+			var list = new List<GridItem>();
+			foreach (TableRow row in _table.Rows)
+			{
+				var item = row as GridItem;
+				if (item != null && item.ItemType == itemType) list.Add(item);
+			}
+			return list.ToArray();
+		}
+
+		public GridEditFormInsertItem GetInsertItem()
+		{
+			foreach (TableRow row in _table.Rows) if (row is GridEditFormInsertItem) return (GridEditFormInsertItem)row;
+			return null;
+		}
+
+		/// <summary>Puts the editors' values of an edited item into newValues, by field name.</summary>
+		public void ExtractValuesFromItem(IDictionary newValues, GridEditableItem editedItem)
+		{
+			foreach (GridColumn column in RenderColumns) column.FillValues(newValues, editedItem);
+		}
+
+		/// <summary>Marks the level for binding at the next chance (the grid binds it before it renders).</summary>
+		public void SetLevelRequiresBinding()
+		{
+			if (OwnerGrid != null) OwnerGrid.RequiresBinding = true;
+		}
+
+		internal void SetIndex(List<int> set, int index, bool on, string key)
+		{
+			if (on && !set.Contains(index)) set.Add(index);
+			if (!on) set.Remove(index);
+		}
+
+		/// <summary>Asks the page for data (NeedDataSource), then binds.</summary>
+		public void Rebind()
+		{
+			if (OwnerGrid != null) OwnerGrid.RaiseNeedDataSource(!IsMaster);
+			DataBind();
+		}
+
+		public override void DataBind()
+		{
+			if (OwnerGrid != null) OwnerGrid.Bound = true;
+			DataTable data = GridData.ToTable(DataSource, DataMember);
+			var view = new DataView(data);
+			if (!string.IsNullOrEmpty(FilterExpression)) view.RowFilter = FilterExpression;
+			string sort = AllowCustomSorting ? null : _sortExpressions.GetSortString();
+			if (!string.IsNullOrEmpty(sort)) view.Sort = sort;
+			var rows = new List<DataRowView>();
+			foreach (DataRowView row in view) rows.Add(row);
+			int total = AllowCustomPaging ? VirtualItemCount : rows.Count;
+			if (AllowPaging)
+			{
+				var manager = new GridPagingManager(CurrentPageIndex, PageSize, total);
+				CurrentPageIndex = manager.CurrentPageIndex;
+				if (!AllowCustomPaging)
+				{
+					int first = manager.FirstIndexInPage;
+					rows = rows.GetRange(Math.Min(first, rows.Count), Math.Max(0, Math.Min(PageSize, rows.Count - first)));
+				}
+			}
+			_persisted = DataSourcePersistenceMode == GridDataSourcePersistenceMode.ViewState ? GridData.Save(data, rows, total) : null;
+			BuildItems(data, rows, total, true);
+		}
+
+		private void BuildItems(DataTable data, List<DataRowView> rows, int total, bool dataBind)
+		{
+			_table.Rows.Clear();
+			_dataItems.Clear();
+			_dataKeyValues.Clear();
+			_autoColumns.Clear();
+			if (AutoGenerateColumns)
+			{
+				foreach (DataColumn dataColumn in data.Columns)
+				{
+					var column = new GridBoundColumn { DataField = dataColumn.ColumnName, OwnerTableView = this };
+					_autoColumns.Add(column);
+					if (OwnerGrid != null) OwnerGrid.RaiseColumnCreated(new GridColumnCreatedEventArgs(column, this));
+				}
+			}
+			_pagingManager = AllowPaging ? new GridPagingManager(CurrentPageIndex, PageSize, total) : null;
+			GridPagerPosition position = PagerStyle.Position;
+			if (_pagingManager != null && position != GridPagerPosition.Bottom) CreatePager(dataBind);
+			if (ShowHeader) CreateItem(new GridHeaderItem(this), null, dataBind);
+			for (int i = 0; i < rows.Count; i++)
+			{
+				var keys = new Hashtable();
+				foreach (string key in DataKeyNames) keys[key] = rows[i][key];
+				_dataKeyValues.Add(keys);
+				var item = new GridDataItem(this, i, i % 2 == 0 ? GridItemType.Item : GridItemType.AlternatingItem);
+				_dataItems.Add(item);
+				CreateItem(item, rows[i], dataBind);
+			}
+			if (ShowFooter) CreateItem(new GridFooterItem(this), null, dataBind);
+			if (_pagingManager != null && position != GridPagerPosition.Top) CreatePager(dataBind);
+		}
+
+		private void CreateItem(GridItem item, object dataItem, bool dataBind)
+		{
+			var cells = new List<KeyValuePair<GridColumn, TableCell>>();
+			foreach (GridColumn column in RenderColumns)
+			{
+				TableCell cell = item is GridHeaderItem ? new TableHeaderCell() : new TableCell();
+				column.InitializeCell(cell, item);
+				if (!column.Visible) cell.Visible = false;
+				item.AddCell(column, cell);
+				cells.Add(new KeyValuePair<GridColumn, TableCell>(column, cell));
+			}
+			item.DataItem = dataItem;
+			_table.Rows.Add(item);
+			OwnerGrid.RaiseItemCreated(new GridItemEventArgs(item));
+			foreach (KeyValuePair<GridColumn, TableCell> pair in cells) pair.Key.FillCell(pair.Value, item);
+			if (dataBind)
+			{
+				item.DataBind();
+				OwnerGrid.RaiseItemDataBound(new GridItemEventArgs(item));
+			}
+		}
+
+		private int VisibleColumnCount
+		{
+			get
+			{
+				int count = 0;
+				foreach (GridColumn column in RenderColumns) if (column.Visible) count++;
+				return Math.Max(1, count);
+			}
+		}
+
+		private void CreatePager(bool dataBind)
+		{
+			var item = new GridPagerItem(this);
+			var cell = new TableCell { ColumnSpan = VisibleColumnCount };
+			item.AddCell(null, cell);
+			item.PagerContentCell = cell;
+			_table.Rows.Add(item);
+			var init = new GridItemEventArgs(item, new GridInitializePagerItem(_pagingManager));
+			OwnerGrid.RaiseItemEvent(init);
+			if (!init.Canceled)
+			{
+				if (PagerTemplate != null) PagerTemplate.InstantiateIn(cell);
+				else GridPager.Fill(cell, this, _pagingManager);
+			}
+			OwnerGrid.RaiseItemCreated(new GridItemEventArgs(item));
+			if (dataBind)
+			{
+				item.DataBind();
+				OwnerGrid.RaiseItemDataBound(new GridItemEventArgs(item));
+			}
+		}
+
+		protected override void TrackViewState()
+		{
+			base.TrackViewState();
+			foreach (IStateManager style in _styles) style.TrackViewState();
+			((IStateManager)_pagerStyle).TrackViewState();
+		}
+
+		protected override object SaveViewState()
+		{
+			var styles = new object[_styles.Length + 1];
+			for (int i = 0; i < _styles.Length; i++) styles[i] = ((IStateManager)_styles[i]).SaveViewState();
+			styles[_styles.Length] = ((IStateManager)_pagerStyle).SaveViewState();
+			return new object[] { base.SaveViewState(), styles, _sortExpressions.Save(), _groupByExpressions.Save(),
+				EditIndexSet.ToArray(), SelectedIndexSet.ToArray(), ExpandedIndexSet.ToArray(), _persisted };
+		}
+
+		protected override void LoadViewState(object savedState)
+		{
+			var state = savedState as object[];
+			if (state == null) { base.LoadViewState(savedState); return; }
+			base.LoadViewState(state[0]);
+			var styles = (object[])state[1];
+			for (int i = 0; i < _styles.Length; i++) ((IStateManager)_styles[i]).LoadViewState(styles[i]);
+			((IStateManager)_pagerStyle).LoadViewState(styles[_styles.Length]);
+			_sortExpressions.Load(state[2]);
+			_groupByExpressions.Load(state[3]);
+			EditIndexSet.Clear(); EditIndexSet.AddRange((int[])state[4]);
+			SelectedIndexSet.Clear(); SelectedIndexSet.AddRange((int[])state[5]);
+			ExpandedIndexSet.Clear(); ExpandedIndexSet.AddRange((int[])state[6]);
+			_persisted = state[7];
+			if (_persisted != null && OwnerGrid != null)
+			{
+				int total;
+				DataTable data = GridData.Load(_persisted, out total);
+				var rows = new List<DataRowView>();
+				foreach (DataRowView row in data.DefaultView) rows.Add(row);
+				OwnerGrid.Recreated = true;
+				BuildItems(data, rows, total, false);
+			}
+		}
+
+		/// <summary>The size in characters of the view state this table view keeps.</summary>
+		internal int StateSize()
+		{
+			var writer = new StringWriter();
+			new LosFormatter().Serialize(writer, SaveViewState());
+			return writer.ToString().Length;
+		}
+
+		/// <summary>Gives each item the styles of its kind: the view's own, then the grid's.</summary>
+		private void ApplyStyles()
+		{
+			RadGrid grid = OwnerGrid;
+			string skin = grid.Skin;
+			foreach (TableRow row in _table.Rows)
+			{
+				var item = row as GridItem;
+				if (item == null) continue;
+				switch (item.ItemType)
+				{
+					case GridItemType.Header: Merge(item, HeaderStyle, grid.HeaderStyle, "GridHeader_" + skin); break;
+					case GridItemType.Footer: Merge(item, FooterStyle, grid.FooterStyle, "GridFooter_" + skin); break;
+					case GridItemType.Pager: Merge(item, PagerStyle, grid.PagerStyle, "GridPager_" + skin); break;
+					case GridItemType.Item:
+					case GridItemType.AlternatingItem:
+						if (item.Selected) Merge(item, SelectedItemStyle, grid.SelectedItemStyle, "SelectedRow_" + skin);
+						if (item.Edit) Merge(item, EditItemStyle, grid.EditItemStyle, "EditRow_" + skin);
+						if (item.ItemType == GridItemType.AlternatingItem) Merge(item, AlternatingItemStyle, grid.AlternatingItemStyle, null);
+						Merge(item, ItemStyle, grid.ItemStyle, item.ItemType == GridItemType.AlternatingItem ? "GridAltRow_" + skin : "GridRow_" + skin);
+						break;
+					default: Merge(item, GroupHeaderItemStyle, grid.GroupHeaderItemStyle, "GroupHeader_" + skin); break;
+				}
+				foreach (GridColumn column in RenderColumns)
+				{
+					TableCell cell;
+					try { cell = item[column.UniqueName]; } catch (ArgumentException) { continue; }
+					if (item is GridHeaderItem) cell.MergeStyle(column.HeaderStyle);
+					else if (item is GridFooterItem) cell.MergeStyle(column.FooterStyle);
+					else if (item is GridDataItem) cell.MergeStyle(column.ItemStyle);
+				}
+			}
+		}
+
+		private static void Merge(GridItem item, Style own, Style grid, string defaultClass)
+		{
+			item.MergeStyle(own);
+			item.MergeStyle(grid);
+			if (string.IsNullOrEmpty(item.CssClass) && defaultClass != null) item.CssClass = defaultClass;
+		}
+
+		protected override void Render(HtmlTextWriter writer)
+		{
+			if (OwnerGrid == null) return;
+			ApplyStyles();
+			_table.ID = "Table";
+			_table.CssClass = ("MasterTable_" + OwnerGrid.Skin + " " + CssClass).Trim();
+			_table.Width = Width.IsEmpty ? Unit.Percentage(100) : Width;
+			_table.RenderControl(writer);
+		}
+
+		/// <summary>Writes the table as the whole response, as Excel or Word reads it.</summary>
+		public void ExportToExcel(string fileName) { ExportToExcel(fileName, false, false); }
+		public void ExportToExcel(string fileName, bool ignorePaging, bool openInNewWindow) { OwnerGrid.Export(this, fileName, ".xls", "application/vnd.ms-excel", ignorePaging, openInNewWindow); }
+		public void ExportToWord(string fileName) { ExportToWord(fileName, false, false); }
+		public void ExportToWord(string fileName, bool ignorePaging, bool openInNewWindow) { OwnerGrid.Export(this, fileName, ".doc", "application/msword", ignorePaging, openInNewWindow); }
+
+		internal void RenderTable(HtmlTextWriter writer)
+		{
+			ApplyStyles();
+			_table.RenderControl(writer);
+		}
+	}
+
+	public class GridException : Exception
+	{
+		public GridException(string message) : base(message) { }
+	}
+}

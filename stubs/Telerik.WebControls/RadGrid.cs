@@ -1,0 +1,379 @@
+// Stand-in for the grid control library's grid (namespace Telerik.WebControls), written from the example
+// pages and their markup. It binds like the framework's DataGrid, asking NeedDataSource whenever it needs
+// data; buttons in its items bubble up as commands; client-side scripting is not rebuilt: the client
+// settings are written into the output as data.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.IO;
+using System.Text;
+using System.Web;
+using System.Web.UI;
+using System.Web.UI.WebControls;
+
+namespace Telerik.WebControls
+{
+	/// <summary>Hierarchical indexes (item, detail table, item, ...) of items in the grid.</summary>
+	public class GridIndexCollection : ReadOnlyCollectionBase
+	{
+		private readonly RadGrid _grid;
+		private readonly bool _selected;
+		internal GridIndexCollection(RadGrid grid, bool selected, IEnumerable<GridItem> items)
+		{
+			_grid = grid;
+			_selected = selected;
+			foreach (GridItem item in items) InnerList.Add(item.ItemIndex.ToString());
+		}
+
+		public void Add(params int[] indexPath)
+		{
+			_grid.AddIndexPath(_selected, indexPath);
+			InnerList.Add(string.Join("_", Array.ConvertAll(indexPath, i => i.ToString())));
+		}
+	}
+
+	[ParseChildren(true), PersistChildren(false)]
+	public class RadGrid : WebControl, INamingContainer, IPostBackEventHandler
+	{
+		private readonly GridTableView _master;
+		private readonly GridClientSettings _clientSettings = new GridClientSettings();
+		private readonly GridGroupPanel _groupPanel = new GridGroupPanel();
+		private readonly TableItemStyle[] _styles;
+		private readonly GridPagerStyle _pagerStyle = new GridPagerStyle();
+		private string[] _export;
+
+		public RadGrid()
+		{
+			_master = new GridTableView(this) { ID = "ctl00" };
+			_styles = new TableItemStyle[] { new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle() };
+			Controls.Add(_master);
+		}
+
+		internal bool Bound;
+		internal bool Recreated;
+		internal bool RequiresBinding;
+
+		internal T GetSetting<T>(string key, T defaultValue)
+		{
+			object value = ViewState[key];
+			return value == null ? defaultValue : (T)value;
+		}
+
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridTableView MasterTableView { get { return _master; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridClientSettings ClientSettings { get { return _clientSettings; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridGroupPanel GroupPanel { get { return _groupPanel; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle ItemStyle { get { return _styles[0]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle AlternatingItemStyle { get { return _styles[1]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return _styles[2]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle FooterStyle { get { return _styles[3]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle GroupHeaderItemStyle { get { return _styles[4]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle EditItemStyle { get { return _styles[5]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle SelectedItemStyle { get { return _styles[6]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridPagerStyle PagerStyle { get { return _pagerStyle; } }
+
+		public string Skin { get { return GetSetting("Skin", "Default"); } set { ViewState["Skin"] = value; } }
+		public int PageSize { get { return GetSetting("PageSize", 10); } set { ViewState["PageSize"] = value; } }
+		public bool AllowPaging { get { return GetSetting("AllowPaging", false); } set { ViewState["AllowPaging"] = value; } }
+		public bool AllowSorting { get { return GetSetting("AllowSorting", false); } set { ViewState["AllowSorting"] = value; } }
+		public bool AllowCustomPaging { get { return GetSetting("AllowCustomPaging", false); } set { ViewState["AllowCustomPaging"] = value; } }
+		public bool AllowMultiRowSelection { get { return GetSetting("AllowMultiRowSelection", false); } set { ViewState["AllowMultiRowSelection"] = value; } }
+		public bool AllowFilteringByColumn { get { return GetSetting("AllowFilteringByColumn", false); } set { ViewState["AllowFilteringByColumn"] = value; } }
+		public bool AutoGenerateColumns { get { return GetSetting("AutoGenerateColumns", true); } set { ViewState["AutoGenerateColumns"] = value; } }
+		public bool ShowHeader { get { return GetSetting("ShowHeader", true); } set { ViewState["ShowHeader"] = value; } }
+		public bool ShowFooter { get { return GetSetting("ShowFooter", false); } set { ViewState["ShowFooter"] = value; } }
+		public bool GroupingEnabled { get { return GetSetting("GroupingEnabled", false); } set { ViewState["GroupingEnabled"] = value; } }
+		public bool ShowGroupPanel { get { return GetSetting("ShowGroupPanel", false); } set { ViewState["ShowGroupPanel"] = value; } }
+		public int LoadingTemplateTransparency { get { return GetSetting("LoadingTemplateTransparency", 0); } set { ViewState["LoadingTemplateTransparency"] = value; } }
+
+		public int CurrentPageIndex { get { return _master.CurrentPageIndex; } set { _master.CurrentPageIndex = value; } }
+		[Browsable(false)] public object DataSource { get { return _master.DataSource; } set { _master.DataSource = value; } }
+		public string DataMember { get { return _master.DataMember; } set { _master.DataMember = value; } }
+		public GridColumnCollection Columns { get { return _master.Columns; } }
+		public GridDataItemCollection Items { get { return _master.Items; } }
+
+		public GridItemCollection SelectedItems { get { return new GridItemCollection(FindItems(i => i.Selected)); } }
+		public GridItemCollection EditItems { get { return new GridItemCollection(FindItems(i => i.Edit)); } }
+		public GridIndexCollection SelectedIndexes { get { return new GridIndexCollection(this, true, FindItems(i => i.Selected)); } }
+		public GridIndexCollection EditIndexes { get { return new GridIndexCollection(this, false, FindItems(i => i.Edit)); } }
+
+		private List<GridItem> FindItems(Predicate<GridItem> match)
+		{
+			var list = new List<GridItem>();
+			foreach (GridItem item in _master.Items) if (match(item)) list.Add(item);
+			return list;
+		}
+
+		internal void AddIndexPath(bool selected, int[] indexPath)
+		{
+			if (indexPath.Length == 0) return;
+			List<int> set = selected ? _master.SelectedIndexSet : _master.EditIndexSet;
+			_master.SetIndex(set, indexPath[0], true, null);
+		}
+
+		/// <summary>The size in characters of what the grid keeps in view state.</summary>
+		public int ViewStateSize
+		{
+			get
+			{
+				var writer = new StringWriter();
+				new LosFormatter().Serialize(writer, SaveViewState());
+				return writer.ToString().Length + _master.StateSize();
+			}
+		}
+
+		private static readonly object NeedDataSourceKey = new object(), ItemCreatedKey = new object(), ItemDataBoundKey = new object(),
+			ColumnCreatedKey = new object(), ItemCommandKey = new object(), PageIndexChangedKey = new object(), SortCommandKey = new object(),
+			EditCommandKey = new object(), UpdateCommandKey = new object(), CancelCommandKey = new object(), DeleteCommandKey = new object(),
+			InsertCommandKey = new object(), DetailTableDataBindKey = new object(), CreateColumnEditorKey = new object(),
+			GroupsChangingKey = new object(), ItemEventKey = new object(), SelectedIndexChangedKey = new object();
+
+		public event GridNeedDataSourceEventHandler NeedDataSource { add { Events.AddHandler(NeedDataSourceKey, value); } remove { Events.RemoveHandler(NeedDataSourceKey, value); } }
+		public event GridItemEventHandler ItemCreated { add { Events.AddHandler(ItemCreatedKey, value); } remove { Events.RemoveHandler(ItemCreatedKey, value); } }
+		public event GridItemEventHandler ItemDataBound { add { Events.AddHandler(ItemDataBoundKey, value); } remove { Events.RemoveHandler(ItemDataBoundKey, value); } }
+		public event GridItemEventHandler ItemEvent { add { Events.AddHandler(ItemEventKey, value); } remove { Events.RemoveHandler(ItemEventKey, value); } }
+		public event GridColumnCreatedEventHandler ColumnCreated { add { Events.AddHandler(ColumnCreatedKey, value); } remove { Events.RemoveHandler(ColumnCreatedKey, value); } }
+		public event GridCommandEventHandler ItemCommand { add { Events.AddHandler(ItemCommandKey, value); } remove { Events.RemoveHandler(ItemCommandKey, value); } }
+		public event GridPageChangedEventHandler PageIndexChanged { add { Events.AddHandler(PageIndexChangedKey, value); } remove { Events.RemoveHandler(PageIndexChangedKey, value); } }
+		public event GridSortCommandEventHandler SortCommand { add { Events.AddHandler(SortCommandKey, value); } remove { Events.RemoveHandler(SortCommandKey, value); } }
+		public event GridCommandEventHandler EditCommand { add { Events.AddHandler(EditCommandKey, value); } remove { Events.RemoveHandler(EditCommandKey, value); } }
+		public event GridCommandEventHandler UpdateCommand { add { Events.AddHandler(UpdateCommandKey, value); } remove { Events.RemoveHandler(UpdateCommandKey, value); } }
+		public event GridCommandEventHandler CancelCommand { add { Events.AddHandler(CancelCommandKey, value); } remove { Events.RemoveHandler(CancelCommandKey, value); } }
+		public event GridCommandEventHandler DeleteCommand { add { Events.AddHandler(DeleteCommandKey, value); } remove { Events.RemoveHandler(DeleteCommandKey, value); } }
+		public event GridCommandEventHandler InsertCommand { add { Events.AddHandler(InsertCommandKey, value); } remove { Events.RemoveHandler(InsertCommandKey, value); } }
+		public event GridDetailTableDataBindEventHandler DetailTableDataBind { add { Events.AddHandler(DetailTableDataBindKey, value); } remove { Events.RemoveHandler(DetailTableDataBindKey, value); } }
+		public event GridCreateColumnEditorEventHandler CreateColumnEditor { add { Events.AddHandler(CreateColumnEditorKey, value); } remove { Events.RemoveHandler(CreateColumnEditorKey, value); } }
+		public event GridGroupsChangingEventHandler GroupsChanging { add { Events.AddHandler(GroupsChangingKey, value); } remove { Events.RemoveHandler(GroupsChangingKey, value); } }
+		public event EventHandler SelectedIndexChanged { add { Events.AddHandler(SelectedIndexChangedKey, value); } remove { Events.RemoveHandler(SelectedIndexChangedKey, value); } }
+
+		private void Raise(object key, EventArgs e)
+		{
+			Delegate handler = Events[key];
+			if (handler != null) handler.DynamicInvoke(this, e);
+		}
+
+		internal void RaiseNeedDataSource(bool isFromDetailTable) { Raise(NeedDataSourceKey, new GridNeedDataSourceEventArgs(isFromDetailTable)); }
+		internal void RaiseItemCreated(GridItemEventArgs e) { Raise(ItemCreatedKey, e); }
+		internal void RaiseItemDataBound(GridItemEventArgs e) { Raise(ItemDataBoundKey, e); }
+		internal void RaiseItemEvent(GridItemEventArgs e) { Raise(ItemEventKey, e); }
+		internal void RaiseColumnCreated(GridColumnCreatedEventArgs e) { Raise(ColumnCreatedKey, e); }
+		internal void RaiseDetailTableDataBind(GridDetailTableDataBindEventArgs e) { Raise(DetailTableDataBindKey, e); }
+		internal void RaiseCreateColumnEditor(GridCreateColumnEditorEventArgs e) { Raise(CreateColumnEditorKey, e); }
+		internal void RaiseGroupsChanging(GridGroupsChangingEventArgs e) { Raise(GroupsChangingKey, e); }
+
+		/// <summary>Asks the page for data (NeedDataSource) and binds the grid again.</summary>
+		public void Rebind() { _master.Rebind(); }
+
+		/// <summary>Binds what DataSource holds; with nothing set, asks NeedDataSource first.</summary>
+		public override void DataBind()
+		{
+			OnDataBinding(EventArgs.Empty);
+			if (_master.DataSource == null) RaiseNeedDataSource(false);
+			_master.DataBind();
+		}
+
+		protected override void OnLoad(EventArgs e)
+		{
+			base.OnLoad(e);
+			if (Page != null && Page.IsPostBack && !Bound && _master.DataSourcePersistenceMode == GridDataSourcePersistenceMode.NoPersistence) Rebind();
+		}
+
+		protected override void OnPreRender(EventArgs e)
+		{
+			if ((!Bound && !Recreated) || RequiresBinding)
+			{
+				RequiresBinding = false;
+				Rebind();
+			}
+			if (_export != null && _export[2] == "True" && _master.AllowPaging)
+			{
+				_master.AllowPaging = false;
+				Rebind();
+			}
+			base.OnPreRender(e);
+		}
+
+		protected override bool OnBubbleEvent(object source, EventArgs args)
+		{
+			var command = args as GridCommandEventArgs;
+			if (command == null) return false;
+			HandleCommand(command);
+			return true;
+		}
+
+		/// <summary>ItemCommand first, then the built-in step of the command with its own event.</summary>
+		private void HandleCommand(GridCommandEventArgs e)
+		{
+			Raise(ItemCommandKey, e);
+			if (e.Canceled) return;
+			GridTableView view = e.Item.OwnerTableView;
+			switch (e.CommandName)
+			{
+				case "Page": Page_(e, view); break;
+				case "Sort": Sort(e, view); break;
+				case "Edit":
+					Raise(EditCommandKey, e);
+					if (!e.Canceled) { e.Item.Edit = true; view.Rebind(); }
+					break;
+				case "Update":
+					Raise(UpdateCommandKey, e);
+					if (!e.Canceled) { e.Item.Edit = false; view.Rebind(); }
+					break;
+				case "Cancel":
+					Raise(CancelCommandKey, e);
+					if (!e.Canceled)
+					{
+						if (e.Item is GridEditFormInsertItem) view.IsItemInserted = false;
+						else e.Item.Edit = false;
+						view.Rebind();
+					}
+					break;
+				case "Delete":
+					Raise(DeleteCommandKey, e);
+					if (!e.Canceled) view.Rebind();
+					break;
+				case "InitInsert":
+					view.IsItemInserted = true;
+					view.Rebind();
+					break;
+				case "PerformInsert":
+					Raise(InsertCommandKey, e);
+					if (!e.Canceled) { view.IsItemInserted = false; view.Rebind(); }
+					break;
+				case "ExpandCollapse":
+					e.Item.Expanded = !e.Item.Expanded;
+					view.Rebind();
+					break;
+				case "Select":
+					if (!AllowMultiRowSelection) foreach (GridItem item in view.Items) item.Selected = false;
+					e.Item.Selected = true;
+					Raise(SelectedIndexChangedKey, EventArgs.Empty);
+					break;
+			}
+		}
+
+		private void Page_(GridCommandEventArgs e, GridTableView view)
+		{
+			GridPagingManager paging = view.PagingManager;
+			int pageCount = paging != null ? paging.PageCount : 1;
+			int index = view.CurrentPageIndex;
+			string argument = Convert.ToString(e.CommandArgument);
+			int number;
+			switch (argument)
+			{
+				case "Next": index++; break;
+				case "Prev": index--; break;
+				case "First": index = 0; break;
+				case "Last": index = pageCount - 1; break;
+				case "Go":
+					var box = e.Item.FindControl("PageBox") as TextBox;
+					if (box == null || !int.TryParse(box.Text, out number)) return;
+					index = number - 1;
+					break;
+				default:
+					if (!int.TryParse(argument, out number)) return;
+					index = number - 1;
+					break;
+			}
+			index = Math.Max(0, Math.Min(index, pageCount - 1));
+			var args = new GridPageChangedEventArgs(e.Item, e.CommandSource, e, index);
+			Raise(PageIndexChangedKey, args);
+			if (args.Canceled) return;
+			view.CurrentPageIndex = index;
+			view.Rebind();
+		}
+
+		private void Sort(GridCommandEventArgs e, GridTableView view)
+		{
+			string field = Convert.ToString(e.CommandArgument);
+			GridSortExpressionCollection sorts = view.SortExpressions;
+			GridSortExpression existing = sorts[field];
+			GridSortOrder oldOrder = existing != null ? existing.SortOrder : GridSortOrder.None;
+			var args = new GridSortCommandEventArgs(e.Item, e.CommandSource, e, oldOrder, sorts.NextOrder(oldOrder));
+			Raise(SortCommandKey, args);
+			if (args.Canceled) return;
+			existing = sorts[field];
+			if (existing != null) existing.SortOrder = sorts.NextOrder(existing.SortOrder);
+			else
+			{
+				if (!view.AllowMultiColumnSorting) sorts.Clear();
+				sorts.AddSortExpression(new GridSortExpression { FieldName = field, SortOrder = GridSortOrder.Ascending });
+			}
+			view.Rebind();
+		}
+
+		/// <summary>Postbacks aimed at the grid itself; the pages read their arguments after the grid.</summary>
+		protected virtual void RaisePostBackEvent(string eventArgument) { }
+
+		void IPostBackEventHandler.RaisePostBackEvent(string eventArgument) { RaisePostBackEvent(eventArgument); }
+
+		internal void Export(GridTableView view, string fileName, string extension, string contentType, bool ignorePaging, bool openInNewWindow)
+		{
+			if (string.IsNullOrEmpty(Path.GetExtension(fileName))) fileName += extension;
+			_export = new[] { fileName, contentType, ignorePaging.ToString(), openInNewWindow.ToString() };
+		}
+
+		protected override HtmlTextWriterTag TagKey { get { return HtmlTextWriterTag.Div; } }
+
+		protected override void AddAttributesToRender(HtmlTextWriter writer)
+		{
+			string css = CssClass;
+			CssClass = ("Grid_" + Skin + " " + css).Trim();
+			base.AddAttributesToRender(writer);
+			CssClass = css;
+		}
+
+		protected override void Render(HtmlTextWriter writer)
+		{
+			if (_export != null)
+			{
+				var text = new StringWriter();
+				_master.RenderTable(new HtmlTextWriter(text));
+				HttpResponse response = Page.Response;
+				response.Clear();
+				response.ContentType = _export[1];
+				response.AddHeader("Content-Disposition", (_export[3] == "True" ? "inline" : "attachment") + "; filename=" + _export[0]);
+				response.Write("<html><body>" + text + "</body></html>");
+				response.End();
+				return;
+			}
+			base.Render(writer);
+		}
+
+		protected override void RenderContents(HtmlTextWriter writer)
+		{
+			base.RenderContents(writer);
+			var settings = new StringBuilder();
+			_clientSettings.WriteJson(settings);
+			writer.Write("<script type=\"text/javascript\">window[\"" + ClientID + "_ClientSettings\"] = " + settings + ";</script>");
+		}
+
+		protected override void TrackViewState()
+		{
+			base.TrackViewState();
+			foreach (IStateManager style in _styles) style.TrackViewState();
+			((IStateManager)_pagerStyle).TrackViewState();
+			((IStateManager)_clientSettings).TrackViewState();
+			((IStateManager)_groupPanel).TrackViewState();
+		}
+
+		protected override object SaveViewState()
+		{
+			var styles = new object[_styles.Length];
+			for (int i = 0; i < _styles.Length; i++) styles[i] = ((IStateManager)_styles[i]).SaveViewState();
+			return new object[] { base.SaveViewState(), styles, ((IStateManager)_pagerStyle).SaveViewState(), ((IStateManager)_clientSettings).SaveViewState(), ((IStateManager)_groupPanel).SaveViewState() };
+		}
+
+		protected override void LoadViewState(object savedState)
+		{
+			var state = savedState as object[];
+			if (state == null) { base.LoadViewState(savedState); return; }
+			base.LoadViewState(state[0]);
+			var styles = (object[])state[1];
+			for (int i = 0; i < _styles.Length; i++) ((IStateManager)_styles[i]).LoadViewState(styles[i]);
+			((IStateManager)_pagerStyle).LoadViewState(state[2]);
+			((IStateManager)_clientSettings).LoadViewState(state[3]);
+			((IStateManager)_groupPanel).LoadViewState(state[4]);
+		}
+	}
+}

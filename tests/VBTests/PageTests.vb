@@ -1,0 +1,37 @@
+' Tests of the 001 and 002 pages, each driving a page of the running sites through Tests.Browser.
+Imports NUnit.Framework
+Imports Tests
+
+Public Class PageTests
+
+	Private Shared Function Column(rows As List(Of String()), index As Integer) As String()
+		Return rows.ConvertAll(Function(r) r(index)).ToArray()
+	End Function
+
+	<Test>
+	Public Sub WebForm1ListsTheEmployeesLastNames()
+		Dim browser As New Browser()
+		browser.Get("/001/WebForm1.aspx")
+		Assert.AreEqual({"Morgan", "Hayes", "Lawson", "Brennan", "Holt", "Tanaka", "Foster", "Reed", "Palmer"}, Column(browser.Rows("RadGrid1"), 0))
+	End Sub
+
+	<Test>
+	Public Sub ResourcesRendersItsUnboundDataGrid()
+		Dim browser As New Browser()
+		browser.Get("/001/Resources.aspx")
+		Assert.AreEqual(200, browser.StatusCode)
+		StringAssert.Contains("<title>Resources</title>", browser.Html)
+		StringAssert.DoesNotContain("<table", browser.Html)
+	End Sub
+
+	<Test>
+	Public Sub NeedDataSourceShowsTheCustomers()
+		Dim browser As New Browser()
+		browser.Get("/002/Programming/NeedDataSource/Default.aspx")
+		StringAssert.Contains("<th>CustomerID</th><th>CompanyName</th><th>ContactName</th><th>ContactTitle</th><th>Address</th><th>PostalCode</th>", browser.Html)
+		Dim rows = browser.Rows("RadGrid1")
+		Assert.AreEqual(30, rows.Count)
+		Assert.AreEqual({"ALPEN", "Alpenblick Handel", "Greta Hofer", "Owner", "Hauptplatz 12", "8010"}, rows(0))
+	End Sub
+
+End Class
