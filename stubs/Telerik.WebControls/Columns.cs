@@ -10,7 +10,7 @@ using System.Web.UI.WebControls;
 
 namespace Telerik.WebControls
 {
-	public abstract class GridColumn
+	public abstract partial class GridColumn
 	{
 		private string _uniqueName;
 		private readonly TableItemStyle _headerStyle = new TableItemStyle();
@@ -55,7 +55,7 @@ namespace Telerik.WebControls
 		public virtual void FillValues(IDictionary newValues, GridEditableItem editableItem) { }
 	}
 
-	public class GridBoundColumn : GridColumn
+	public partial class GridBoundColumn : GridColumn
 	{
 		public string DataField { get; set; }
 		public string DataFormatString { get; set; }

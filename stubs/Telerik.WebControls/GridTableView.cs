@@ -34,7 +34,7 @@ namespace Telerik.WebControls
 	}
 
 	[ParseChildren(true), PersistChildren(false)]
-	public class GridTableView : WebControl, INamingContainer
+	public partial class GridTableView : WebControl, INamingContainer
 	{
 		private RadGrid _ownerGrid;
 		private readonly Table _table = new Table();

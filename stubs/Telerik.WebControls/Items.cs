@@ -8,7 +8,7 @@ using System.Web.UI.WebControls;
 
 namespace Telerik.WebControls
 {
-	public class GridItem : TableRow, INamingContainer
+	public partial class GridItem : TableRow, INamingContainer
 	{
 		private readonly Dictionary<string, TableCell> _cellsByName = new Dictionary<string, TableCell>();
 

@@ -34,7 +34,7 @@ namespace Telerik.WebControls
 	}
 
 	[ParseChildren(true), PersistChildren(false)]
-	public class RadGrid : WebControl, INamingContainer, IPostBackEventHandler
+	public partial class RadGrid : WebControl, INamingContainer, IPostBackEventHandler
 	{
 		private readonly GridTableView _master;
 		private readonly GridClientSettings _clientSettings = new GridClientSettings();
