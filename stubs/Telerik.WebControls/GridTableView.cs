@@ -68,16 +68,18 @@ namespace Telerik.WebControls
 		public GridDataItem ParentItem { get; internal set; }
 		private bool IsMaster { get { return OwnerGrid != null && OwnerGrid.MasterTableView == this; } }
 
+		private object State(string key) { return ViewState[key] ?? (Template != null ? Template.State(key) : null); }
+
 		private T Setting<T>(string key, T defaultValue)
 		{
-			object value = ViewState[key];
+			object value = State(key);
 			if (value != null) return (T)value;
 			return OwnerGrid != null ? OwnerGrid.GetSetting(key, defaultValue) : defaultValue;
 		}
 
 		private T Own<T>(string key, T defaultValue)
 		{
-			object value = ViewState[key];
+			object value = State(key);
 			return value == null ? defaultValue : (T)value;
 		}
 
@@ -103,24 +105,26 @@ namespace Telerik.WebControls
 
 		[Browsable(false)] public object DataSource { get; set; }
 
-		[PersistenceMode(PersistenceMode.InnerProperty)] public GridColumnCollection Columns { get { return _columns; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public GridTableViewCollection DetailTables { get { return _detailTables; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public GridSortExpressionCollection SortExpressions { get { return _sortExpressions; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public GridGroupByExpressionCollection GroupByExpressions { get { return _groupByExpressions; } }
-		[PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridPagerItem))] public ITemplate PagerTemplate { get; set; }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridColumnCollection Columns { get { return Template != null ? Template.Columns : _columns; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridTableViewCollection DetailTables { get { return Template != null ? Template.DetailTables : _detailTables; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridSortExpressionCollection SortExpressions { get { return Template != null ? Template.SortExpressions : _sortExpressions; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridGroupByExpressionCollection GroupByExpressions { get { return Template != null ? Template.GroupByExpressions : _groupByExpressions; } }
+		[PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridPagerItem))] public ITemplate PagerTemplate { get { return Template != null ? Template.PagerTemplate : _pagerTemplate; } set { _pagerTemplate = value; } }
+		private ITemplate _pagerTemplate;
 
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle ItemStyle { get { return _styles[0]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle AlternatingItemStyle { get { return _styles[1]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return _styles[2]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle FooterStyle { get { return _styles[3]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle GroupHeaderItemStyle { get { return _styles[4]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle EditItemStyle { get { return _styles[5]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle SelectedItemStyle { get { return _styles[6]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle ItemStyle { get { return Styles[0]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle AlternatingItemStyle { get { return Styles[1]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return Styles[2]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle FooterStyle { get { return Styles[3]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle GroupHeaderItemStyle { get { return Styles[4]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle EditItemStyle { get { return Styles[5]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle SelectedItemStyle { get { return Styles[6]; } }
 		[PersistenceMode(PersistenceMode.InnerProperty)]
 		public GridPagerStyle PagerStyle
 		{
 			get
 			{
+				if (Template != null) return Template.PagerStyle;
 				if (OwnerGrid != null) _pagerStyle.Fallback = OwnerGrid.PagerStyle;
 				return _pagerStyle;
 			}
@@ -136,7 +140,8 @@ namespace Telerik.WebControls
 		{
 			get
 			{
-				var list = new List<GridColumn>(_columns);
+				var list = new List<GridColumn>(Columns);
+				if (DetailTables.Count > 0 && !list.Exists(c => c is GridExpandColumn)) list.Insert(0, ExpandColumn);
 				list.AddRange(_autoColumns);
 				return list;
 			}
@@ -187,6 +192,7 @@ namespace Telerik.WebControls
 		public void Rebind()
 		{
 			if (OwnerGrid != null) OwnerGrid.RaiseNeedDataSource(!IsMaster);
+			if (ParentItem != null) PrepareDetailSource();
 			DataBind();
 		}
 
@@ -199,7 +205,8 @@ namespace Telerik.WebControls
 			string sort = AllowCustomSorting ? null : _sortExpressions.GetSortString();
 			if (!string.IsNullOrEmpty(sort)) view.Sort = sort;
 			var rows = new List<DataRowView>();
-			foreach (DataRowView row in view) rows.Add(row);
+			foreach (DataRowView row in view) if (MatchesParent(row)) rows.Add(row);
+			_fullData = data;
 			int total = AllowCustomPaging ? VirtualItemCount : rows.Count;
 			if (AllowPaging)
 			{
@@ -211,8 +218,10 @@ namespace Telerik.WebControls
 					rows = rows.GetRange(Math.Min(first, rows.Count), Math.Max(0, Math.Min(PageSize, rows.Count - first)));
 				}
 			}
+			ApplyPendingPaths();
 			_persisted = DataSourcePersistenceMode == GridDataSourcePersistenceMode.ViewState ? GridData.Save(data, rows, total) : null;
 			BuildItems(data, rows, total, true);
+			PendingPaths.Clear();
 		}
 
 		private void BuildItems(DataTable data, List<DataRowView> rows, int total, bool dataBind)
@@ -267,6 +276,7 @@ namespace Telerik.WebControls
 				item.DataBind();
 				OwnerGrid.RaiseItemDataBound(new GridItemEventArgs(item));
 			}
+			if (item is GridDataItem) CreateNestedViews((GridDataItem)item, dataBind);
 		}
 
 		private int VisibleColumnCount
@@ -396,7 +406,7 @@ namespace Telerik.WebControls
 			if (OwnerGrid == null) return;
 			ApplyStyles();
 			_table.ID = "Table";
-			_table.CssClass = ("MasterTable_" + OwnerGrid.Skin + " " + CssClass).Trim();
+			_table.CssClass = ((ParentItem == null ? "MasterTable_" : "DetailTable_") + OwnerGrid.Skin + " " + CssClass).Trim();
 			_table.Width = Width.IsEmpty ? Unit.Percentage(100) : Width;
 			_table.RenderControl(writer);
 		}

@@ -99,16 +99,12 @@ namespace Telerik.WebControls
 
 		private List<GridItem> FindItems(Predicate<GridItem> match)
 		{
-			var list = new List<GridItem>();
-			foreach (GridItem item in _master.Items) if (match(item)) list.Add(item);
-			return list;
+			return _master.AllDataItems().FindAll(match);
 		}
 
 		internal void AddIndexPath(bool selected, int[] indexPath)
 		{
-			if (indexPath.Length == 0) return;
-			List<int> set = selected ? _master.SelectedIndexSet : _master.EditIndexSet;
-			_master.SetIndex(set, indexPath[0], true, null);
+			if (indexPath.Length > 0) _master.PendingPaths.Add(new KeyValuePair<bool, int[]>(selected, indexPath));
 		}
 
 		/// <summary>The size in characters of what the grid keeps in view state.</summary>

@@ -1,0 +1,157 @@
+// Part of the stand-in for the grid control library (namespace Telerik.WebControls): hierarchy. The
+// detail tables of a table view (declared in markup or built in code) are templates; under each
+// expanded data item a copy of each is bound to the rows that the parent relation, or the page's
+// DetailTableDataBind handler, gives that item. A self-referencing view nests its own rows by key.
+using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.Data;
+using System.Web.UI;
+using System.Web.UI.WebControls;
+
+namespace Telerik.WebControls
+{
+	public enum GridChildLoadMode { ServerOnDemand, Client }
+
+	/// <summary>A pair of key fields joining a detail table's rows to its parent item.</summary>
+	public class GridRelationFields
+	{
+		public string MasterKeyField { get; set; }
+		public string DetailKeyField { get; set; }
+	}
+
+	public class GridRelationFieldsCollection : Collection<GridRelationFields> { }
+
+	/// <summary>The key and parent-key fields of a self-referencing table.</summary>
+	[TypeConverter(typeof(ExpandableObjectConverter))]
+	public class GridSelfHierarchySettings
+	{
+		public string KeyName { get; set; }
+		public string ParentKeyName { get; set; }
+	}
+
+	public partial class GridTableView
+	{
+		private readonly GridRelationFieldsCollection _relation = new GridRelationFieldsCollection();
+		private readonly GridSelfHierarchySettings _selfHierarchy = new GridSelfHierarchySettings();
+		private GridExpandColumn _expandColumn;
+		private DataTable _fullData;
+		internal GridTableView Template;
+		internal readonly List<KeyValuePair<bool, int[]>> PendingPaths = new List<KeyValuePair<bool, int[]>>();
+
+		[PersistenceMode(PersistenceMode.InnerProperty)]
+		public GridRelationFieldsCollection ParentTableRelation { get { return Template != null ? Template.ParentTableRelation : _relation; } }
+
+		[PersistenceMode(PersistenceMode.InnerProperty)]
+		public GridSelfHierarchySettings SelfHierarchySettings { get { return Template != null ? Template.SelfHierarchySettings : _selfHierarchy; } }
+
+		public GridChildLoadMode HierarchyLoadMode { get { return Setting("HierarchyLoadMode", GridChildLoadMode.ServerOnDemand); } set { ViewState["HierarchyLoadMode"] = value; } }
+
+		private TableItemStyle[] Styles { get { return Template != null ? Template.Styles : _styles; } }
+
+		private GridExpandColumn ExpandColumn
+		{
+			get
+			{
+				if (_expandColumn == null) _expandColumn = new GridExpandColumn { OwnerTableView = this };
+				return _expandColumn;
+			}
+		}
+
+		private bool IsSelfReferencing { get { return !string.IsNullOrEmpty(SelfHierarchySettings.ParentKeyName); } }
+
+		/// <summary>Whether a row belongs under this view's parent item, by the parent relation.</summary>
+		private bool MatchesParent(DataRowView row)
+		{
+			if (ParentItem == null || ParentItem.DataItem == null) return true;
+			foreach (GridRelationFields fields in ParentTableRelation)
+			{
+				object parentValue = DataBinder.Eval(ParentItem.DataItem, fields.MasterKeyField);
+				if (!string.Equals(Convert.ToString(parentValue), Convert.ToString(row[fields.DetailKeyField]))) return false;
+			}
+			return true;
+		}
+
+		/// <summary>The source of a detail table as the page set it, then as its DetailTableDataBind handler sets it.</summary>
+		private void PrepareDetailSource()
+		{
+			DataSource = Template.DataSource ?? OwnerGrid.MasterTableView.DataSource;
+			OwnerGrid.RaiseDetailTableDataBind(new GridDetailTableDataBindEventArgs(this));
+		}
+
+		/// <summary>Marks the items on the paths of SelectedIndexes.Add: expanded on the way, selected at the end.</summary>
+		private void ApplyPendingPaths()
+		{
+			foreach (KeyValuePair<bool, int[]> path in PendingPaths)
+			{
+				int[] indexes = path.Value;
+				if (indexes.Length == 1) SetIndex(path.Key ? SelectedIndexSet : EditIndexSet, indexes[0], true, null);
+				else SetIndex(ExpandedIndexSet, indexes[0], true, null);
+			}
+		}
+
+		/// <summary>Adds the row holding an item's detail tables under it, where the item is expanded (or always, for client load mode).</summary>
+		private void CreateNestedViews(GridDataItem item, bool dataBind)
+		{
+			if (dataBind && IsSelfReferencing && _fullData != null)
+			{
+				object key = DataBinder.Eval(item.DataItem, SelfHierarchySettings.KeyName);
+				if (_fullData.Select(SelfHierarchySettings.ParentKeyName + " = " + Literal(key)).Length > 0) item.Expanded = true;
+			}
+			bool client = HierarchyLoadMode == GridChildLoadMode.Client && DetailTables.Count > 0;
+			if (!item.Expanded && !client) return;
+			if (DetailTables.Count == 0 && !IsSelfReferencing) return;
+			var nested = new GridNestedViewItem(this, item.ItemIndex);
+			var cell = new TableCell { ColumnSpan = RenderColumns.FindAll(c => c.Visible).Count };
+			nested.AddCell(null, cell);
+			if (!item.Expanded) nested.Style["display"] = "none";
+			_table.Rows.Add(nested);
+			var templates = new List<GridTableView>(DetailTables);
+			if (IsSelfReferencing) templates.Add(Template ?? this);
+			for (int t = 0; t < templates.Count; t++)
+			{
+				var view = new GridTableView { Template = templates[t], ID = "Detail" + t };
+				view.OwnerGrid = OwnerGrid;
+				view.ParentTableView = this;
+				view.ParentItem = item;
+				cell.Controls.Add(view);
+				foreach (KeyValuePair<bool, int[]> path in PendingPaths)
+					if (path.Value.Length > 2 && path.Value[0] == item.ItemIndex && path.Value[1] == t)
+					{
+						var rest = new int[path.Value.Length - 2];
+						Array.Copy(path.Value, 2, rest, 0, rest.Length);
+						view.PendingPaths.Add(new KeyValuePair<bool, int[]>(path.Key, rest));
+					}
+				if (!dataBind) continue;
+				if (IsSelfReferencing && t == templates.Count - 1)
+				{
+					view.DataSource = _fullData;
+					view.FilterExpression = SelfHierarchySettings.ParentKeyName + " = " + Literal(DataBinder.Eval(item.DataItem, SelfHierarchySettings.KeyName));
+				}
+				else view.PrepareDetailSource();
+				view.DataBind();
+			}
+		}
+
+		private static string Literal(object value)
+		{
+			if (value is string) return "'" + ((string)value).Replace("'", "''") + "'";
+			return Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture);
+		}
+
+		/// <summary>The data items of this view and of the detail tables under them.</summary>
+		internal List<GridItem> AllDataItems()
+		{
+			var list = new List<GridItem>();
+			foreach (TableRow row in _table.Rows)
+			{
+				if (row is GridDataItem) list.Add((GridItem)row);
+				else if (row is GridNestedViewItem)
+					foreach (Control view in row.Cells[0].Controls)
+						if (view is GridTableView) list.AddRange(((GridTableView)view).AllDataItems());
+			}
+			return list;
+		}
+	}
+}
