@@ -58,7 +58,15 @@ namespace Telerik.WebControls
 			_columns = new GridColumnCollection(this);
 			_detailTables = new GridTableViewCollection(this);
 			_styles = new TableItemStyle[] { new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle() };
+			_table.ID = "Table";
 			Controls.Add(_table);
+		}
+
+		/// <summary>Adds an item under an ID from its place, so that the items a postback recreates, or a rebind makes again, keep their names.</summary>
+		private void AddRow(GridItem item)
+		{
+			item.ID = "ctl" + (_table.Rows.Count + 1).ToString("00");
+			_table.Rows.Add(item);
 		}
 
 		public GridTableView(RadGrid ownerGrid) : this() { _ownerGrid = ownerGrid; }
@@ -259,7 +267,7 @@ namespace Telerik.WebControls
 				cells.Add(new KeyValuePair<GridColumn, TableCell>(column, cell));
 			}
 			item.DataItem = dataItem;
-			_table.Rows.Add(item);
+			AddRow(item);
 			OwnerGrid.RaiseItemCreated(new GridItemEventArgs(item));
 			foreach (KeyValuePair<GridColumn, TableCell> pair in cells) pair.Key.FillCell(pair.Value, item);
 			if (dataBind)
@@ -285,7 +293,7 @@ namespace Telerik.WebControls
 			var cell = new TableCell { ColumnSpan = VisibleColumnCount };
 			item.AddCell(null, cell);
 			item.PagerContentCell = cell;
-			_table.Rows.Add(item);
+			AddRow(item);
 			var init = new GridItemEventArgs(item, new GridInitializePagerItem(_pagingManager));
 			OwnerGrid.RaiseItemEvent(init);
 			if (!init.Canceled)
@@ -395,7 +403,6 @@ namespace Telerik.WebControls
 		{
 			if (OwnerGrid == null) return;
 			ApplyStyles();
-			_table.ID = "Table";
 			_table.CssClass = ("MasterTable_" + OwnerGrid.Skin + " " + CssClass).Trim();
 			_table.Width = Width.IsEmpty ? Unit.Percentage(100) : Width;
 			_table.RenderControl(writer);
