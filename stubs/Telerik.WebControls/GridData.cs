@@ -38,7 +38,7 @@ namespace Telerik.WebControls
 			PropertyDescriptorCollection properties = null;
 			foreach (object item in items)
 			{
-				if (properties == null)
+				if (properties == null && result.Columns.Count == 0)
 				{
 					if (IsSimple(item)) result.Columns.Add("Item", item.GetType());
 					else

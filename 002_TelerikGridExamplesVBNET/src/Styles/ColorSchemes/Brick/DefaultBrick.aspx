@@ -1,0 +1,11 @@
+<%@ Page Inherits="Telerik.GridExamplesVBNET.Styles.ColorSchemes.Brick.DefaultVB" %>
+<html>
+<head>
+	<title>Brick color scheme</title>
+</head>
+<body>
+	<form id="Form1" runat="server">
+		<radG:RadGrid ID="RadGrid1" runat="server" Skin="Brick" />
+	</form>
+</body>
+</html>

@@ -1,0 +1,11 @@
+<%@ Page Inherits="Telerik.GridExamplesVBNET.Styles.ColorSchemes.Excel.DefaultVB" %>
+<html>
+<head>
+	<title>Excel color scheme</title>
+</head>
+<body>
+	<form id="Form1" runat="server">
+		<radG:RadGrid ID="RadGrid1" runat="server" Skin="Excel" />
+	</form>
+</body>
+</html>
