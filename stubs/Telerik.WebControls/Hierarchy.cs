@@ -106,7 +106,7 @@ namespace Telerik.WebControls
 			var cell = new TableCell { ColumnSpan = RenderColumns.FindAll(c => c.Visible).Count };
 			nested.AddCell(null, cell);
 			if (!item.Expanded) nested.Style["display"] = "none";
-			_table.Rows.Add(nested);
+			AddRow(nested);
 			var templates = new List<GridTableView>(DetailTables);
 			if (IsSelfReferencing) templates.Add(Template ?? this);
 			for (int t = 0; t < templates.Count; t++)

@@ -168,6 +168,12 @@ namespace Telerik.WebControls
 			_master.DataBind();
 		}
 
+		/// <summary>Binds now if nothing was bound or recreated yet, so that a page can reach the items before the grid renders.</summary>
+		internal void EnsureBound()
+		{
+			if (!Bound && !Recreated && Page != null) Rebind();
+		}
+
 		protected override void OnLoad(EventArgs e)
 		{
 			base.OnLoad(e);

@@ -99,6 +99,17 @@ Public Class Browser
 		Return result
 	End Function
 
+	''' <summary>The postback target of the link with that text in the (innermost) table row that has a cell holding cellText.</summary>
+	Public Function LinkTarget(cellText As String, linkText As String) As String
+		For Each row As Match In Regex.Matches(Html, "<tr\b[^>]*>((?:(?!<tr\b|</tr>).)*)", Flags)
+			Dim cells = row.Groups(1).Value
+			If Not cells.Contains(">" & cellText & "<") Then Continue For
+			Dim link = Regex.Match(cells, "__doPostBack\(&#39;([^&]+)&#39;,&#39;[^&]*&#39;\)""[^>]*>" & Regex.Escape(linkText) & "</a>")
+			If link.Success Then Return link.Groups(1).Value
+		Next
+		Throw New ArgumentException("No link " & linkText & " in a row with " & cellText)
+	End Function
+
 	Private Function Post(changes As IDictionary(Of String, String), extra As List(Of KeyValuePair(Of String, String))) As String
 		Dim posted As New List(Of KeyValuePair(Of String, String))
 		For Each field In Fields

@@ -1,0 +1,12 @@
+<%@ Page Inherits="Telerik.GridExamplesVBNET.Hierarchy.DefiningStructure.DefaultVB" %>
+<html>
+<head>
+	<title>Defining the structure in code</title>
+</head>
+<body>
+	<form id="Form1" runat="server">
+		<asp:PlaceHolder ID="PlaceHolder1" runat="server" />
+		<asp:Button ID="Button1" runat="server" Text="Postback" />
+	</form>
+</body>
+</html>

@@ -1,0 +1,15 @@
+<%@ Page Inherits="Telerik.GridExamplesVBNET.Hierarchy.SelfReferencing.DefaultVB" %>
+<html>
+<head>
+	<title>Self-referencing hierarchy</title>
+</head>
+<body>
+	<form id="Form1" runat="server">
+		<radG:RadGrid ID="RadGrid1" runat="server">
+			<MasterTableView>
+				<SelfHierarchySettings KeyName="ID" ParentKeyName="ParentID" />
+			</MasterTableView>
+		</radG:RadGrid>
+	</form>
+</body>
+</html>

@@ -1,0 +1,28 @@
+<%@ Page Inherits="Telerik.GridExamplesCSharp.Hierarchy.TwoTablesAtLevel.DefaultCS.DefaultCS" %>
+<html>
+<head>
+	<title>Two tables at a level</title>
+</head>
+<body>
+	<form id="Form1" runat="server">
+		<radG:RadGrid ID="RadGrid1" runat="server">
+			<MasterTableView DataKeyNames="OrderID">
+				<DetailTables>
+					<radG:GridTableView DataMember="Customers">
+						<ParentTableRelation>
+							<radG:GridRelationFields MasterKeyField="CustomerID" DetailKeyField="CustomerID" />
+						</ParentTableRelation>
+					</radG:GridTableView>
+					<radG:GridTableView DataMember="Employees">
+						<ParentTableRelation>
+							<radG:GridRelationFields MasterKeyField="EmployeeID" DetailKeyField="EmployeeID" />
+						</ParentTableRelation>
+					</radG:GridTableView>
+				</DetailTables>
+			</MasterTableView>
+		</radG:RadGrid>
+		<asp:Button ID="Button1" runat="server" Text="Postback" />
+		<asp:Label ID="Label1" runat="server" />
+	</form>
+</body>
+</html>

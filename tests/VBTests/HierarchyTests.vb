@@ -1,0 +1,112 @@
+' Tests of the 002 hierarchy pages: expanding an item shows the detail rows that belong to it.
+Imports System.Text.RegularExpressions
+Imports NUnit.Framework
+Imports Tests
+
+Public Class HierarchyTests
+
+	' The rows of the n-th detail table (of the given detail index) in the page, in document order.
+	Private Shared Function Detail(browser As Browser, Optional n As Integer = 0, Optional index As Integer = 0) As List(Of String())
+		Dim ids = Regex.Matches(browser.Html, "id=""([^""]+_Detail" & index & "_Table)""")
+		Return browser.Rows(ids(n).Groups(1).Value)
+	End Function
+
+	Private Shared Function Expand(page As String, ParamArray cells() As String) As Browser
+		Dim browser As New Browser()
+		browser.Get(page)
+		For Each cell In cells
+			browser.PostBack(browser.LinkTarget(cell, "+"), "")
+		Next
+		Return browser
+	End Function
+
+	Private Shared Function Selected(browser As Browser) As String()
+		Dim row = Regex.Match(browser.Html, "<tr[^>]*class=""SelectedRow_Default"">(.*?)</tr>", RegexOptions.Singleline)
+		Return Regex.Matches(row.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+	End Function
+
+	<Test>
+	Public Sub DeclarativeRelationsShowsTheOrdersOfTheExpandedCustomerAndTheirLines()
+		Dim browser = Expand("/002/Hierarchy/DeclarativeRelations/Default.aspx", "ANDES")
+		Dim orders = Detail(browser)
+		Assert.AreEqual(4, orders.Count)
+		Assert.IsTrue(orders.TrueForAll(Function(r) r(2) = "ANDES"))
+		browser.PostBack(browser.LinkTarget(orders(1)(1), "+"), "")
+		Dim lines = Detail(browser, 0, 0).FindAll(Function(r) r.Length = 6)
+		Assert.That(lines.Count, Iz.GreaterThan(1))
+		Assert.IsTrue(lines.TrueForAll(Function(r) r(1) = orders(1)(1)))
+	End Sub
+
+	<Test>
+	Public Sub HierarchyLoadModeClientRendersEveryDetailTableHidden()
+		Dim browser As New Browser()
+		browser.Get("/002/Hierarchy/HierarchyLoadModeClient/Default.aspx")
+		Assert.AreEqual(120, Regex.Matches(browser.Html, "_Detail0_Table""").Count)
+		Assert.AreEqual(120, Regex.Matches(browser.Html, "<tr id=""[^""]+"" style=""display:none;"">").Count)
+	End Sub
+
+	<Test>
+	Public Sub HierarchyLoadModeMixedLoadsOrdersOnDemandAndTheirLinesAtOnce()
+		Dim browser As New Browser()
+		browser.Get("/002/Hierarchy/HierarchyLoadModeMixed/Default.aspx")
+		StringAssert.DoesNotContain("_Detail0_Table", browser.Html)
+		browser.PostBack(browser.LinkTarget("ANDES", "+"), "")
+		Assert.AreEqual(1 + 4, Regex.Matches(browser.Html, "_Detail0_Table""").Count)
+	End Sub
+
+	<Test>
+	Public Sub ThreeLevelSelectsTheSecondLineOfTheSecondOrderOfTheSecondCustomer()
+		Dim browser As New Browser()
+		browser.Get("/002/Hierarchy/ThreeLevel/Default.aspx")
+		Dim orders = Detail(browser).FindAll(Function(r) r.Length = 4)
+		Dim lines = Detail(browser, 1).FindAll(Function(r) r.Length = 6)
+		Assert.AreEqual("ANDES", orders(1)(2))
+		Assert.AreEqual(lines(1).Skip(1).ToArray(), Selected(browser).Skip(1).ToArray())
+		Assert.AreEqual(orders(1)(1), Selected(browser)(1))
+	End Sub
+
+	<Test>
+	Public Sub FilteringDetailTablesSelectsTheSamePathOnTheFirstRequest()
+		Dim browser As New Browser()
+		browser.Get("/002/Hierarchy/FilteringDetailTables/Default.aspx")
+		Dim orders = Detail(browser).FindAll(Function(r) r.Length = 4)
+		Assert.AreEqual(orders(1)(1), Selected(browser)(1))
+	End Sub
+
+	<Test>
+	Public Sub TwoTablesAtLevelShowsTheOrdersCustomerAndEmployee()
+		Dim browser As New Browser()
+		browser.Get("/002/Hierarchy/TwoTablesAtLevel/Default.aspx")
+		Dim order = browser.Rows("RadGrid1")(0)
+		browser.PostBack(browser.LinkTarget(order(1), "+"), "")
+		Assert.AreEqual(order(2), Detail(browser, 0, 0)(0)(0))
+		Assert.AreEqual(order(3), Detail(browser, 0, 1)(0)(0))
+	End Sub
+
+	<Test>
+	Public Sub DefiningStructureBindsEachLevelPerParent()
+		Dim browser = Expand("/002/Hierarchy/DefiningStructure/Default.aspx", "ANDES")
+		Assert.AreEqual({"10249", "10279", "10309", "10328"}, Detail(browser).Select(Function(r) r(1)).ToArray())
+	End Sub
+
+	<Test>
+	Public Sub SelfReferencingNestsEachRowUnderItsParent()
+		Dim browser As New Browser()
+		browser.Get("/002/Hierarchy/SelfReferencing/Default.aspx")
+		Dim names = Regex.Matches(browser.Html, "<td>([^<]+)</td>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+		Assert.AreEqual({"Beverages", "Coffee", "Espresso", "Cold Brew", "Tea", "Green Tea", "Black Tea", "Pantry"}, names.Take(8).ToArray())
+		StringAssert.Contains("<tr id=""RadGrid1_ctl00_ctl01"" class=""GridHeader_Default"" style=""display:none;"">", browser.Html)
+	End Sub
+
+	<Test>
+	Public Sub AppearanceShowsTheCustomersLinesAndAppliesTheChosenColours()
+		Dim browser = Expand("/002/Programming/Appearance/Default.aspx", "Alpenblick Handel")
+		StringAssert.DoesNotContain("<th>CustomerID</th><th>CompanyName</th>", browser.Html)
+		Dim lines = Detail(browser)
+		Assert.That(lines.Count, Iz.GreaterThan(1))
+		Assert.IsTrue(lines.TrueForAll(Function(r) r(0) = "ALPEN"))
+		browser.Submit("btnApply", New Dictionary(Of String, String) From {{"DropDownList1", "Customers"}, {"DropDownList4", "ItemStyle"}, {"ColorPicker1", "Red"}, {"ColorPicker2", "Yellow"}})
+		StringAssert.Contains("class=""GridRow_Default"" style=""color:Red;background-color:Yellow;""", browser.Html)
+	End Sub
+
+End Class
