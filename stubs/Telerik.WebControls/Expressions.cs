@@ -181,7 +181,7 @@ namespace Telerik.WebControls
 		}
 	}
 
-	public class GridGroupByExpressionCollection : Collection<GridGroupByExpression>
+	public partial class GridGroupByExpressionCollection : Collection<GridGroupByExpression>
 	{
 		internal object Save()
 		{

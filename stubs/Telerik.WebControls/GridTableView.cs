@@ -204,7 +204,7 @@ namespace Telerik.WebControls
 			DataTable data = GridData.ToTable(DataSource, DataMember);
 			var view = new DataView(data);
 			if (!string.IsNullOrEmpty(FilterExpression)) view.RowFilter = FilterExpression;
-			string sort = AllowCustomSorting ? null : _sortExpressions.GetSortString();
+			string sort = GroupSortString(AllowCustomSorting ? null : _sortExpressions.GetSortString());
 			if (!string.IsNullOrEmpty(sort)) view.Sort = sort;
 			var rows = new List<DataRowView>();
 			foreach (DataRowView row in view) rows.Add(row);
@@ -242,14 +242,17 @@ namespace Telerik.WebControls
 			GridPagerPosition position = PagerStyle.Position;
 			if (_pagingManager != null && position != GridPagerPosition.Bottom) CreatePager(dataBind);
 			if (ShowHeader) CreateItem(new GridHeaderItem(this), null, dataBind);
+			InitializeGrouping(data);
 			for (int i = 0; i < rows.Count; i++)
 			{
+				bool shown = CreateGroupHeaders(rows, i, dataBind);
 				var keys = new Hashtable();
 				foreach (string key in DataKeyNames) keys[key] = rows[i][key];
 				_dataKeyValues.Add(keys);
 				var item = new GridDataItem(this, i, i % 2 == 0 ? GridItemType.Item : GridItemType.AlternatingItem);
 				_dataItems.Add(item);
 				CreateItem(item, rows[i], dataBind);
+				if (!shown) item.Visible = false;
 			}
 			if (ShowFooter) CreateItem(new GridFooterItem(this), null, dataBind);
 			if (_pagingManager != null && position != GridPagerPosition.Top) CreatePager(dataBind);

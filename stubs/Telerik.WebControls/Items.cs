@@ -38,7 +38,7 @@ namespace Telerik.WebControls
 			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.SelectedIndexSet, ItemIndex, value, "SelectedIndexes"); }
 		}
 
-		public bool Expanded
+		public virtual bool Expanded
 		{
 			get { return ItemIndex >= 0 && OwnerTableView.ExpandedIndexSet.Contains(ItemIndex); }
 			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.ExpandedIndexSet, ItemIndex, value, "ExpandedIndexes"); }
@@ -120,7 +120,7 @@ namespace Telerik.WebControls
 		public GridCommandItem(GridTableView ownerTableView) : base(ownerTableView, -1, GridItemType.CommandItem) { }
 	}
 
-	public class GridGroupHeaderItem : GridItem
+	public partial class GridGroupHeaderItem : GridItem
 	{
 		public GridGroupHeaderItem(GridTableView ownerTableView) : base(ownerTableView, -1, GridItemType.GroupHeader) { }
 	}

@@ -244,6 +244,7 @@ namespace Telerik.WebControls
 					e.Item.Expanded = !e.Item.Expanded;
 					view.Rebind();
 					break;
+				case "GroupByColumn": GroupByColumn(e, view); break;
 				case "Select":
 					if (!AllowMultiRowSelection) foreach (GridItem item in view.Items) item.Selected = false;
 					e.Item.Selected = true;
@@ -342,6 +343,7 @@ namespace Telerik.WebControls
 
 		protected override void RenderContents(HtmlTextWriter writer)
 		{
+			if (ShowGroupPanel) RenderGroupPanel(writer);
 			base.RenderContents(writer);
 			var settings = new StringBuilder();
 			_clientSettings.WriteJson(settings);
