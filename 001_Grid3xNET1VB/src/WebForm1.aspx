@@ -2,11 +2,17 @@
 <html>
 <head>
 	<title>WebForm1</title>
+	<script type="text/javascript">
+		function AttachOnChangeHandler() {
+			var box = document.getElementsByName(window['LastNameBoxName'])[0];
+			if (box) box.onchange = function () { alert('LastName: ' + this.value); };
+		}
+	</script>
 </head>
 <body>
 	<form id="Form1" runat="server">
 		<radG:RadGrid ID="RadGrid1" runat="server">
-			<MasterTableView AutoGenerateColumns="False">
+			<MasterTableView AutoGenerateColumns="False" CommandItemDisplay="Top">
 				<Columns>
 					<radG:GridBoundColumn DataField="LastName" UniqueName="LastName" HeaderText="LastName" />
 				</Columns>

@@ -68,18 +68,32 @@ namespace Telerik.WebControls
 		public override void InitializeCell(TableCell cell, GridItem item)
 		{
 			base.InitializeCell(cell, item);
-			if (item is GridEditableItem && item.IsInEditMode && !ReadOnly)
-				cell.Controls.Add(new TextBox { ID = "TB_" + UniqueName });
+			if (item is GridEditableItem && item.ShowsEditors && !ReadOnly) cell.Controls.Add(CreateEditor());
 		}
 
 		public override void FillCell(TableCell cell, GridItem item)
 		{
 			if (!(item is GridEditableItem) || item.DataItem == null) return;
-			object value = DataBinder.Eval(item.DataItem, DataField);
+			FillValue(cell, DataBinder.Eval(item.DataItem, DataField));
+		}
+
+		/// <summary>The editor of the column in an edited item: a text box.</summary>
+		internal virtual Control CreateEditor() { return new TextBox { ID = "TB_" + UniqueName }; }
+
+		/// <summary>Shows a value in the column's cell, or puts it into the cell's editor.</summary>
+		internal virtual void FillValue(TableCell cell, object value)
+		{
 			if (cell.Controls.Count > 0 && cell.Controls[0] is TextBox)
 				((TextBox)cell.Controls[0]).Text = value == null || value is DBNull ? "" : value.ToString();
 			else
 				cell.Text = FormatValue(value);
+		}
+
+		/// <summary>The value an editor holds.</summary>
+		internal virtual object EditorValue(Control editor)
+		{
+			var box = editor as TextBox;
+			return box != null ? box.Text : null;
 		}
 
 		protected string FormatValue(object value)
@@ -93,7 +107,8 @@ namespace Telerik.WebControls
 		{
 			if (ReadOnly) return;
 			TableCell cell = editableItem[UniqueName];
-			if (cell.Controls.Count > 0 && cell.Controls[0] is TextBox) newValues[DataField] = ((TextBox)cell.Controls[0]).Text;
+			object value = cell.Controls.Count > 0 ? EditorValue(cell.Controls[0]) : null;
+			if (value != null) newValues[DataField] = value;
 		}
 	}
 
@@ -111,7 +126,7 @@ namespace Telerik.WebControls
 			ITemplate template = null;
 			if (item is GridHeaderItem) template = HeaderTemplate;
 			else if (item is GridFooterItem) template = FooterTemplate;
-			else if (item is GridEditableItem) template = item.IsInEditMode && EditItemTemplate != null ? EditItemTemplate : ItemTemplate;
+			else if (item is GridEditableItem) template = item.ShowsEditors && EditItemTemplate != null ? EditItemTemplate : ItemTemplate;
 			if (template != null) template.InstantiateIn(cell);
 			else base.InitializeCell(cell, item);
 		}

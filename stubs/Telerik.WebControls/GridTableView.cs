@@ -218,6 +218,9 @@ namespace Telerik.WebControls
 		private void BuildItems(DataTable data, List<DataRowView> rows, int total, bool dataBind)
 		{
 			_table.Rows.Clear();
+			// a fresh naming scope: the items get the IDs they will have when recreated on the next postback
+			Controls.Clear();
+			Controls.Add(_table);
 			_dataItems.Clear();
 			_dataKeyValues.Clear();
 			_autoColumns.Clear();
@@ -233,7 +236,9 @@ namespace Telerik.WebControls
 			_pagingManager = AllowPaging ? new GridPagingManager(CurrentPageIndex, PageSize, total) : null;
 			GridPagerPosition position = PagerStyle.Position;
 			if (_pagingManager != null && position != GridPagerPosition.Bottom) CreatePager(dataBind);
+			CreateCommandItem(GridCommandItemDisplay.Top, dataBind);
 			if (ShowHeader) CreateItem(new GridHeaderItem(this), null, dataBind);
+			CreateInsertItem(data, dataBind);
 			for (int i = 0; i < rows.Count; i++)
 			{
 				var keys = new Hashtable();
@@ -242,8 +247,10 @@ namespace Telerik.WebControls
 				var item = new GridDataItem(this, i, i % 2 == 0 ? GridItemType.Item : GridItemType.AlternatingItem);
 				_dataItems.Add(item);
 				CreateItem(item, rows[i], dataBind);
+				CreateEditFormItem(item, rows[i], dataBind);
 			}
 			if (ShowFooter) CreateItem(new GridFooterItem(this), null, dataBind);
+			CreateCommandItem(GridCommandItemDisplay.Bottom, dataBind);
 			if (_pagingManager != null && position != GridPagerPosition.Top) CreatePager(dataBind);
 		}
 
@@ -258,6 +265,7 @@ namespace Telerik.WebControls
 				item.AddCell(column, cell);
 				cells.Add(new KeyValuePair<GridColumn, TableCell>(column, cell));
 			}
+			item.Arrange(VisibleColumnCount);
 			item.DataItem = dataItem;
 			_table.Rows.Add(item);
 			OwnerGrid.RaiseItemCreated(new GridItemEventArgs(item));
@@ -371,6 +379,8 @@ namespace Telerik.WebControls
 						if (item.ItemType == GridItemType.AlternatingItem) Merge(item, AlternatingItemStyle, grid.AlternatingItemStyle, null);
 						Merge(item, ItemStyle, grid.ItemStyle, item.ItemType == GridItemType.AlternatingItem ? "GridAltRow_" + skin : "GridRow_" + skin);
 						break;
+					case GridItemType.EditFormItem: Merge(item, EditItemStyle, grid.EditItemStyle, "GridEditForm_" + skin); break;
+					case GridItemType.CommandItem: item.CssClass = "GridCommandRow_" + skin; break;
 					default: Merge(item, GroupHeaderItemStyle, grid.GroupHeaderItemStyle, "GroupHeader_" + skin); break;
 				}
 				foreach (GridColumn column in RenderColumns)

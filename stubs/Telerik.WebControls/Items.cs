@@ -74,7 +74,8 @@ namespace Telerik.WebControls
 	{
 		public GridEditableItem(GridTableView ownerTableView, int itemIndex, GridItemType itemType) : base(ownerTableView, itemIndex, itemType) { }
 
-		public override bool IsInEditMode { get { return Edit; } }
+		/// <summary>In edit mode with its editors in its own cells; with edit forms the form item is the one in edit mode.</summary>
+		public override bool IsInEditMode { get { return Edit && OwnerTableView.EditMode == GridEditMode.InPlace; } }
 
 		public object GetDataKeyValue(string keyName)
 		{
@@ -104,7 +105,7 @@ namespace Telerik.WebControls
 	}
 
 	/// <summary>The form under an edited item, with the editors of its columns.</summary>
-	public class GridEditFormItem : GridEditableItem
+	public partial class GridEditFormItem : GridEditableItem
 	{
 		public GridEditFormItem(GridTableView ownerTableView, int itemIndex) : base(ownerTableView, itemIndex, GridItemType.EditFormItem) { }
 		public override bool IsInEditMode { get { return true; } }
@@ -115,7 +116,7 @@ namespace Telerik.WebControls
 		public GridEditFormInsertItem(GridTableView ownerTableView) : base(ownerTableView, -1) { }
 	}
 
-	public class GridCommandItem : GridItem
+	public partial class GridCommandItem : GridItem
 	{
 		public GridCommandItem(GridTableView ownerTableView) : base(ownerTableView, -1, GridItemType.CommandItem) { }
 	}

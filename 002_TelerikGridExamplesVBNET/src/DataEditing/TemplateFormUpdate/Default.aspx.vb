@@ -125,6 +125,7 @@ Namespace DataEditing.TemplateFormUpdate
                     'There was an error in updating the DB. Keep the EditForm open
                     Label1.Text &= "Unable to update Employees. Reason: " + ex.Message
                     e.Canceled = True
+                    Exit Sub
                 End Try
 
                 Label1.Text &= "Employee " & item("EmployeeID").Text & " updated"
