@@ -241,8 +241,10 @@ namespace Telerik.WebControls
 			_pagingManager = AllowPaging ? new GridPagingManager(CurrentPageIndex, PageSize, total) : null;
 			GridPagerPosition position = PagerStyle.Position;
 			if (_pagingManager != null && position != GridPagerPosition.Bottom) CreatePager(dataBind);
+			CreateCommandItem(GridCommandItemDisplay.Top, dataBind);
 			if (ShowHeader) CreateItem(new GridHeaderItem(this), null, dataBind);
 			InitializeGrouping(data);
+			CreateInsertItem(data, dataBind);
 			for (int i = 0; i < rows.Count; i++)
 			{
 				bool shown = CreateGroupHeaders(rows, i, dataBind);
@@ -253,8 +255,10 @@ namespace Telerik.WebControls
 				_dataItems.Add(item);
 				CreateItem(item, rows[i], dataBind);
 				if (!shown) item.Visible = false;
+				CreateEditFormItem(item, rows[i], dataBind);
 			}
 			if (ShowFooter) CreateItem(new GridFooterItem(this), null, dataBind);
+			CreateCommandItem(GridCommandItemDisplay.Bottom, dataBind);
 			if (_pagingManager != null && position != GridPagerPosition.Top) CreatePager(dataBind);
 		}
 
@@ -269,6 +273,7 @@ namespace Telerik.WebControls
 				item.AddCell(column, cell);
 				cells.Add(new KeyValuePair<GridColumn, TableCell>(column, cell));
 			}
+			item.Arrange(VisibleColumnCount);
 			item.DataItem = dataItem;
 			AddRow(item);
 			OwnerGrid.RaiseItemCreated(new GridItemEventArgs(item));
@@ -382,6 +387,8 @@ namespace Telerik.WebControls
 						if (item.ItemType == GridItemType.AlternatingItem) Merge(item, AlternatingItemStyle, grid.AlternatingItemStyle, null);
 						Merge(item, ItemStyle, grid.ItemStyle, item.ItemType == GridItemType.AlternatingItem ? "GridAltRow_" + skin : "GridRow_" + skin);
 						break;
+					case GridItemType.EditFormItem: Merge(item, EditItemStyle, grid.EditItemStyle, "GridEditForm_" + skin); break;
+					case GridItemType.CommandItem: item.CssClass = "GridCommandRow_" + skin; break;
 					default: Merge(item, GroupHeaderItemStyle, grid.GroupHeaderItemStyle, "GroupHeader_" + skin); break;
 				}
 				foreach (GridColumn column in RenderColumns)
