@@ -46,6 +46,7 @@ namespace Telerik.WebControls
 				else cell.Text = string.IsNullOrEmpty(HeaderText) ? "&nbsp;" : HeaderText;
 			}
 			else if (item is GridFooterItem) cell.Text = string.IsNullOrEmpty(FooterText) ? "&nbsp;" : FooterText;
+			else if (item is GridFilteringItem) InitializeFilterCell(cell, item);
 		}
 
 		/// <summary>Puts the item's data into the cell; runs on binding and when items are recreated from view state.</summary>

@@ -200,6 +200,7 @@ namespace Telerik.WebControls
 			if (!string.IsNullOrEmpty(sort)) view.Sort = sort;
 			var rows = new List<DataRowView>();
 			foreach (DataRowView row in view) rows.Add(row);
+			rows.RemoveAll(row => !MatchesColumnFilters(row));
 			int total = AllowCustomPaging ? VirtualItemCount : rows.Count;
 			if (AllowPaging)
 			{
@@ -217,6 +218,10 @@ namespace Telerik.WebControls
 
 		private void BuildItems(DataTable data, List<DataRowView> rows, int total, bool dataBind)
 		{
+			// clearing the view's own controls restarts its automatic IDs, so that items built again
+			// after a command take the names a postback will look for
+			Controls.Clear();
+			Controls.Add(_table);
 			_table.Rows.Clear();
 			_dataItems.Clear();
 			_dataKeyValues.Clear();
@@ -234,6 +239,7 @@ namespace Telerik.WebControls
 			GridPagerPosition position = PagerStyle.Position;
 			if (_pagingManager != null && position != GridPagerPosition.Bottom) CreatePager(dataBind);
 			if (ShowHeader) CreateItem(new GridHeaderItem(this), null, dataBind);
+			if (AllowFilteringByColumn) CreateItem(new GridFilteringItem(this), null, dataBind);
 			for (int i = 0; i < rows.Count; i++)
 			{
 				var keys = new Hashtable();
@@ -364,6 +370,7 @@ namespace Telerik.WebControls
 					case GridItemType.Header: Merge(item, HeaderStyle, grid.HeaderStyle, "GridHeader_" + skin); break;
 					case GridItemType.Footer: Merge(item, FooterStyle, grid.FooterStyle, "GridFooter_" + skin); break;
 					case GridItemType.Pager: Merge(item, PagerStyle, grid.PagerStyle, "GridPager_" + skin); break;
+					case GridItemType.FilteringItem: break;
 					case GridItemType.Item:
 					case GridItemType.AlternatingItem:
 						if (item.Selected) Merge(item, SelectedItemStyle, grid.SelectedItemStyle, "SelectedRow_" + skin);

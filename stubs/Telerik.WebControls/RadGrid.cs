@@ -211,6 +211,7 @@ namespace Telerik.WebControls
 			{
 				case "Page": Page_(e, view); break;
 				case "Sort": Sort(e, view); break;
+				case "Filter": Filter(e, view); break;
 				case "Edit":
 					Raise(EditCommandKey, e);
 					if (!e.Canceled) { e.Item.Edit = true; view.Rebind(); }
@@ -292,12 +293,13 @@ namespace Telerik.WebControls
 			var args = new GridSortCommandEventArgs(e.Item, e.CommandSource, e, oldOrder, sorts.NextOrder(oldOrder));
 			Raise(SortCommandKey, args);
 			if (args.Canceled) return;
+			// an expression the handler added for the field takes the new order and keeps the others
 			existing = sorts[field];
-			if (existing != null) existing.SortOrder = sorts.NextOrder(existing.SortOrder);
+			if (existing != null) existing.SortOrder = args.NewSortOrder;
 			else
 			{
 				if (!view.AllowMultiColumnSorting) sorts.Clear();
-				sorts.AddSortExpression(new GridSortExpression { FieldName = field, SortOrder = GridSortOrder.Ascending });
+				sorts.AddSortExpression(new GridSortExpression { FieldName = field, SortOrder = args.NewSortOrder });
 			}
 			view.Rebind();
 		}
