@@ -208,6 +208,7 @@ namespace Telerik.WebControls
 			if (!string.IsNullOrEmpty(sort)) view.Sort = sort;
 			var rows = new List<DataRowView>();
 			foreach (DataRowView row in view) rows.Add(row);
+			rows.RemoveAll(row => !MatchesColumnFilters(row));
 			int total = AllowCustomPaging ? VirtualItemCount : rows.Count;
 			if (AllowPaging)
 			{
@@ -243,6 +244,7 @@ namespace Telerik.WebControls
 			if (_pagingManager != null && position != GridPagerPosition.Bottom) CreatePager(dataBind);
 			CreateCommandItem(GridCommandItemDisplay.Top, dataBind);
 			if (ShowHeader) CreateItem(new GridHeaderItem(this), null, dataBind);
+			if (AllowFilteringByColumn) CreateItem(new GridFilteringItem(this), null, dataBind);
 			InitializeGrouping(data);
 			CreateInsertItem(data, dataBind);
 			for (int i = 0; i < rows.Count; i++)
@@ -380,6 +382,7 @@ namespace Telerik.WebControls
 					case GridItemType.Header: Merge(item, HeaderStyle, grid.HeaderStyle, "GridHeader_" + skin); break;
 					case GridItemType.Footer: Merge(item, FooterStyle, grid.FooterStyle, "GridFooter_" + skin); break;
 					case GridItemType.Pager: Merge(item, PagerStyle, grid.PagerStyle, "GridPager_" + skin); break;
+					case GridItemType.FilteringItem: break;
 					case GridItemType.Item:
 					case GridItemType.AlternatingItem:
 						if (item.Selected) Merge(item, SelectedItemStyle, grid.SelectedItemStyle, "SelectedRow_" + skin);
