@@ -213,11 +213,9 @@ namespace Telerik.WebControls
 			{
 				var manager = new GridPagingManager(CurrentPageIndex, PageSize, total);
 				CurrentPageIndex = manager.CurrentPageIndex;
-				if (!AllowCustomPaging)
-				{
-					int first = manager.FirstIndexInPage;
-					rows = rows.GetRange(Math.Min(first, rows.Count), Math.Max(0, Math.Min(PageSize, rows.Count - first)));
-				}
+				// with custom paging the source holds the page itself: its first PageSize rows are shown
+				int first = AllowCustomPaging ? 0 : manager.FirstIndexInPage;
+				rows = rows.GetRange(Math.Min(first, rows.Count), Math.Max(0, Math.Min(PageSize, rows.Count - first)));
 			}
 			_persisted = DataSourcePersistenceMode == GridDataSourcePersistenceMode.ViewState ? GridData.Save(data, rows, total) : null;
 			BuildItems(data, rows, total, true);

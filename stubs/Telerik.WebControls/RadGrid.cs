@@ -73,7 +73,7 @@ namespace Telerik.WebControls
 		[PersistenceMode(PersistenceMode.InnerProperty)] public GridPagerStyle PagerStyle { get { return _pagerStyle; } }
 
 		public string Skin { get { return GetSetting("Skin", "Default"); } set { ViewState["Skin"] = value; } }
-		public int PageSize { get { return GetSetting("PageSize", 10); } set { ViewState["PageSize"] = value; } }
+		public int PageSize { get { return _master.PageSize; } set { ViewState["PageSize"] = value; } }
 		public bool AllowPaging { get { return GetSetting("AllowPaging", false); } set { ViewState["AllowPaging"] = value; } }
 		public bool AllowSorting { get { return GetSetting("AllowSorting", false); } set { ViewState["AllowSorting"] = value; } }
 		public bool AllowCustomPaging { get { return GetSetting("AllowCustomPaging", false); } set { ViewState["AllowCustomPaging"] = value; } }

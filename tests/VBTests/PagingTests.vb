@@ -1,0 +1,127 @@
+' Tests of the 002 paging pages, each moving a grid to another page through Tests.Browser and checking the rows it shows.
+Imports System.Text.RegularExpressions
+Imports NUnit.Framework
+Imports Tests
+
+Public Class PagingTests
+
+	Private Shared Function Open(path As String) As Browser
+		Dim browser As New Browser()
+		browser.Get(path)
+		Assert.AreEqual(200, browser.StatusCode, path)
+		Return browser
+	End Function
+
+	' Clicks the link with that text inside the element (a grid), as its __doPostBack does.
+	Private Shared Sub Click(browser As Browser, element As String, text As String)
+		Dim link = Regex.Match(browser.Html, "__doPostBack\(&#39;(" & element & "\$[^&]*)&#39;,&#39;&#39;\)""[^>]*>" & Regex.Escape(text) & "</a>")
+		Assert.IsTrue(link.Success, element & ": no link " & text)
+		browser.PostBack(link.Groups(1).Value, "")
+		Assert.AreEqual(200, browser.StatusCode)
+	End Sub
+
+	' Types into the pager's box (the field whose name ends in box) and presses the pager's button (the one with that text).
+	Private Shared Sub EnterPage(browser As Browser, grid As String, box As String, button As String, page As String)
+		Dim field = browser.Fields.Find(Function(f) f.Key.StartsWith(grid & "$") AndAlso f.Key.EndsWith("$" & box)).Key
+		Dim name = Regex.Match(browser.Html, "name=""(" & grid & "\$[^""]*)"" value=""" & button & """").Groups(1).Value
+		browser.Submit(name, New Dictionary(Of String, String) From {{field, page}})
+		Assert.AreEqual(200, browser.StatusCode)
+	End Sub
+
+	Private Shared Function Column(browser As Browser, grid As String, index As Integer) As String()
+		Return browser.Rows(grid).Where(Function(r) r.Length > index).Select(Function(r) r(index)).ToArray()
+	End Function
+
+	<Test>
+	Public Sub PagingMovesEachGridAndFiltersTheContactsByLetter()
+		Dim browser = Open("/002/GeneralFeatures/Paging/Default.aspx")
+		Click(browser, "RadGrid1", "3")
+		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0))
+		Click(browser, "RadGrid2", "2")
+		Assert.AreEqual("ELBEH", browser.Rows("RadGrid2")(1)(0), "the pager is on top")
+		EnterPage(browser, "RadGrid3", "PageBox", "Go", "3")
+		Assert.AreEqual("MERCA", browser.Rows("RadGrid3")(1)(0))
+		EnterPage(browser, "RadGrid3", "PageBox", "Go", "x")
+		Assert.AreEqual("MERCA", browser.Rows("RadGrid3")(1)(0), "a box that isn't a number keeps the page")
+		Click(browser, "RadGrid4", "M")
+		Assert.AreEqual({"Miguel Torres", "Marco Rossi", "A B C D E F G H I J K L M N O P Q R S T U V W X Y Z"}, Column(browser, "RadGrid4", 0))
+		Click(browser, "RadGrid1", "&lt;")
+		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
+		Assert.AreEqual({"Miguel Torres", "Marco Rossi"}, Column(browser, "RadGrid4", 0).Take(2).ToArray())
+		Click(browser, "RadGrid4", "All")
+		Assert.AreEqual(11, browser.Rows("RadGrid4").Count)
+	End Sub
+
+	<Test>
+	Public Sub PagerTemplateMovesToTheTypedPage()
+		Dim browser = Open("/002/Programming/PagerTemplate/Default.aspx")
+		EnterPage(browser, "RadGrid1", "tbPageNumber", "Go", "3")
+		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0))
+		EnterPage(browser, "RadGrid1", "tbPageNumber", "Go", "three")
+		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0))
+		EnterPage(browser, "RadGrid1", "tbPageNumber", "Go", "2")
+		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
+		EnterPage(browser, "RadGrid1", "tbPageNumber", "Go", "9")
+		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0), "past the last page shows the last")
+	End Sub
+
+	<Test>
+	Public Sub SliderPagesByIdRangeThenByTheGrid()
+		Dim browser = Open("/002/Programming/Slider/Default.aspx")
+		Dim list = browser.Fields.Find(Function(f) f.Key.EndsWith("$PageList")).Key
+		browser.PostBack(list, "", New Dictionary(Of String, String) From {{list, "3"}})
+		' page 3 of 15 rows asks for IDs 30 to 45 and shows 15 of them: ID 30 is order 10255, product 57
+		Dim rows = browser.Rows("RadGrid1")
+		Assert.AreEqual(16, rows.Count)
+		Assert.AreEqual({"10255", "57"}, rows(0).Take(2).ToArray())
+		StringAssert.EndsWith("of 200", rows(15)(0))
+		browser.PostBack("ddlPagerMode", "", New Dictionary(Of String, String) From {{"ddlPagerMode", "Advanced"}})
+		' the grid pages the first 200 rows itself: page 3 starts at the 31st row (ID 31, product 64)
+		rows = browser.Rows("RadGrid1")
+		Assert.AreEqual({"10255", "64"}, rows(0).Take(2).ToArray())
+		Assert.AreEqual("Page: of 14", rows(15)(0))
+	End Sub
+
+	<Test>
+	Public Sub SeoPagingPagesEachGridOnItsOwn()
+		Dim browser = Open("/002/Programming/SEOPaging/Default.aspx")
+		Click(browser, "RadGrid2", "3")
+		Assert.AreEqual({"10255", "1"}, browser.Rows("RadGrid2")(0).Take(2).ToArray())
+		Assert.AreEqual({"10248", "2"}, browser.Rows("RadGrid1")(0).Take(2).ToArray())
+	End Sub
+
+	<Test>
+	Public Sub VirtualScrollPagingFetchesEachPageByIdRange()
+		Dim browser = Open("/002/AJAX/VirtualScrollPaging/Default.aspx")
+		StringAssert.EndsWith("of 60", browser.Rows("RadGrid1")(50)(0))
+		Click(browser, "RadGrid1", "&gt;")
+		' IDs 50 to 100 asked, the first 50 shown: ID 50 is order 10260, product 43
+		Dim rows = browser.Rows("RadGrid1")
+		Assert.AreEqual({"10260", "43"}, rows(0).Take(2).ToArray())
+		Assert.AreEqual({"10272", "1"}, rows(49).Take(2).ToArray())
+	End Sub
+
+	<Test>
+	Public Sub MigrationPagesTheDataGridAndBothGrids()
+		Dim browser = Open("/002/GeneralFeatures/Migration/Default.aspx")
+		Click(browser, "DataGrid1", "&gt;")
+		Assert.AreEqual("ELBEH", browser.Rows("DataGrid1")(1)(0))
+		Click(browser, "RadGrid1", "&gt;")
+		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
+		Click(browser, "RadGrid2", "3")
+		Assert.AreEqual("MERCA", browser.Rows("RadGrid2")(0)(0))
+		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
+	End Sub
+
+	<Test>
+	Public Sub SimpleBindingPagesAndSortsThroughItsHandlers()
+		Dim browser = Open("/002/Programming/SimpleBinding/Default.aspx")
+		Click(browser, "RadGrid1", "&gt;")
+		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
+		Click(browser, "RadGrid1", "ContactName")
+		Assert.AreEqual({"Ingrid Vogel", "Isabel Ramirez", "Jonas Krueger"}, Column(browser, "RadGrid1", 2).Take(3).ToArray())
+		Click(browser, "RadGrid1", "&gt;")
+		Assert.AreEqual({"Pablo Navarro", "Quentin Roy"}, Column(browser, "RadGrid1", 2).Take(2).ToArray())
+	End Sub
+
+End Class
