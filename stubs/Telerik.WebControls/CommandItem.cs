@@ -34,16 +34,4 @@ namespace Telerik.WebControls
 			Cells.Add(cell);
 		}
 	}
-
-	public class GridButtonColumn : GridColumn
-	{
-		public string CommandName { get; set; }
-		public string Text { get; set; }
-
-		public override void InitializeCell(TableCell cell, GridItem item)
-		{
-			if (item is GridDataItem) cell.Controls.Add(new LinkButton { Text = Text, CommandName = CommandName, CausesValidation = false });
-			else base.InitializeCell(cell, item);
-		}
-	}
 }
