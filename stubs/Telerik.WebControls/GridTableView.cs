@@ -217,21 +217,20 @@ namespace Telerik.WebControls
 			DataTable data = GridData.ToTable(DataSource, DataMember);
 			var view = new DataView(data);
 			if (!string.IsNullOrEmpty(FilterExpression)) view.RowFilter = FilterExpression;
-			string sort = AllowCustomSorting ? null : _sortExpressions.GetSortString();
+			string sort = GroupSortString(AllowCustomSorting ? null : SortExpressions.GetSortString());
 			if (!string.IsNullOrEmpty(sort)) view.Sort = sort;
 			var rows = new List<DataRowView>();
 			foreach (DataRowView row in view) if (MatchesParent(row)) rows.Add(row);
+			rows.RemoveAll(row => !MatchesColumnFilters(row));
 			_fullData = data;
 			int total = AllowCustomPaging ? VirtualItemCount : rows.Count;
 			if (AllowPaging)
 			{
 				var manager = new GridPagingManager(CurrentPageIndex, PageSize, total);
 				CurrentPageIndex = manager.CurrentPageIndex;
-				if (!AllowCustomPaging)
-				{
-					int first = manager.FirstIndexInPage;
-					rows = rows.GetRange(Math.Min(first, rows.Count), Math.Max(0, Math.Min(PageSize, rows.Count - first)));
-				}
+				// with custom paging the source holds the page itself: its first PageSize rows are shown
+				int first = AllowCustomPaging ? 0 : manager.FirstIndexInPage;
+				rows = rows.GetRange(Math.Min(first, rows.Count), Math.Max(0, Math.Min(PageSize, rows.Count - first)));
 			}
 			ApplyPendingPaths();
 			_persisted = DataSourcePersistenceMode == GridDataSourcePersistenceMode.ViewState ? GridData.Save(data, rows, total) : null;
@@ -257,17 +256,25 @@ namespace Telerik.WebControls
 			_pagingManager = AllowPaging ? new GridPagingManager(CurrentPageIndex, PageSize, total) : null;
 			GridPagerPosition position = PagerStyle.Position;
 			if (_pagingManager != null && position != GridPagerPosition.Bottom) CreatePager(dataBind);
+			CreateCommandItem(GridCommandItemDisplay.Top, dataBind);
 			if (ShowHeader) CreateItem(new GridHeaderItem(this), null, dataBind);
+			if (AllowFilteringByColumn) CreateItem(new GridFilteringItem(this), null, dataBind);
+			InitializeGrouping(data);
+			CreateInsertItem(data, dataBind);
 			for (int i = 0; i < rows.Count; i++)
 			{
+				bool shown = CreateGroupHeaders(rows, i, dataBind);
 				var keys = new Hashtable();
 				foreach (string key in DataKeyNames) keys[key] = rows[i][key];
 				_dataKeyValues.Add(keys);
 				var item = new GridDataItem(this, i, i % 2 == 0 ? GridItemType.Item : GridItemType.AlternatingItem);
 				_dataItems.Add(item);
 				CreateItem(item, rows[i], dataBind);
+				if (!shown) item.Visible = false;
+				CreateEditFormItem(item, rows[i], dataBind);
 			}
 			if (ShowFooter) CreateItem(new GridFooterItem(this), null, dataBind);
+			CreateCommandItem(GridCommandItemDisplay.Bottom, dataBind);
 			if (_pagingManager != null && position != GridPagerPosition.Top) CreatePager(dataBind);
 		}
 
@@ -282,6 +289,7 @@ namespace Telerik.WebControls
 				item.AddCell(column, cell);
 				cells.Add(new KeyValuePair<GridColumn, TableCell>(column, cell));
 			}
+			item.Arrange(VisibleColumnCount);
 			item.DataItem = dataItem;
 			AddRow(item);
 			OwnerGrid.RaiseItemCreated(new GridItemEventArgs(item));
@@ -389,6 +397,7 @@ namespace Telerik.WebControls
 					case GridItemType.Header: Merge(item, HeaderStyle, grid.HeaderStyle, "GridHeader_" + skin); break;
 					case GridItemType.Footer: Merge(item, FooterStyle, grid.FooterStyle, "GridFooter_" + skin); break;
 					case GridItemType.Pager: Merge(item, PagerStyle, grid.PagerStyle, "GridPager_" + skin); break;
+					case GridItemType.FilteringItem: break;
 					case GridItemType.Item:
 					case GridItemType.AlternatingItem:
 						if (item.Selected) Merge(item, SelectedItemStyle, grid.SelectedItemStyle, "SelectedRow_" + skin);
@@ -396,6 +405,8 @@ namespace Telerik.WebControls
 						if (item.ItemType == GridItemType.AlternatingItem) Merge(item, AlternatingItemStyle, grid.AlternatingItemStyle, null);
 						Merge(item, ItemStyle, grid.ItemStyle, item.ItemType == GridItemType.AlternatingItem ? "GridAltRow_" + skin : "GridRow_" + skin);
 						break;
+					case GridItemType.EditFormItem: Merge(item, EditItemStyle, grid.EditItemStyle, "GridEditForm_" + skin); break;
+					case GridItemType.CommandItem: item.CssClass = "GridCommandRow_" + skin; break;
 					default: Merge(item, GroupHeaderItemStyle, grid.GroupHeaderItemStyle, "GroupHeader_" + skin); break;
 				}
 				foreach (GridColumn column in RenderColumns)

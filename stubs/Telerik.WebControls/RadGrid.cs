@@ -73,7 +73,7 @@ namespace Telerik.WebControls
 		[PersistenceMode(PersistenceMode.InnerProperty)] public GridPagerStyle PagerStyle { get { return _pagerStyle; } }
 
 		public string Skin { get { return GetSetting("Skin", "Default"); } set { ViewState["Skin"] = value; } }
-		public int PageSize { get { return GetSetting("PageSize", 10); } set { ViewState["PageSize"] = value; } }
+		public int PageSize { get { return _master.PageSize; } set { ViewState["PageSize"] = value; } }
 		public bool AllowPaging { get { return GetSetting("AllowPaging", false); } set { ViewState["AllowPaging"] = value; } }
 		public bool AllowSorting { get { return GetSetting("AllowSorting", false); } set { ViewState["AllowSorting"] = value; } }
 		public bool AllowCustomPaging { get { return GetSetting("AllowCustomPaging", false); } set { ViewState["AllowCustomPaging"] = value; } }
@@ -213,6 +213,7 @@ namespace Telerik.WebControls
 			{
 				case "Page": Page_(e, view); break;
 				case "Sort": Sort(e, view); break;
+				case "Filter": Filter(e, view); break;
 				case "Edit":
 					Raise(EditCommandKey, e);
 					if (!e.Canceled) { e.Item.Edit = true; view.Rebind(); }
@@ -246,6 +247,7 @@ namespace Telerik.WebControls
 					e.Item.Expanded = !e.Item.Expanded;
 					view.Rebind();
 					break;
+				case "GroupByColumn": GroupByColumn(e, view); break;
 				case "Select":
 					if (!AllowMultiRowSelection) foreach (GridItem item in view.Items) item.Selected = false;
 					e.Item.Selected = true;
@@ -294,12 +296,13 @@ namespace Telerik.WebControls
 			var args = new GridSortCommandEventArgs(e.Item, e.CommandSource, e, oldOrder, sorts.NextOrder(oldOrder));
 			Raise(SortCommandKey, args);
 			if (args.Canceled) return;
+			// an expression the handler added for the field takes the new order and keeps the others
 			existing = sorts[field];
-			if (existing != null) existing.SortOrder = sorts.NextOrder(existing.SortOrder);
+			if (existing != null) existing.SortOrder = args.NewSortOrder;
 			else
 			{
 				if (!view.AllowMultiColumnSorting) sorts.Clear();
-				sorts.AddSortExpression(new GridSortExpression { FieldName = field, SortOrder = GridSortOrder.Ascending });
+				sorts.AddSortExpression(new GridSortExpression { FieldName = field, SortOrder = args.NewSortOrder });
 			}
 			view.Rebind();
 		}
@@ -344,6 +347,7 @@ namespace Telerik.WebControls
 
 		protected override void RenderContents(HtmlTextWriter writer)
 		{
+			if (ShowGroupPanel) RenderGroupPanel(writer);
 			base.RenderContents(writer);
 			var settings = new StringBuilder();
 			_clientSettings.WriteJson(settings);
