@@ -413,6 +413,7 @@ namespace Telerik.WebControls
 				{
 					TableCell cell;
 					try { cell = item[column.UniqueName]; } catch (ArgumentException) { continue; }
+					cell.Visible = column.Visible;
 					if (item is GridHeaderItem) cell.MergeStyle(column.HeaderStyle);
 					else if (item is GridFooterItem) cell.MergeStyle(column.FooterStyle);
 					else if (item is GridDataItem) cell.MergeStyle(column.ItemStyle);

@@ -32,9 +32,9 @@ Public Class HierarchyTests
 		Assert.AreEqual(4, orders.Count)
 		Assert.IsTrue(orders.TrueForAll(Function(r) r(2) = "ANDES"))
 		browser.PostBack(browser.LinkTarget(orders(1)(1), "+"), "")
-		Dim lines = Detail(browser, 0, 0).FindAll(Function(r) r.Length = 6)
+		Dim lines = Detail(browser, 1)
 		Assert.That(lines.Count, Iz.GreaterThan(1))
-		Assert.IsTrue(lines.TrueForAll(Function(r) r(1) = orders(1)(1)))
+		Assert.IsTrue(lines.TrueForAll(Function(r) r(0) = orders(1)(1)))
 	End Sub
 
 	<Test>
@@ -58,19 +58,20 @@ Public Class HierarchyTests
 	Public Sub ThreeLevelSelectsTheSecondLineOfTheSecondOrderOfTheSecondCustomer()
 		Dim browser As New Browser()
 		browser.Get("/002/Hierarchy/ThreeLevel/Default.aspx")
-		Dim orders = Detail(browser).FindAll(Function(r) r.Length = 4)
-		Dim lines = Detail(browser, 1).FindAll(Function(r) r.Length = 6)
+		Dim orders = Detail(browser).FindAll(Function(r) r.Length > 5)
 		Assert.AreEqual("ANDES", orders(1)(2))
-		Assert.AreEqual(lines(1).Skip(1).ToArray(), Selected(browser).Skip(1).ToArray())
-		Assert.AreEqual(orders(1)(1), Selected(browser)(1))
+		Assert.AreEqual(Detail(browser, 1)(1), Selected(browser))
+		Assert.AreEqual(orders(1)(1), Selected(browser)(0))
 	End Sub
 
 	<Test>
-	Public Sub FilteringDetailTablesSelectsTheSamePathOnTheFirstRequest()
+	Public Sub FilteringDetailTablesSelectsThePathThenFiltersTheOrders()
 		Dim browser As New Browser()
 		browser.Get("/002/Hierarchy/FilteringDetailTables/Default.aspx")
-		Dim orders = Detail(browser).FindAll(Function(r) r.Length = 4)
-		Assert.AreEqual(orders(1)(1), Selected(browser)(1))
+		Assert.AreEqual({"10279", "9", "27.4", "19", "0.125"}, Selected(browser))
+		Dim box = Regex.Match(browser.Html, "name=""([^""]+\$Detail0\$\w+\$FilterTextBox_OrderID)""").Groups(1).Value
+		browser.Submit(box.Replace("FilterTextBox_", "Filter_"), New Dictionary(Of String, String) From {{box, "10309"}})
+		Assert.AreEqual({"10309"}, Detail(browser).FindAll(Function(r) r.Length > 5 AndAlso r(1) <> "").Select(Function(r) r(1)).ToArray())
 	End Sub
 
 	<Test>
@@ -85,8 +86,13 @@ Public Class HierarchyTests
 
 	<Test>
 	Public Sub DefiningStructureBindsEachLevelPerParent()
-		Dim browser = Expand("/002/Hierarchy/DefiningStructure/Default.aspx", "ANDES")
-		Assert.AreEqual({"10249", "10279", "10309", "10328"}, Detail(browser).Select(Function(r) r(1)).ToArray())
+		Dim browser As New Browser()
+		browser.Get("/002/Hierarchy/DefiningStructure/Default.aspx")
+		Assert.AreEqual(15, Regex.Matches(browser.Html, "<tr id=""ctl00_ctl00_ctl\d+"" class=""GridRow"">").Count)
+		StringAssert.Contains("Country: Brazil", browser.Html)
+		browser.PostBack(browser.LinkTarget("ANDES", "+"), "")
+		Assert.AreEqual({"10249", "10279", "10309", "10328"}, Detail(browser).FindAll(Function(r) r.Length = 3).Select(Function(r) r(1)).ToArray())
+		StringAssert.IsMatch("Required shipping date: [^;<]+; Freight: Total shipping cost is ", browser.Html)
 	End Sub
 
 	<Test>
@@ -106,7 +112,7 @@ Public Class HierarchyTests
 		Assert.That(lines.Count, Iz.GreaterThan(1))
 		Assert.IsTrue(lines.TrueForAll(Function(r) r(0) = "ALPEN"))
 		browser.Submit("btnApply", New Dictionary(Of String, String) From {{"DropDownList1", "Customers"}, {"DropDownList4", "ItemStyle"}, {"ColorPicker1", "Red"}, {"ColorPicker2", "Yellow"}})
-		StringAssert.Contains("class=""GridRow_Default"" style=""color:Red;background-color:Yellow;""", browser.Html)
+		StringAssert.Contains("class=""GridRow_Default"" style=""background-color:Yellow;color:Red;""", browser.Html)
 	End Sub
 
 End Class
