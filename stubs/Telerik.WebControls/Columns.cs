@@ -75,7 +75,9 @@ namespace Telerik.WebControls
 		public override void FillCell(TableCell cell, GridItem item)
 		{
 			if (!(item is GridEditableItem) || item.DataItem == null) return;
-			FillValue(cell, DataBinder.Eval(item.DataItem, DataField));
+			// a row's field is read by its name as it is (a pivoted table's first field is named " ")
+			var row = item.DataItem as DataRowView;
+			FillValue(cell, row != null ? row[DataField] : DataBinder.Eval(item.DataItem, DataField));
 		}
 
 		/// <summary>The editor of the column in an edited item: a text box.</summary>

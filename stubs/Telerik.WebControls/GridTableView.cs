@@ -7,7 +7,6 @@ using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
 using System.Data;
-using System.IO;
 using System.Web;
 using System.Web.UI;
 using System.Web.UI.WebControls;
@@ -219,11 +218,14 @@ namespace Telerik.WebControls
 				rows = rows.GetRange(Math.Min(first, rows.Count), Math.Max(0, Math.Min(PageSize, rows.Count - first)));
 			}
 			_persisted = DataSourcePersistenceMode == GridDataSourcePersistenceMode.ViewState ? GridData.Save(data, rows, total) : null;
+			// without persistence each postback binds the items again, so they keep nothing either
+			_table.EnableViewState = _persisted != null;
 			BuildItems(data, rows, total, true);
 		}
 
 		private void BuildItems(DataTable data, List<DataRowView> rows, int total, bool dataBind)
 		{
+			_builtLayout = Layout;
 			_table.Rows.Clear();
 			_dataItems.Clear();
 			_dataKeyValues.Clear();
@@ -356,14 +358,6 @@ namespace Telerik.WebControls
 				OwnerGrid.Recreated = true;
 				BuildItems(data, rows, total, false);
 			}
-		}
-
-		/// <summary>The size in characters of the view state this table view keeps.</summary>
-		internal int StateSize()
-		{
-			var writer = new StringWriter();
-			new LosFormatter().Serialize(writer, SaveViewState());
-			return writer.ToString().Length;
 		}
 
 		/// <summary>Gives each item the styles of its kind: the view's own, then the grid's.</summary>

@@ -7,6 +7,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.IO;
+using System.Reflection;
 using System.Text;
 using System.Web;
 using System.Web.UI;
@@ -111,14 +112,16 @@ namespace Telerik.WebControls
 			_master.SetIndex(set, indexPath[0], true, null);
 		}
 
-		/// <summary>The size in characters of what the grid keeps in view state.</summary>
+		/// <summary>The size in characters of what the page keeps in view state for the grid: its own state, its
+		/// table views' and their items'.</summary>
 		public int ViewStateSize
 		{
 			get
 			{
-				var writer = new StringWriter();
-				new LosFormatter().Serialize(writer, SaveViewState());
-				return writer.ToString().Length + _master.StateSize();
+				object state = typeof(Control).GetMethod("SaveViewStateRecursive", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+				var stream = new MemoryStream();
+				new ObjectStateFormatter().Serialize(stream, state);
+				return (int)(stream.Length + 2) / 3 * 4;
 			}
 		}
 
@@ -180,6 +183,7 @@ namespace Telerik.WebControls
 
 		protected override void OnPreRender(EventArgs e)
 		{
+			if (_master.LayoutChanged) RequiresBinding = true;
 			if ((!Bound && !Recreated) || RequiresBinding)
 			{
 				RequiresBinding = false;
@@ -349,6 +353,7 @@ namespace Telerik.WebControls
 			base.RenderContents(writer);
 			var settings = new StringBuilder();
 			_clientSettings.WriteJson(settings);
+			WriteClientProperties(settings);
 			writer.Write("<script type=\"text/javascript\">window[\"" + ClientID + "_ClientSettings\"] = " + settings + ";</script>");
 		}
 

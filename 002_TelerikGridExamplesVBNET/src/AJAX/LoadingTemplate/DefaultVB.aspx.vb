@@ -28,9 +28,10 @@ Namespace AJAX.LoadingTemplate
 
 		Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 			Dim value As Integer
-			' Integer.Parse throws on empty or non-numeric text. Trim first drops surrounding
+			' A number outside RangeValidator1's range, text that is no number, or an empty box
+			' (which the validator lets through) changes nothing. Trim first drops surrounding
 			' spaces.
-			value = Integer.Parse(TextBox1.Text.Trim)
+			If Not Page.IsValid OrElse Not Integer.TryParse(TextBox1.Text.Trim, value) Then Return
 			' Both grids get the same value so their loading overlays match.
 			RadGrid1.LoadingTemplateTransparency = value
 			RadGrid2.LoadingTemplateTransparency = value

@@ -1,0 +1,25 @@
+<%@ Page Inherits="Telerik.GridExamplesVBNET.Client.Selecting.DefaultVB" %>
+<html>
+<head>
+	<title>Selecting</title>
+</head>
+<body>
+	<form id="Form1" runat="server">
+		<asp:CheckBox ID="CheckBox1" runat="server" AutoPostBack="True" Text="AllowRowSelect" />
+		<asp:CheckBox ID="CheckBox2" runat="server" AutoPostBack="True" Text="AllowMultiRowSelection" />
+		<asp:CheckBox ID="CheckBox3" runat="server" AutoPostBack="True" Text="EnableDragToSelectRows" />
+		<asp:Button ID="Button1" runat="server" Text="Postback" />
+		<radG:RadGrid ID="RadGrid1" runat="server">
+			<ClientSettings>
+				<Selecting AllowRowSelect="True" />
+			</ClientSettings>
+		</radG:RadGrid>
+		<asp:Label ID="lblClientSelectColumn" runat="server" />
+		<radG:RadGrid ID="RadGrid2" runat="server">
+			<ClientSettings>
+				<Selecting AllowRowSelect="True" />
+			</ClientSettings>
+		</radG:RadGrid>
+	</form>
+</body>
+</html>

@@ -1,0 +1,97 @@
+// Tests of the 003 pages that change grid settings, measure view state and export, through Tests.Browser.
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Text.RegularExpressions;
+using NUnit.Framework;
+using Tests;
+
+namespace CSharpTests
+{
+    public class ClientSettingsTests
+    {
+        private static Browser Open(string path)
+        {
+            var b = new Browser();
+            b.Get("/003/" + path);
+            Assert.AreEqual(200, b.StatusCode, path);
+            return b;
+        }
+
+        // Clicks a check box that posts back by itself, or picks a list's item.
+        private static void Change(Browser b, string name, string value = "")
+        {
+            if (value == "" && !b.Fields.Exists(f => f.Key == name)) value = "on";
+            b.PostBack(name, "", new Dictionary<string, string> { { name, value == "" ? null : value } });
+            Assert.AreEqual(200, b.StatusCode);
+        }
+
+        private static string Settings(Browser b)
+        {
+            return Regex.Match(b.Html, "window\\[\"RadGrid1_ClientSettings\"\\] = (.*?);</script>").Groups[1].Value;
+        }
+
+        [TestCase("Client/ClientSideAPI/DefaultCS.aspx", "CheckBox1 ReorderColumnsOnClient:true|CheckBox2 ResizeGridOnColumnResize:true|CheckBox3 ClipCellContentOnResize:false")]
+        [TestCase("Client/ColumnsReorder/DefaultCS.aspx", "CheckBox1 AllowColumnsReorder:false|CheckBox2 ReorderColumnsOnClient:true")]
+        [TestCase("Client/Resizing/DefaultCS.aspx", "CheckBox1 AllowColumnResize:false|CheckBox2 AllowRowResize:true|CheckBox3 EnableRealTimeResize:true|CheckBox4 ResizeGridOnColumnResize:true|CheckBox5 ClipCellContentOnResize:false")]
+        [TestCase("Client/Selecting/DefaultCS.aspx", "CheckBox1 AllowRowSelect:false|CheckBox2 AllowMultiRowSelection:true|CheckBox3 EnableDragToSelectRows:false")]
+        public void EachCheckBoxTurnsItsClientSetting(string path, string boxes)
+        {
+            var b = Open(path);
+            foreach (string box in boxes.Split('|')) Change(b, box.Split(' ')[0]);
+            foreach (string box in boxes.Split('|')) StringAssert.Contains("\"" + box.Split(' ')[1].Replace(":", "\":"), Settings(b));
+        }
+
+        [Test]
+        public void ScrollingTurnsHeaderFooterAndMovesThePager()
+        {
+            var b = Open("Client/Scrolling/DefaultCS.aspx");
+            Change(b, "CheckBox3");
+            Change(b, "CheckBox4");
+            Change(b, "DropDownList1", "Top");
+            // pager, ten customers, the footer's empty cells
+            var rows = b.Rows("RadGrid1");
+            Assert.AreEqual(new[] { "<>", "ALPEN", "" }, new[] { rows[0][0], rows[1][0], rows[11][0] });
+            Assert.IsFalse(b.Html.Contains("<th"), "no header");
+        }
+
+        [Test]
+        public void ViewStateSizeFollowsThePersistenceMode()
+        {
+            var b = Open("Programming/ViewState/DefaultCS.aspx");
+            var rows = b.Rows("RadGrid1");
+            System.Func<int> size = () => int.Parse(Regex.Match(b.Html, "ViewState size is (\\d+)").Groups[1].Value);
+            int kept = size();
+            Assert.Greater(kept, rows.Sum(r => r.Sum(c => c.Length)), "it keeps at least the rows' text");
+            Change(b, "DropDownList1", "No");
+            Assert.Less(size() * 50, kept);
+            b.Submit("Button1");
+            Assert.AreEqual(rows, b.Rows("RadGrid1"), "rows again from NeedDataSource");
+        }
+
+        // Posts the page's form as a click on the button; gives the response's type, disposition and rows.
+        private static object[] Export(Browser b, string button, params string[] boxes)
+        {
+            var fields = b.Fields.Where(f => !f.Key.StartsWith("CheckBox")).Select(f => f.Key + "=" + WebUtility.UrlEncode(f.Value));
+            var request = WebRequest.Create(b.Url);
+            request.Method = "POST";
+            request.ContentType = "application/x-www-form-urlencoded";
+            using (var writer = new StreamWriter(request.GetRequestStream()))
+                writer.Write(string.Join("&", fields.Concat(boxes.Select(x => x + "=on")).Concat(new[] { button + "=x" })));
+            using (var response = request.GetResponse())
+            using (var reader = new StreamReader(response.GetResponseStream()))
+                return new object[] { response.ContentType + " " + response.Headers["Content-Disposition"], new Browser { Html = reader.ReadToEnd() }.Rows("RadGrid1_ctl00_Table") };
+        }
+
+        [Test]
+        public void ExportAddsTheExtensionToTheFileName()
+        {
+            var b = Open("GeneralFeatures/Exporting/DefaultCS.aspx");
+            Assert.AreEqual(new object[] { "application/msword attachment; filename=RadGridExportToWord.doc", b.Rows("RadGrid1") }, Export(b, "Button2"));
+            object[] excel = Export(b, "Button1", "CheckBox1", "CheckBox2");
+            Assert.AreEqual("application/vnd.ms-excel inline; filename=RadGridExportToExcel.xls", excel[0]);
+            Assert.AreEqual(30, ((List<string[]>)excel[1]).Count);
+        }
+    }
+}
