@@ -33,6 +33,14 @@ Public Class Browser
 		Return Send(New Uri(baseUrl & "/" & path.TrimStart("/"c)), Nothing)
 	End Function
 
+	''' <summary>A new browser that has got the path; a page that does not answer 200 throws.</summary>
+	Public Shared Function Open(path As String) As Browser
+		Dim browser As New Browser()
+		browser.Get(path)
+		If browser.StatusCode <> 200 Then Throw New InvalidOperationException(path & " answered " & browser.StatusCode)
+		Return browser
+	End Function
+
 	''' <summary>Posts the form back as __doPostBack(eventTarget, eventArgument) does. An override of Nothing leaves the field out.</summary>
 	Public Function PostBack(eventTarget As String, eventArgument As String, Optional changes As IDictionary(Of String, String) = Nothing) As String
 		Dim posted As New Dictionary(Of String, String)

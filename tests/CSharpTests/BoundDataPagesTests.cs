@@ -22,27 +22,19 @@ namespace CSharpTests
             Assert.AreEqual(new[] { "ALPEN", "Alpenblick Handel", "Greta Hofer", "Owner", "Hauptplatz 12", "8010" }, rows[0]);
         }
 
-        private static Browser Open(string path)
-        {
-            var browser = new Browser();
-            browser.Get(path);
-            Assert.AreEqual(200, browser.StatusCode, path);
-            return browser;
-        }
-
         // Opens the page a host page points at with the given attribute (href, src), as a browser resolves it.
         private static Browser Follow(string hostPath, string tag, string attribute)
         {
-            var host = Open(hostPath);
+            var host = Browser.Open(hostPath);
             var target = Regex.Match(host.Html, "<" + tag + "\\b[^>]*\\b" + attribute + "=\"([^\"]+)\"");
             Assert.IsTrue(target.Success, hostPath);
-            return Open(new Uri(host.Url, target.Groups[1].Value).AbsolutePath);
+            return Browser.Open(new Uri(host.Url, target.Groups[1].Value).AbsolutePath);
         }
 
         [Test]
         public void GetClientGridObjectsShowsFourCustomerGrids()
         {
-            var browser = Open("/003/Client/GetClientGridObjects/DefaultCS.aspx");
+            var browser = Browser.Open("/003/Client/GetClientGridObjects/DefaultCS.aspx");
             foreach (var grid in new[] { "RadGrid1", "RadGrid2", "RadGrid3", "RadGrid4" })
                 AssertCustomers(browser.Rows(grid), 30);
         }
@@ -66,7 +58,7 @@ namespace CSharpTests
         [Test]
         public void BindingShowsTheStringsAndTheListItems()
         {
-            var browser = Open("/003/Programming/Binding/DefaultCS.aspx");
+            var browser = Browser.Open("/003/Programming/Binding/DefaultCS.aspx");
             Assert.AreEqual(new[] { new[] { "string1" }, new[] { "string2" }, new[] { "string3" } }, browser.Rows("RadGrid1"));
             StringAssert.Contains("<th>A</th><th>B</th>", browser.Html);
             Assert.AreEqual(new[] { new[] { "Item 0", "0" }, new[] { "Item 1", "0" }, new[] { "Item 2", "1" }, new[] { "Item 3", "1" } }, browser.Rows("RadGrid2"));
@@ -77,7 +69,7 @@ namespace CSharpTests
         {
             foreach (var skin in new[] { "Blue", "Brick", "Classic", "Desert", "Excel", "Glassy", "Green", "Grey", "Ice", "Lime", "Monochrome", "ThreeD" })
             {
-                var browser = Open("/003/Styles/ColorSchemes/" + skin + "/DefaultCS.aspx");
+                var browser = Browser.Open("/003/Styles/ColorSchemes/" + skin + "/DefaultCS.aspx");
                 StringAssert.Contains("<div id=\"RadGrid1\" class=\"Grid_" + skin + "\">", browser.Html, skin);
                 AssertCustomers(browser.Rows("RadGrid1"), skin == "Classic" ? 20 : 30);
             }

@@ -11,14 +11,6 @@ namespace CSharpTests
 {
     public class ClientSettingsTests
     {
-        private static Browser Open(string path)
-        {
-            var b = new Browser();
-            b.Get("/003/" + path);
-            Assert.AreEqual(200, b.StatusCode, path);
-            return b;
-        }
-
         // Clicks a check box that posts back by itself, or picks a list's item.
         private static void Change(Browser b, string name, string value = "")
         {
@@ -38,7 +30,7 @@ namespace CSharpTests
         [TestCase("Client/Selecting/DefaultCS.aspx", "CheckBox1 AllowRowSelect:false|CheckBox2 AllowMultiRowSelection:true|CheckBox3 EnableDragToSelectRows:false")]
         public void EachCheckBoxTurnsItsClientSetting(string path, string boxes)
         {
-            var b = Open(path);
+            var b = Browser.Open("/003/" + path);
             foreach (string box in boxes.Split('|')) Change(b, box.Split(' ')[0]);
             foreach (string box in boxes.Split('|')) StringAssert.Contains("\"" + box.Split(' ')[1].Replace(":", "\":"), Settings(b));
         }
@@ -46,7 +38,7 @@ namespace CSharpTests
         [Test]
         public void ScrollingTurnsHeaderFooterAndMovesThePager()
         {
-            var b = Open("Client/Scrolling/DefaultCS.aspx");
+            var b = Browser.Open("/003/Client/Scrolling/DefaultCS.aspx");
             Change(b, "CheckBox3");
             Change(b, "CheckBox4");
             Change(b, "DropDownList1", "Top");
@@ -59,7 +51,7 @@ namespace CSharpTests
         [Test]
         public void ViewStateSizeFollowsThePersistenceMode()
         {
-            var b = Open("Programming/ViewState/DefaultCS.aspx");
+            var b = Browser.Open("/003/Programming/ViewState/DefaultCS.aspx");
             var rows = b.Rows("RadGrid1");
             System.Func<int> size = () => int.Parse(Regex.Match(b.Html, "ViewState size is (\\d+)").Groups[1].Value);
             int kept = size();
@@ -87,7 +79,7 @@ namespace CSharpTests
         [Test]
         public void ExportAddsTheExtensionToTheFileName()
         {
-            var b = Open("GeneralFeatures/Exporting/DefaultCS.aspx");
+            var b = Browser.Open("/003/GeneralFeatures/Exporting/DefaultCS.aspx");
             Assert.AreEqual(new object[] { "application/msword attachment; filename=RadGridExportToWord.doc", b.Rows("RadGrid1") }, Export(b, "Button2"));
             object[] excel = Export(b, "Button1", "CheckBox1", "CheckBox2");
             Assert.AreEqual("application/vnd.ms-excel inline; filename=RadGridExportToExcel.xls", excel[0]);

@@ -9,14 +9,6 @@ namespace CSharpTests
 {
     public class PagingTests
     {
-        private static Browser Open(string path)
-        {
-            var browser = new Browser();
-            browser.Get(path);
-            Assert.AreEqual(200, browser.StatusCode, path);
-            return browser;
-        }
-
         // Clicks the link with that text inside the element (a grid), as its __doPostBack does.
         private static void Click(Browser browser, string element, string text)
         {
@@ -40,7 +32,7 @@ namespace CSharpTests
         [Test]
         public void PagingBuildsEachPageOfRadGrid4FromTheNewPageIndex()
         {
-            var browser = Open("/003/GeneralFeatures/Paging/DefaultCS.aspx");
+            var browser = Browser.Open("/003/GeneralFeatures/Paging/DefaultCS.aspx");
             Click(browser, "RadGrid4", "4");
             var rows = browser.Rows("RadGrid4");
             Assert.AreEqual(new[] { "30", "Item 31", "84.87" }, rows[0]);
@@ -53,7 +45,7 @@ namespace CSharpTests
         [Test]
         public void PagerTemplateMovesToTheTypedPage()
         {
-            var browser = Open("/003/Programming/PagerTemplate/DefaultCS.aspx");
+            var browser = Browser.Open("/003/Programming/PagerTemplate/DefaultCS.aspx");
             string box = Field(browser, "RadGrid1", "tbPageNumber");
             browser.Submit(box.Replace("tbPageNumber", "btnChangePage"), new Dictionary<string, string> { { box, "3" } });
             Assert.AreEqual("MERCA", browser.Rows("RadGrid1")[0][0]);
@@ -64,7 +56,7 @@ namespace CSharpTests
         [Test]
         public void CustomizingPagerShowsMyPagerAndMovesToTheTypedPage()
         {
-            var browser = Open("/003/Programming/CustomizingPager/Default.aspx");
+            var browser = Browser.Open("/003/Programming/CustomizingPager/Default.aspx");
             Assert.AreEqual("Page: (of 3) Change page", browser.Rows("RadGrid1")[10][0]);
             string box = Field(browser, "RadGrid1", "textbox");
             browser.PostBack(box.Replace("textbox", "btn1"), "", new Dictionary<string, string> { { box, "3" } });
@@ -75,7 +67,7 @@ namespace CSharpTests
         [Test]
         public void CustomPagingDeletesRefillsAndRestartsWithTheTypedCount()
         {
-            var browser = Open("/003/Programming/CustomPaging/Default.aspx");
+            var browser = Browser.Open("/003/Programming/CustomPaging/Default.aspx");
             Click(browser, "RadGrid1", "&gt;");
             Assert.AreEqual(Enumerable.Range(10, 10).Select(i => i.ToString()), Column(browser, "RadGrid1", 1));
             var delete = Regex.Matches(browser.Html, "__doPostBack\\(&#39;(RadGrid1\\$[^&]*)&#39;,&#39;&#39;\\)\"[^>]*>Delete<")[1];
@@ -92,7 +84,7 @@ namespace CSharpTests
         [Test]
         public void VirtualScrollPagingPagesTheWholeTable()
         {
-            var browser = Open("/003/AJAX/VirtualScrollPaging/DefaultCS.aspx");
+            var browser = Browser.Open("/003/AJAX/VirtualScrollPaging/DefaultCS.aspx");
             StringAssert.EndsWith("of 60", browser.Rows("RadGrid1")[50][0]);
             Click(browser, "RadGrid1", "&gt;");
             Assert.AreEqual(Enumerable.Range(51, 50).Select(i => i.ToString()), Column(browser, "RadGrid1", 0).Take(50));
@@ -101,7 +93,7 @@ namespace CSharpTests
         [Test]
         public void MigrationPagesTheDataGridAndBothGrids()
         {
-            var browser = Open("/003/GeneralFeatures/Migration/DefaultCS.aspx");
+            var browser = Browser.Open("/003/GeneralFeatures/Migration/DefaultCS.aspx");
             Click(browser, "DataGrid1", "&gt;");
             Assert.AreEqual("ELBEH", browser.Rows("DataGrid1")[1][0]);
             Click(browser, "RadGrid1", "&gt;");

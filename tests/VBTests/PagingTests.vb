@@ -5,13 +5,6 @@ Imports Tests
 
 Public Class PagingTests
 
-	Private Shared Function Open(path As String) As Browser
-		Dim browser As New Browser()
-		browser.Get(path)
-		Assert.AreEqual(200, browser.StatusCode, path)
-		Return browser
-	End Function
-
 	' Clicks the link with that text inside the element (a grid), as its __doPostBack does.
 	Private Shared Sub Click(browser As Browser, element As String, text As String)
 		Dim link = Regex.Match(browser.Html, "__doPostBack\(&#39;(" & element & "\$[^&]*)&#39;,&#39;&#39;\)""[^>]*>" & Regex.Escape(text) & "</a>")
@@ -34,7 +27,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub PagingMovesEachGridAndFiltersTheContactsByLetter()
-		Dim browser = Open("/002/GeneralFeatures/Paging/Default.aspx")
+		Dim browser = Browser.Open("/002/GeneralFeatures/Paging/Default.aspx")
 		Click(browser, "RadGrid1", "3")
 		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0))
 		Click(browser, "RadGrid2", "2")
@@ -54,7 +47,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub PagerTemplateMovesToTheTypedPage()
-		Dim browser = Open("/002/Programming/PagerTemplate/Default.aspx")
+		Dim browser = Browser.Open("/002/Programming/PagerTemplate/Default.aspx")
 		EnterPage(browser, "RadGrid1", "tbPageNumber", "Go", "3")
 		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0))
 		EnterPage(browser, "RadGrid1", "tbPageNumber", "Go", "three")
@@ -67,7 +60,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub SliderPagesByIdRangeThenByTheGrid()
-		Dim browser = Open("/002/Programming/Slider/Default.aspx")
+		Dim browser = Browser.Open("/002/Programming/Slider/Default.aspx")
 		Dim list = browser.Fields.Find(Function(f) f.Key.EndsWith("$PageList")).Key
 		browser.PostBack(list, "", New Dictionary(Of String, String) From {{list, "3"}})
 		' page 3 of 15 rows asks for IDs 30 to 45 and shows 15 of them: ID 30 is order 10255, product 57
@@ -84,7 +77,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub SeoPagingPagesEachGridOnItsOwn()
-		Dim browser = Open("/002/Programming/SEOPaging/Default.aspx")
+		Dim browser = Browser.Open("/002/Programming/SEOPaging/Default.aspx")
 		Click(browser, "RadGrid2", "3")
 		Assert.AreEqual({"10255", "1"}, browser.Rows("RadGrid2")(0).Take(2).ToArray())
 		Assert.AreEqual({"10248", "2"}, browser.Rows("RadGrid1")(0).Take(2).ToArray())
@@ -92,7 +85,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub VirtualScrollPagingFetchesEachPageByIdRange()
-		Dim browser = Open("/002/AJAX/VirtualScrollPaging/Default.aspx")
+		Dim browser = Browser.Open("/002/AJAX/VirtualScrollPaging/Default.aspx")
 		StringAssert.EndsWith("of 60", browser.Rows("RadGrid1")(50)(0))
 		Click(browser, "RadGrid1", "&gt;")
 		' IDs 50 to 100 asked, the first 50 shown: ID 50 is order 10260, product 43
@@ -103,7 +96,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub MigrationPagesTheDataGridAndBothGrids()
-		Dim browser = Open("/002/GeneralFeatures/Migration/Default.aspx")
+		Dim browser = Browser.Open("/002/GeneralFeatures/Migration/Default.aspx")
 		Click(browser, "DataGrid1", "&gt;")
 		Assert.AreEqual("ELBEH", browser.Rows("DataGrid1")(1)(0))
 		Click(browser, "RadGrid1", "&gt;")
@@ -115,7 +108,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub SimpleBindingPagesAndSortsThroughItsHandlers()
-		Dim browser = Open("/002/Programming/SimpleBinding/Default.aspx")
+		Dim browser = Browser.Open("/002/Programming/SimpleBinding/Default.aspx")
 		Click(browser, "RadGrid1", "&gt;")
 		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
 		Click(browser, "RadGrid1", "ContactName")
