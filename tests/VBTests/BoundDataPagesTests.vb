@@ -18,13 +18,13 @@ Public Class BoundDataPagesTests
 	<Test>
 	Public Sub CustomerGridPagesShowTheCustomers()
 		For Each page In {"AJAX/RequestEvents/DefaultVB.aspx", "Client/ClientSideEvents/Default.aspx", "Client/KeyboardNavigation/KeyboardNavigationVB.aspx", "Client/Keys/KeysVB.aspx"}
-			AssertCustomers(Browser.Open("/002/" & page).Rows("RadGrid1"), 30)
+			AssertCustomers(Tests.Browser.Open("/002/" & page).Rows("RadGrid1"), 30)
 		Next
 	End Sub
 
 	<Test>
 	Public Sub RecreateScriptsKeepsTheCarsAfterAPostback()
-		Dim browser = Browser.Open("/002/AJAX/RecreateScripts/DefaultVB.aspx")
+		Dim browser = Tests.Browser.Open("/002/AJAX/RecreateScripts/DefaultVB.aspx")
 		Dim cars = {"Mazda1", "Mazda2", "Mazda3", "Nissan1", "Nissan2", "Nissan3", "Subaru1", "Subaru2", "Subaru3"}
 		Assert.AreEqual(cars, browser.Rows("RadGrid1").ConvertAll(Function(r) r(0)).ToArray())
 		browser.PostBack("", "")
@@ -33,13 +33,13 @@ Public Class BoundDataPagesTests
 
 	<Test>
 	Public Sub ThirdPartyShowsFiveEmptyRows()
-		Dim rows = Browser.Open("/002/AJAX/ThirdParty/DefaultVB.aspx").Rows("RadGrid1")
+		Dim rows = Tests.Browser.Open("/002/AJAX/ThirdParty/DefaultVB.aspx").Rows("RadGrid1")
 		Assert.AreEqual(Enumerable.Repeat({""}, 5).ToArray(), rows.ToArray())
 	End Sub
 
 	<Test>
 	Public Sub GetClientGridObjectsShowsFourCustomerGrids()
-		Dim browser = Browser.Open("/002/Client/GetClientGridObjects/GetClientGridObjectsVB.aspx")
+		Dim browser = Tests.Browser.Open("/002/Client/GetClientGridObjects/GetClientGridObjectsVB.aspx")
 		For Each grid In {"RadGrid1", "RadGrid2", "RadGrid3", "RadGrid4"}
 			AssertCustomers(browser.Rows(grid), 30)
 		Next
@@ -50,14 +50,14 @@ Public Class BoundDataPagesTests
 		For Each page In {"/002/Client/GridInFrames/GridInFramesVB.aspx|Grid in frames", "/002/Client/GridInModalDialogs/GridInModalDialogsVB.aspx|Grid in modal dialogs",
 				"/002/Telerik/GridExamples/Grid/Examples/Overview/Default.aspx|Overview"}
 			Dim parts = page.Split("|"c)
-			StringAssert.Contains("<title>" & parts(1) & "</title>", Browser.Open(parts(0)).Html)
+			StringAssert.Contains("<title>" & parts(1) & "</title>", Tests.Browser.Open(parts(0)).Html)
 		Next
 	End Sub
 
 	<Test>
 	Public Sub ColorSchemesShowTheCustomersInTheirSkins()
 		For Each skin In {"Brick", "Classic", "Desert", "Excel", "Glassy", "Green", "Grey", "Ice", "Lime", "Monochrome", "Orange", "Pink", "WinXP", "Windows", "Yellow"}
-			Dim browser = Browser.Open("/002/Styles/ColorSchemes/" & skin & "/Default" & If(skin = "Yellow", "CS", skin) & ".aspx")
+			Dim browser = Tests.Browser.Open("/002/Styles/ColorSchemes/" & skin & "/Default" & If(skin = "Yellow", "CS", skin) & ".aspx")
 			StringAssert.Contains("<div id=""RadGrid1"" class=""Grid_" & skin & """>", browser.Html, skin)
 			AssertCustomers(browser.Rows("RadGrid1"), If(skin = "Classic", 20, 30))
 		Next

@@ -25,7 +25,7 @@ Public Class ClientSettingsTests
 	<TestCase("Client/Resizing/ResizingVB.aspx", "CheckBox1 AllowColumnResize:false|CheckBox2 AllowRowResize:true|CheckBox3 EnableRealTimeResize:true|CheckBox4 ResizeGridOnColumnResize:true|CheckBox5 ClipCellContentOnResize:false")>
 	<TestCase("Client/Selecting/SelectingVB.aspx", "CheckBox1 AllowRowSelect:false|CheckBox3 EnableDragToSelectRows:false|CheckBox2 AllowMultiRowSelection:true")>
 	Public Sub EachCheckBoxTurnsItsClientSetting(path As String, boxes As String)
-		Dim b = Browser.Open("/002/" & path)
+		Dim b = Tests.Browser.Open("/002/" & path)
 		For Each box In boxes.Split("|"c)
 			Change(b, box.Split(" "c)(0))
 		Next
@@ -40,7 +40,7 @@ Public Class ClientSettingsTests
 
 	<Test>
 	Public Sub ScrollingTurnsHeaderFooterAndMovesThePager()
-		Dim b = Browser.Open("/002/Client/Scrolling/ScrollingVB.aspx")
+		Dim b = Tests.Browser.Open("/002/Client/Scrolling/ScrollingVB.aspx")
 		Change(b, "CheckBox1")
 		StringAssert.Contains("""AllowScroll"":false", Settings(b))
 		Change(b, "CheckBox3")
@@ -56,7 +56,7 @@ Public Class ClientSettingsTests
 
 	<Test>
 	Public Sub LoadingTemplateTransparencyTakesOnlyNumbersInRange()
-		Dim b = Browser.Open("/002/AJAX/LoadingTemplate/DefaultVB.aspx")
+		Dim b = Tests.Browser.Open("/002/AJAX/LoadingTemplate/DefaultVB.aspx")
 		For Each entry In {"30", "150", "", "x"}
 			b.Submit("Button2", New Dictionary(Of String, String) From {{"TextBox1", entry}})
 			Assert.AreEqual(2, Regex.Matches(b.Html, "_ClientSettings""\] = {""LoadingTemplateTransparency"":30,").Count, entry)
@@ -65,7 +65,7 @@ Public Class ClientSettingsTests
 
 	<Test>
 	Public Sub ResetAndRebindReturnsToTheFirstPageUnsortedAndUngrouped()
-		Dim b = Browser.Open("/002/AJAX/OutOfGrid/DefaultVB.aspx")
+		Dim b = Tests.Browser.Open("/002/AJAX/OutOfGrid/DefaultVB.aspx")
 		Dim first = b.Rows("RadGrid1")
 		Click(b, "&gt;")
 		Click(b, "CompanyName")
@@ -77,7 +77,7 @@ Public Class ClientSettingsTests
 
 	<Test>
 	Public Sub ColumnFormattingListsFormatTheirColumns()
-		Dim b = Browser.Open("/002/Client/ColumnFormatting/Default.aspx")
+		Dim b = Tests.Browser.Open("/002/Client/ColumnFormatting/Default.aspx")
 		For Each pick In {"ComboDates={0:yyyy-MM-dd HH:mm}", "ComboCurrrency={0:F0}", "ComboNumber={0:E2}", "ComboTelephone={0:###-###-####}"}
 			Change(b, pick.Split("="c)(0), pick.Split("="c)(1))
 		Next
@@ -86,7 +86,7 @@ Public Class ClientSettingsTests
 
 	<Test>
 	Public Sub PivotTurnsTheFirstFiveCustomersIntoColumns()
-		Dim b = Browser.Open("/002/Programming/Pivot/Default.aspx")
+		Dim b = Tests.Browser.Open("/002/Programming/Pivot/Default.aspx")
 		Assert.AreEqual({"CompanyName", "ContactName", "ContactTitle", "Address", "PostalCode"}, b.Rows("RadGrid1").ConvertAll(Function(r) r(0)).ToArray())
 		Assert.AreEqual(" |ALPEN|ANDES|BALTI|BERGE|BLUEH", String.Join("|", Regex.Matches(b.Html, "<th>([^<]*)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value)))
 		Assert.AreEqual(5, Regex.Matches(b.Html, "<td style=""[^""]*font-weight:bold").Count)
@@ -94,7 +94,7 @@ Public Class ClientSettingsTests
 
 	<Test>
 	Public Sub ViewStateSizeFollowsThePersistenceMode()
-		Dim b = Browser.Open("/002/Programming/ViewState/Default.aspx")
+		Dim b = Tests.Browser.Open("/002/Programming/ViewState/Default.aspx")
 		Dim rows = b.Rows("RadGrid1")
 		Dim size = Function() CInt(Regex.Match(b.Html, "ViewState size is (\d+)").Groups(1).Value)
 		Dim kept = size()
@@ -107,13 +107,13 @@ Public Class ClientSettingsTests
 
 	<Test>
 	Public Sub ExportWritesTheCurrentPageOrAllAsTheWholeResponse()
-		Dim b = Browser.Open("/002/GeneralFeatures/Exporting/Default.aspx")
+		Dim b = Tests.Browser.Open("/002/GeneralFeatures/Exporting/Default.aspx")
 		Click(b, "&gt;")
 		Dim page2 = b.Rows("RadGrid1")
 		b.Submit("Button1")
 		StringAssert.StartsWith("<html><body><table", b.Html)
 		Assert.AreEqual(page2, b.Rows("RadGrid1_ctl00_Table"))
-		b = Browser.Open("/002/GeneralFeatures/Exporting/Default.aspx")
+		b = Tests.Browser.Open("/002/GeneralFeatures/Exporting/Default.aspx")
 		b.Submit("Button2", New Dictionary(Of String, String) From {{"CheckBox1", "on"}})
 		Assert.AreEqual(30, b.Rows("RadGrid1_ctl00_Table").Count)
 	End Sub

@@ -27,7 +27,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub PagingMovesEachGridAndFiltersTheContactsByLetter()
-		Dim browser = Browser.Open("/002/GeneralFeatures/Paging/Default.aspx")
+		Dim browser = Tests.Browser.Open("/002/GeneralFeatures/Paging/Default.aspx")
 		Click(browser, "RadGrid1", "3")
 		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0))
 		Click(browser, "RadGrid2", "2")
@@ -47,7 +47,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub PagerTemplateMovesToTheTypedPage()
-		Dim browser = Browser.Open("/002/Programming/PagerTemplate/Default.aspx")
+		Dim browser = Tests.Browser.Open("/002/Programming/PagerTemplate/Default.aspx")
 		EnterPage(browser, "RadGrid1", "tbPageNumber", "Go", "3")
 		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0))
 		EnterPage(browser, "RadGrid1", "tbPageNumber", "Go", "three")
@@ -60,7 +60,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub SliderPagesByIdRangeThenByTheGrid()
-		Dim browser = Browser.Open("/002/Programming/Slider/Default.aspx")
+		Dim browser = Tests.Browser.Open("/002/Programming/Slider/Default.aspx")
 		Dim list = browser.Fields.Find(Function(f) f.Key.EndsWith("$PageList")).Key
 		browser.PostBack(list, "", New Dictionary(Of String, String) From {{list, "3"}})
 		' page 3 of 15 rows asks for IDs 30 to 45 and shows 15 of them: ID 30 is order 10255, product 57
@@ -77,7 +77,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub SeoPagingPagesEachGridOnItsOwn()
-		Dim browser = Browser.Open("/002/Programming/SEOPaging/Default.aspx")
+		Dim browser = Tests.Browser.Open("/002/Programming/SEOPaging/Default.aspx")
 		Click(browser, "RadGrid2", "3")
 		Assert.AreEqual({"10255", "1"}, browser.Rows("RadGrid2")(0).Take(2).ToArray())
 		Assert.AreEqual({"10248", "2"}, browser.Rows("RadGrid1")(0).Take(2).ToArray())
@@ -85,7 +85,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub VirtualScrollPagingFetchesEachPageByIdRange()
-		Dim browser = Browser.Open("/002/AJAX/VirtualScrollPaging/Default.aspx")
+		Dim browser = Tests.Browser.Open("/002/AJAX/VirtualScrollPaging/Default.aspx")
 		StringAssert.EndsWith("of 60", browser.Rows("RadGrid1")(50)(0))
 		Click(browser, "RadGrid1", "&gt;")
 		' IDs 50 to 100 asked, the first 50 shown: ID 50 is order 10260, product 43
@@ -96,7 +96,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub MigrationPagesTheDataGridAndBothGrids()
-		Dim browser = Browser.Open("/002/GeneralFeatures/Migration/Default.aspx")
+		Dim browser = Tests.Browser.Open("/002/GeneralFeatures/Migration/Default.aspx")
 		Click(browser, "DataGrid1", "&gt;")
 		Assert.AreEqual("ELBEH", browser.Rows("DataGrid1")(1)(0))
 		Click(browser, "RadGrid1", "&gt;")
@@ -108,7 +108,7 @@ Public Class PagingTests
 
 	<Test>
 	Public Sub SimpleBindingPagesAndSortsThroughItsHandlers()
-		Dim browser = Browser.Open("/002/Programming/SimpleBinding/Default.aspx")
+		Dim browser = Tests.Browser.Open("/002/Programming/SimpleBinding/Default.aspx")
 		Click(browser, "RadGrid1", "&gt;")
 		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
 		Click(browser, "RadGrid1", "ContactName")
