@@ -196,7 +196,7 @@ namespace Telerik.WebControls
 			if (OwnerGrid != null) OwnerGrid.RequiresBinding = true;
 		}
 
-		internal void SetIndex(List<int> set, int index, bool on, string key)
+		internal void SetIndex(List<int> set, int index, bool on)
 		{
 			if (on && !set.Contains(index)) set.Add(index);
 			if (!on) set.Remove(index);

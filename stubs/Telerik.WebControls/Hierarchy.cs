@@ -86,8 +86,8 @@ namespace Telerik.WebControls
 			foreach (KeyValuePair<bool, int[]> path in PendingPaths)
 			{
 				int[] indexes = path.Value;
-				if (indexes.Length == 1) SetIndex(path.Key ? SelectedIndexSet : EditIndexSet, indexes[0], true, null);
-				else SetIndex(ExpandedIndexSet, indexes[0], true, null);
+				if (indexes.Length == 1) SetIndex(path.Key ? SelectedIndexSet : EditIndexSet, indexes[0], true);
+				else SetIndex(ExpandedIndexSet, indexes[0], true);
 			}
 		}
 

@@ -27,7 +27,7 @@ namespace Telerik.WebControls
 		public bool Edit
 		{
 			get { return ItemIndex >= 0 && OwnerTableView.EditIndexSet.Contains(ItemIndex); }
-			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.EditIndexSet, ItemIndex, value, "EditIndexes"); }
+			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.EditIndexSet, ItemIndex, value); }
 		}
 
 		public virtual bool IsInEditMode { get { return false; } }
@@ -35,13 +35,13 @@ namespace Telerik.WebControls
 		public bool Selected
 		{
 			get { return ItemIndex >= 0 && OwnerTableView.SelectedIndexSet.Contains(ItemIndex); }
-			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.SelectedIndexSet, ItemIndex, value, "SelectedIndexes"); }
+			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.SelectedIndexSet, ItemIndex, value); }
 		}
 
 		public virtual bool Expanded
 		{
 			get { return ItemIndex >= 0 && OwnerTableView.ExpandedIndexSet.Contains(ItemIndex); }
-			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.ExpandedIndexSet, ItemIndex, value, "ExpandedIndexes"); }
+			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.ExpandedIndexSet, ItemIndex, value); }
 		}
 
 		/// <summary>The cell of the column with this UniqueName.</summary>
