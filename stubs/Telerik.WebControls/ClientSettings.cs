@@ -20,6 +20,11 @@ namespace Telerik.WebControls
 				GridStateObject.WriteJson(properties, key, ViewState[key]);
 				properties.Append(',');
 			}
+			if (_master.GroupLoadMode == GridGroupLoadMode.Client)
+			{
+				GridStateObject.WriteJson(properties, "GroupLoadMode", GridGroupLoadMode.Client);
+				properties.Append(',');
+			}
 			settings.Insert(1, properties.ToString());
 		}
 	}

@@ -142,9 +142,19 @@ namespace Telerik.WebControls
 
 		public override void InitializeCell(TableCell cell, GridItem item)
 		{
-			if (item is GridDataItem && item.OwnerTableView.DetailTables.Count > 0)
-				cell.Controls.Add(new LinkButton { Text = item.Expanded ? "-" : "+", CommandName = "ExpandCollapse", CausesValidation = false });
+			if (item is GridDataItem && item.OwnerTableView.HasDetails(item))
+				cell.Controls.Add(new ExpandButton { CommandName = "ExpandCollapse", CausesValidation = false });
 			else base.InitializeCell(cell, item);
+		}
+
+		/// <summary>Shows "-" while its item is expanded, "+" otherwise.</summary>
+		private class ExpandButton : LinkButton
+		{
+			protected override void Render(HtmlTextWriter writer)
+			{
+				Text = ((GridItem)NamingContainer).Expanded ? "-" : "+";
+				base.Render(writer);
+			}
 		}
 	}
 

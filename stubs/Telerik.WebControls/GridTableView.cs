@@ -155,7 +155,7 @@ namespace Telerik.WebControls
 			get
 			{
 				var list = new List<GridColumn>(Columns);
-				if (DetailTables.Count > 0 && !list.Exists(c => c is GridExpandColumn)) list.Insert(0, ExpandColumn);
+				if ((DetailTables.Count > 0 || IsSelfReferencing) && !list.Exists(c => c is GridExpandColumn)) list.Insert(0, ExpandColumn);
 				list.AddRange(_autoColumns);
 				return list;
 			}
@@ -232,6 +232,7 @@ namespace Telerik.WebControls
 				rows = rows.GetRange(Math.Min(first, rows.Count), Math.Max(0, Math.Min(PageSize, rows.Count - first)));
 			}
 			ApplyPendingPaths();
+			FindItemsWithChildren(data, rows);
 			_persisted = DataSourcePersistenceMode == GridDataSourcePersistenceMode.ViewState ? GridData.Save(data, rows, total) : null;
 			// without persistence each postback binds the items again, so they keep nothing either
 			_table.EnableViewState = _persisted != null;
@@ -272,7 +273,7 @@ namespace Telerik.WebControls
 				var item = new GridDataItem(this, i, i % 2 == 0 ? GridItemType.Item : GridItemType.AlternatingItem);
 				_dataItems.Add(item);
 				CreateItem(item, rows[i], dataBind);
-				if (!shown) item.Visible = false;
+				if (!shown) HideInCollapsedGroup(item);
 				CreateEditFormItem(item, rows[i], dataBind);
 			}
 			if (ShowFooter) CreateItem(new GridFooterItem(this), null, dataBind);
@@ -341,15 +342,19 @@ namespace Telerik.WebControls
 			base.TrackViewState();
 			foreach (IStateManager style in _styles) style.TrackViewState();
 			((IStateManager)_pagerStyle).TrackViewState();
+			foreach (GridTableView template in _detailTables) template.TrackViewState();
 		}
 
+		/// <summary>Also keeps what the page set on the detail table templates (their styles, settings).</summary>
 		protected override object SaveViewState()
 		{
 			var styles = new object[_styles.Length + 1];
 			for (int i = 0; i < _styles.Length; i++) styles[i] = ((IStateManager)_styles[i]).SaveViewState();
 			styles[_styles.Length] = ((IStateManager)_pagerStyle).SaveViewState();
+			var templates = new object[_detailTables.Count];
+			for (int i = 0; i < templates.Length; i++) templates[i] = _detailTables[i].SaveViewState();
 			return new object[] { base.SaveViewState(), styles, _sortExpressions.Save(), _groupByExpressions.Save(),
-				EditIndexSet.ToArray(), SelectedIndexSet.ToArray(), ExpandedIndexSet.ToArray(), _persisted };
+				EditIndexSet.ToArray(), SelectedIndexSet.ToArray(), ExpandedIndexSet.ToArray(), _persisted, templates };
 		}
 
 		protected override void LoadViewState(object savedState)
@@ -366,6 +371,8 @@ namespace Telerik.WebControls
 			SelectedIndexSet.Clear(); SelectedIndexSet.AddRange((int[])state[5]);
 			ExpandedIndexSet.Clear(); ExpandedIndexSet.AddRange((int[])state[6]);
 			_persisted = state[7];
+			var templates = (object[])state[8];
+			for (int i = 0; i < templates.Length && i < _detailTables.Count; i++) _detailTables[i].LoadViewState(templates[i]);
 			if (_persisted != null && OwnerGrid != null)
 			{
 				int total;

@@ -12,6 +12,8 @@ using System.Web.UI.WebControls;
 
 namespace Telerik.WebControls
 {
+	public enum GridGroupLoadMode { Server, Client }
+
 	public partial class GridTableView
 	{
 		/// <summary>The group-by fields in order of the groups, ahead of the sort string.</summary>
@@ -46,7 +48,8 @@ namespace Telerik.WebControls
 				{
 					int end = index + 1;
 					while (end < rows.Count && GroupKey(rows[end], level) == key) end++;
-					var item = new GridGroupHeaderItem(this) { GroupKey = key, Visible = shown };
+					var item = new GridGroupHeaderItem(this) { GroupKey = key };
+					if (!shown) HideInCollapsedGroup(item);
 					var cell = new TableCell { ColumnSpan = VisibleColumnCount };
 					if (level > 0) cell.Style["padding-left"] = (level * 20) + "px";
 					cell.Controls.Add(new LinkButton { Text = item.Expanded ? "-" : "+", CommandName = "ExpandCollapse", CausesValidation = false });
@@ -100,6 +103,15 @@ namespace Telerik.WebControls
 					foreach (object value in values) if (best == null || Comparer.Default.Compare(value, best) * sign > 0) best = value;
 					return best;
 			}
+		}
+
+		public GridGroupLoadMode GroupLoadMode { get { return Own("GroupLoadMode", GridGroupLoadMode.Server); } set { ViewState["GroupLoadMode"] = value; } }
+
+		/// <summary>An item of a collapsed group is sent hidden in client load mode, and left out otherwise.</summary>
+		private void HideInCollapsedGroup(GridItem item)
+		{
+			if (GroupLoadMode == GridGroupLoadMode.Client) item.Style["display"] = "none";
+			else item.Visible = false;
 		}
 
 		/// <summary>Groups keep the state they were given; the others follow GroupsDefaultExpanded.</summary>
@@ -187,18 +199,36 @@ namespace Telerik.WebControls
 			view.Rebind();
 		}
 
-		/// <summary>The panel above the table listing the master table's groupings, with the panel's styles.</summary>
+		/// <summary>Removes the master table's grouping at that place: GroupsChanging sees it first.</summary>
+		private void Ungroup(int index)
+		{
+			GridGroupByExpressionCollection expressions = _master.GroupByExpressions;
+			if (index < 0 || index >= expressions.Count) return;
+			var args = new GridGroupsChangingEventArgs(_master, GridGroupsChangingAction.Ungroup, expressions[index]);
+			RaiseGroupsChanging(args);
+			if (args.Canceled) return;
+			expressions.RemoveAt(index);
+			_master.Rebind();
+		}
+
+		/// <summary>The panel above the table listing the master table's groupings, each with a button that
+		/// ungroups it (a postback to the grid, "Ungroup:" and its place), with the panel's styles.</summary>
 		private void RenderGroupPanel(HtmlTextWriter writer)
 		{
 			RenderStyled(writer, GroupPanel.PanelStyle, "GroupPanel_" + Skin);
 			writer.RenderBeginTag(HtmlTextWriterTag.Div);
-			foreach (GridGroupByExpression expression in _master.GroupByExpressions)
+			GridGroupByExpressionCollection expressions = _master.GroupByExpressions;
+			for (int i = 0; i < expressions.Count; i++)
 			{
 				var names = new List<string>();
-				foreach (GridGroupByField field in expression.GroupByFields) names.Add(field.FieldName);
+				foreach (GridGroupByField field in expressions[i].GroupByFields) names.Add(field.FieldName);
 				RenderStyled(writer, GroupPanel.PanelItemsStyle, "GroupPanelItems_" + Skin);
 				writer.RenderBeginTag(HtmlTextWriterTag.Span);
-				writer.WriteEncodedText(string.Join(", ", names.ToArray()));
+				writer.WriteEncodedText(string.Join(", ", names.ToArray()) + " ");
+				writer.AddAttribute(HtmlTextWriterAttribute.Href, Page.ClientScript.GetPostBackClientHyperlink(this, "Ungroup:" + i, true));
+				writer.RenderBeginTag(HtmlTextWriterTag.A);
+				writer.Write("Ungroup");
+				writer.RenderEndTag();
 				writer.RenderEndTag();
 			}
 			writer.RenderEndTag();

@@ -47,6 +47,26 @@ namespace Telerik.WebControls
 		public GridSelfHierarchySettings SelfHierarchySettings { get { return Template != null ? Template.SelfHierarchySettings : _selfHierarchy; } }
 
 		public GridChildLoadMode HierarchyLoadMode { get { return Setting("HierarchyLoadMode", GridChildLoadMode.ServerOnDemand); } set { ViewState["HierarchyLoadMode"] = value; } }
+		public bool HierarchyDefaultExpanded { get { return Setting("HierarchyDefaultExpanded", false); } set { ViewState["HierarchyDefaultExpanded"] = value; } }
+
+		/// <summary>In a self-referencing view, the indexes of the items that have rows under them.</summary>
+		private int[] ItemsWithChildren { get { return (int[])ViewState["ItemsWithChildren"] ?? new int[0]; } set { ViewState["ItemsWithChildren"] = value; } }
+
+		/// <summary>Whether the item has detail tables or, in a self-referencing view, rows under it.</summary>
+		internal bool HasDetails(GridItem item)
+		{
+			return DetailTables.Count > 0 || (IsSelfReferencing && Array.IndexOf(ItemsWithChildren, item.ItemIndex) >= 0);
+		}
+
+		/// <summary>Notes which of the rows shown have rows under them in the whole self-referencing table.</summary>
+		private void FindItemsWithChildren(DataTable data, List<DataRowView> rows)
+		{
+			if (!IsSelfReferencing) return;
+			var found = new List<int>();
+			for (int i = 0; i < rows.Count; i++)
+				if (data.Select(SelfHierarchySettings.ParentKeyName + " = " + Literal(rows[i][SelfHierarchySettings.KeyName])).Length > 0) found.Add(i);
+			ItemsWithChildren = found.ToArray();
+		}
 
 		private TableItemStyle[] Styles { get { return Template != null ? Template.Styles : _styles; } }
 
@@ -87,26 +107,51 @@ namespace Telerik.WebControls
 			{
 				int[] indexes = path.Value;
 				if (indexes.Length == 1) SetIndex(path.Key ? SelectedIndexSet : EditIndexSet, indexes[0], true);
-				else SetIndex(ExpandedIndexSet, indexes[0], true);
+				else SetIndex(ExpandedIndexSet, indexes[0], !HierarchyDefaultExpanded);
 			}
 		}
 
-		/// <summary>Adds the row holding an item's detail tables under it, where the item is expanded (or always, for client load mode).</summary>
+		/// <summary>Adds the row that holds an item's detail tables under it: shown with them where the item is
+		/// expanded, hidden with them in client load mode, and left out of the output otherwise.</summary>
 		private void CreateNestedViews(GridDataItem item, bool dataBind)
 		{
-			if (dataBind && IsSelfReferencing && _fullData != null)
-			{
-				object key = DataBinder.Eval(item.DataItem, SelfHierarchySettings.KeyName);
-				if (_fullData.Select(SelfHierarchySettings.ParentKeyName + " = " + Literal(key)).Length > 0) item.Expanded = true;
-			}
-			bool client = HierarchyLoadMode == GridChildLoadMode.Client && DetailTables.Count > 0;
-			if (!item.Expanded && !client) return;
-			if (DetailTables.Count == 0 && !IsSelfReferencing) return;
+			if (!HasDetails(item)) return;
 			var nested = new GridNestedViewItem(this, item.ItemIndex);
-			var cell = new TableCell { ColumnSpan = RenderColumns.FindAll(c => c.Visible).Count };
-			nested.AddCell(null, cell);
-			if (!item.Expanded) nested.Style["display"] = "none";
+			nested.AddCell(null, new TableCell { ColumnSpan = RenderColumns.FindAll(c => c.Visible).Count });
 			AddRow(nested);
+			if (item.Expanded || ClientLoaded) CreateDetailViews(nested, item, dataBind);
+			ShowNestedViews(nested, item.Expanded);
+		}
+
+		private bool ClientLoaded { get { return HierarchyLoadMode == GridChildLoadMode.Client && DetailTables.Count > 0; } }
+
+		private void ShowNestedViews(GridNestedViewItem nested, bool expanded)
+		{
+			nested.Visible = expanded || ClientLoaded;
+			if (expanded) nested.Style.Remove("display");
+			else nested.Style["display"] = "none";
+		}
+
+		/// <summary>Expands or collapses one item; the detail tables under the other items keep their state.</summary>
+		internal void ToggleExpanded(GridDataItem item)
+		{
+			item.Expanded = !item.Expanded;
+			int index = _table.Rows.GetRowIndex(item) + 1;
+			var nested = index < _table.Rows.Count ? _table.Rows[index] as GridNestedViewItem : null;
+			if (nested == null) return;
+			TableCell cell = nested.Cells[0];
+			if (!item.Expanded && !ClientLoaded) cell.Controls.Clear();
+			if (item.Expanded && !cell.HasControls())
+			{
+				OwnerGrid.RaiseNeedDataSource(true);
+				CreateDetailViews(nested, item, true);
+			}
+			ShowNestedViews(nested, item.Expanded);
+		}
+
+		/// <summary>A copy of each detail table (and, when self-referencing, of this view) under the item.</summary>
+		private void CreateDetailViews(GridNestedViewItem nested, GridDataItem item, bool dataBind)
+		{
 			var templates = new List<GridTableView>(DetailTables);
 			if (IsSelfReferencing) templates.Add(Template ?? this);
 			for (int t = 0; t < templates.Count; t++)
@@ -115,7 +160,7 @@ namespace Telerik.WebControls
 				view.OwnerGrid = OwnerGrid;
 				view.ParentTableView = this;
 				view.ParentItem = item;
-				cell.Controls.Add(view);
+				nested.Cells[0].Controls.Add(view);
 				foreach (KeyValuePair<bool, int[]> path in PendingPaths)
 					if (path.Value.Length > 2 && path.Value[0] == item.ItemIndex && path.Value[1] == t)
 					{
@@ -126,7 +171,7 @@ namespace Telerik.WebControls
 				if (!dataBind) continue;
 				if (IsSelfReferencing && t == templates.Count - 1)
 				{
-					view.DataSource = _fullData;
+					view.DataSource = _fullData ?? OwnerGrid.MasterTableView.DataSource;
 					view.FilterExpression = SelfHierarchySettings.ParentKeyName + " = " + Literal(DataBinder.Eval(item.DataItem, SelfHierarchySettings.KeyName));
 				}
 				else view.PrepareDetailSource();

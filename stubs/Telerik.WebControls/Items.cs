@@ -32,16 +32,25 @@ namespace Telerik.WebControls
 
 		public virtual bool IsInEditMode { get { return false; } }
 
+		/// <summary>Selecting an item of a grid without multi-row selection clears the others, in every table.</summary>
 		public bool Selected
 		{
 			get { return ItemIndex >= 0 && OwnerTableView.SelectedIndexSet.Contains(ItemIndex); }
-			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.SelectedIndexSet, ItemIndex, value); }
+			set
+			{
+				if (ItemIndex < 0) return;
+				RadGrid grid = OwnerTableView.OwnerGrid;
+				if (value && grid != null && !grid.AllowMultiRowSelection)
+					foreach (GridItem item in grid.MasterTableView.AllDataItems()) item.Selected = false;
+				OwnerTableView.SetIndex(OwnerTableView.SelectedIndexSet, ItemIndex, value);
+			}
 		}
 
+		/// <summary>The view keeps the items whose state differs from its HierarchyDefaultExpanded.</summary>
 		public virtual bool Expanded
 		{
-			get { return ItemIndex >= 0 && OwnerTableView.ExpandedIndexSet.Contains(ItemIndex); }
-			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.ExpandedIndexSet, ItemIndex, value); }
+			get { return ItemIndex >= 0 && OwnerTableView.ExpandedIndexSet.Contains(ItemIndex) != OwnerTableView.HierarchyDefaultExpanded; }
+			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.ExpandedIndexSet, ItemIndex, value != OwnerTableView.HierarchyDefaultExpanded); }
 		}
 
 		/// <summary>The cell of the column with this UniqueName.</summary>

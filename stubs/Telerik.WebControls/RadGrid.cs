@@ -248,12 +248,11 @@ namespace Telerik.WebControls
 					if (!e.Canceled) { view.IsItemInserted = false; view.Rebind(); }
 					break;
 				case "ExpandCollapse":
-					e.Item.Expanded = !e.Item.Expanded;
-					view.Rebind();
+					if (e.Item is GridDataItem) view.ToggleExpanded((GridDataItem)e.Item);
+					else { e.Item.Expanded = !e.Item.Expanded; view.Rebind(); }
 					break;
 				case "GroupByColumn": GroupByColumn(e, view); break;
 				case "Select":
-					if (!AllowMultiRowSelection) foreach (GridItem item in view.Items) item.Selected = false;
 					e.Item.Selected = true;
 					Raise(SelectedIndexChangedKey, EventArgs.Empty);
 					break;
@@ -311,8 +310,12 @@ namespace Telerik.WebControls
 			view.Rebind();
 		}
 
-		/// <summary>Postbacks aimed at the grid itself; the pages read their arguments after the grid.</summary>
-		protected virtual void RaisePostBackEvent(string eventArgument) { }
+		/// <summary>Postbacks aimed at the grid itself: the group panel's "Ungroup:n"; the pages read the other arguments after the grid.</summary>
+		protected virtual void RaisePostBackEvent(string eventArgument)
+		{
+			int index;
+			if (eventArgument.StartsWith("Ungroup:") && int.TryParse(eventArgument.Substring(8), out index)) Ungroup(index);
+		}
 
 		void IPostBackEventHandler.RaisePostBackEvent(string eventArgument) { RaisePostBackEvent(eventArgument); }
 

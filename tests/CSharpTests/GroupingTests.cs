@@ -65,7 +65,8 @@ namespace CSharpTests
             Assert.AreEqual(new[] { "- Country: Austria", "- City: Graz", "ALPEN", "- Country: Brazil", "- City: Rio de Janeiro", "JARDI", "- City: Sao Paulo" }, rows.Take(7).Select(r => r[0]));
             CollectionAssert.AreEquivalent(new[] { "ANDES", "RIOSU" }, rows.Skip(7).Take(2).Select(r => r[0]));
             Assert.AreEqual("- Country: Canada", rows[9][0]);
-            StringAssert.Contains("<span class=\"GroupPanelItems_Default\">Country</span><span class=\"GroupPanelItems_Default\">City</span>", browser.Html);
+            StringAssert.Contains("\"GroupLoadMode\":\"Client\"", browser.Html);
+            StringAssert.IsMatch("<span class=\"GroupPanelItems_Default\">Country <a[^>]*>Ungroup</a></span><span class=\"GroupPanelItems_Default\">City <a", browser.Html);
         }
 
         [Test]
@@ -75,7 +76,10 @@ namespace CSharpTests
             browser.Get("/003/GroupBy/OutlookStyle/DefaultCS.aspx");
             var countries = Groups(browser, "Country", 1);
             Assert.AreEqual(new[] { 1, 3, 2, 4, 4, 2, 2, 3, 1, 4, 4 }, countries.Select(g => g.Value.Count));
-            StringAssert.Contains(">Country</span>", browser.Html);
+            var ungroup = Regex.Match(browser.Html, ">Country <a href=\"javascript:__doPostBack\\(&#39;([^&]+)&#39;,&#39;([^&]+)&#39;\\)");
+            browser.PostBack(ungroup.Groups[1].Value, ungroup.Groups[2].Value);
+            Assert.AreEqual(30, browser.Rows("RadGrid1").Count);
+            StringAssert.DoesNotContain("GroupPanelItems_Default", browser.Html);
         }
     }
 }

@@ -59,6 +59,10 @@ namespace CSharpTests
                 Assert.AreEqual("ANDES", orders[1][2]);
                 Assert.AreEqual(Detail(browser, 1).Where(r => r[0] != "").First(), Selected(browser));
                 Assert.AreEqual(orders[1][1], Selected(browser)[0]);
+                // expanding another customer keeps the open order and the selected line
+                var selectedLine = Selected(browser);
+                browser.PostBack(browser.LinkTarget("ELBEH", "+"), "");
+                Assert.AreEqual(selectedLine, Selected(browser));
             }
         }
 
@@ -87,6 +91,10 @@ namespace CSharpTests
             var lines = Detail(browser);
             Assert.Greater(lines.Count, 1);
             Assert.IsTrue(lines.All(r => r[0] == "ALPEN"));
+            // a detail level's colours outlive the next postback
+            browser.Submit("btnApply", new Dictionary<string, string> { { "DropDownList1", "OrderDetails" }, { "DropDownList4", "ItemStyle" }, { "ColorPicker1", "Blue" }, { "ColorPicker2", "White" } });
+            browser.Submit("Button1");
+            StringAssert.Contains("class=\"GridRow_Default\" style=\"background-color:White;color:Blue;\"", browser.Html);
         }
 
         [Test]
@@ -95,11 +103,14 @@ namespace CSharpTests
             var browser = new Browser();
             browser.Get("/003/Programming/WebMail/DefaultCS.aspx");
             StringAssert.IsMatch("class=\"SelectedRow_Default\">\\s*<td>.*?>Inbox</a>", browser.Html);
-            StringAssert.IsMatch("(?s)>Inbox</a>.*?<td>Customers</td>.*?<td>Suppliers</td>", browser.Html);
+            StringAssert.IsMatch("(?s)>Inbox</a>.*?>Customers</a>.*?>Suppliers</a>", browser.Html);
             Assert.AreEqual(10, browser.Rows("RadGrid1").Count(r => r.Length == 4));
             browser.PostBack(browser.LinkTarget("Junk E-mail", "Junk E-mail"), "");
             Assert.AreEqual(2, browser.Rows("RadGrid1").Count(r => r.Length == 4));
+            browser.PostBack(browser.LinkTarget("Customers", "Customers"), "");
+            CollectionAssert.AreEquivalent(new[] { "Felix Wagner", "Beatriz Souza", "Pablo Navarro" }, browser.Rows("RadGrid1").Where(r => r.Length == 4).Select(r => r[1]));
             browser.PostBack("GoToInbox", "");
+            Assert.AreEqual(1, Regex.Matches(browser.Html, "class=\"SelectedRow_Default\"").Count);
             var rows = browser.Rows("RadGrid1").Where(r => r.Length == 4).ToList();
             Assert.AreEqual("Greta Hofer", rows[0][1]);
             var box = Regex.Match(browser.Html, "name=\"(RadGrid1\\$ctl00\\$ctl03\\$CheckBox1)\"").Groups[1].Value;

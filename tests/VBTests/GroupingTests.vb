@@ -37,7 +37,7 @@ Public Class GroupingTests
 	End Function
 
 	Private Shared Function PanelItems(browser As Browser) As String()
-		Return Regex.Matches(browser.Html, "<span class=""GroupPanelItems_Default"">([^<]*)</span>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+		Return Regex.Matches(browser.Html, "<span class=""GroupPanelItems_Default"">([^<]*) <a").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
 	End Function
 
 	<Test>
@@ -91,6 +91,11 @@ Public Class GroupingTests
 		browser.Get("/002/GroupBy/GroupLoadModeClient/default.aspx")
 		Assert.AreEqual(11, AssertGroups(browser.Rows("RadGrid1"), {"Country", "City"}, {1, 2}).Count)
 		Assert.AreEqual({"Country", "City"}, PanelItems(browser))
+		StringAssert.Contains("""GroupLoadMode"":""Client""", browser.Html)
+		' a collapsed group's two cities and three customers are sent hidden
+		browser.PostBack(Target(browser, "{0}"">-</a> Country: Brazil"), "")
+		Assert.AreEqual(11 + 22 + 30, browser.Rows("RadGrid1").Count)
+		Assert.AreEqual(5, Regex.Matches(browser.Html, "style=""display:none;""").Count)
 	End Sub
 
 	<Test>
@@ -102,6 +107,10 @@ Public Class GroupingTests
 		browser.PostBack(Target(browser, "title=""Group by City"" href=""javascript:{0}"""), "")
 		AssertGroups(browser.Rows("RadGrid1"), {"Country", "City"}, {1, 2})
 		Assert.AreEqual({"Country", "City"}, PanelItems(browser))
+		Dim ungroup = Regex.Match(browser.Html, ">Country <a href=""javascript:__doPostBack\(&#39;([^&]+)&#39;,&#39;([^&]+)&#39;\)")
+		browser.PostBack(ungroup.Groups(1).Value, ungroup.Groups(2).Value)
+		AssertGroups(browser.Rows("RadGrid1"), {"City"}, {2})
+		Assert.AreEqual({"City"}, PanelItems(browser))
 	End Sub
 
 End Class

@@ -62,6 +62,11 @@ Public Class HierarchyTests
 		Assert.AreEqual("ANDES", orders(1)(2))
 		Assert.AreEqual(Detail(browser, 1)(1), Selected(browser))
 		Assert.AreEqual(orders(1)(1), Selected(browser)(0))
+		' expanding another customer leaves the open order and its selected line as they are
+		Dim selectedLine = Selected(browser)
+		browser.PostBack(browser.LinkTarget("ELBEH", "+"), "")
+		Assert.AreEqual(selectedLine, Selected(browser))
+		Assert.AreEqual(3, Regex.Matches(browser.Html, "_Detail0_Table""").Count)
 	End Sub
 
 	<Test>
@@ -71,6 +76,8 @@ Public Class HierarchyTests
 		Assert.AreEqual({"10279", "9", "27.4", "19", "0.125"}, Selected(browser))
 		Dim box = Regex.Match(browser.Html, "name=""([^""]+\$Detail0\$\w+\$FilterTextBox_OrderID)""").Groups(1).Value
 		browser.Submit(box.Replace("FilterTextBox_", "Filter_"), New Dictionary(Of String, String) From {{box, "10309"}})
+		Assert.AreEqual({"10309"}, Detail(browser).FindAll(Function(r) r.Length > 5 AndAlso r(1) <> "").Select(Function(r) r(1)).ToArray())
+		browser.PostBack(browser.LinkTarget("ELBEH", "+"), "")
 		Assert.AreEqual({"10309"}, Detail(browser).FindAll(Function(r) r.Length > 5 AndAlso r(1) <> "").Select(Function(r) r(1)).ToArray())
 	End Sub
 
@@ -102,6 +109,12 @@ Public Class HierarchyTests
 		Dim names = Regex.Matches(browser.Html, "<td>([^<]+)</td>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
 		Assert.AreEqual({"Beverages", "Coffee", "Espresso", "Cold Brew", "Tea", "Green Tea", "Black Tea", "Pantry"}, names.Take(8).ToArray())
 		StringAssert.Contains("<tr id=""RadGrid1_ctl00_ctl01"" class=""GridHeader_Default"" style=""display:none;"">", browser.Html)
+		' Coffee collapses, and stays so while its sibling Tea closes and opens again
+		browser.PostBack(browser.LinkTarget("Coffee", "-"), "")
+		browser.PostBack(browser.LinkTarget("Tea", "-"), "")
+		browser.PostBack(browser.LinkTarget("Tea", "+"), "")
+		names = Regex.Matches(browser.Html, "<td>([^<]+)</td>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+		Assert.AreEqual({"Beverages", "Coffee", "Tea", "Green Tea", "Black Tea", "Pantry"}, names.Take(6).ToArray())
 	End Sub
 
 	<Test>
@@ -113,6 +126,10 @@ Public Class HierarchyTests
 		Assert.IsTrue(lines.TrueForAll(Function(r) r(0) = "ALPEN"))
 		browser.Submit("btnApply", New Dictionary(Of String, String) From {{"DropDownList1", "Customers"}, {"DropDownList4", "ItemStyle"}, {"ColorPicker1", "Red"}, {"ColorPicker2", "Yellow"}})
 		StringAssert.Contains("class=""GridRow_Default"" style=""background-color:Yellow;color:Red;""", browser.Html)
+		' a detail level's colours outlive the next postback too
+		browser.Submit("btnApply", New Dictionary(Of String, String) From {{"DropDownList1", "OrderDetails"}, {"DropDownList4", "ItemStyle"}, {"ColorPicker1", "Blue"}, {"ColorPicker2", "White"}})
+		browser.Submit("Button1")
+		StringAssert.Contains("class=""GridRow_Default"" style=""background-color:White;color:Blue;""", browser.Html)
 	End Sub
 
 End Class

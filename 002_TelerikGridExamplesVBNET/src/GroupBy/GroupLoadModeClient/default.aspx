@@ -6,7 +6,7 @@
 <body>
 	<form id="Form1" runat="server">
 		<radG:RadGrid ID="RadGrid1" runat="server" ShowGroupPanel="True">
-			<MasterTableView>
+			<MasterTableView GroupLoadMode="Client">
 				<GroupByExpressions>
 					<radG:GridGroupByExpression>
 						<SelectFields><radG:GridGroupByField FieldName="Country" /></SelectFields>

@@ -6,7 +6,7 @@
 <body>
 	<form id="Form1" runat="server">
 		<radG:RadGrid ID="RadGrid1" runat="server">
-			<MasterTableView>
+			<MasterTableView HierarchyDefaultExpanded="True">
 				<SelfHierarchySettings KeyName="ID" ParentKeyName="ParentID" />
 			</MasterTableView>
 		</radG:RadGrid>

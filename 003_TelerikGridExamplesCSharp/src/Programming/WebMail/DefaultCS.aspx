@@ -16,13 +16,16 @@
 				<DetailTables>
 					<radG:GridTableView DataMember="SubFolders" AutoGenerateColumns="False">
 						<Columns>
-							<radG:GridBoundColumn DataField="FolderName" UniqueName="FolderName" />
+							<radG:GridBoundColumn DataField="SubFolderID" UniqueName="SubFolderID" Visible="False" />
+							<radG:GridBoundColumn DataField="ParentFolder" UniqueName="ParentFolder" Visible="False" />
+							<radG:GridBoundColumn DataField="FolderName" UniqueName="FolderName" Visible="False" />
+							<radG:GridTemplateColumn UniqueName="Folder"><ItemTemplate><asp:LinkButton ID="FolderLink" runat="server" CommandName="Select" Text='<%# DataBinder.Eval(Container, "DataItem.FolderName") %>' /></ItemTemplate></radG:GridTemplateColumn>
 						</Columns>
 					</radG:GridTableView>
 				</DetailTables>
 			</MasterTableView>
 		</radG:RadGrid>
-		<radG:RadGrid ID="RadGrid1" runat="server" AllowPaging="True" PageSize="10">
+		<radG:RadGrid ID="RadGrid1" runat="server" AllowPaging="True" PageSize="10" AllowMultiRowSelection="True">
 			<MasterTableView AutoGenerateColumns="False" DataKeyNames="MailID">
 				<Columns>
 					<radG:GridTemplateColumn UniqueName="CheckBoxColumn">
