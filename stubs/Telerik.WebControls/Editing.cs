@@ -67,8 +67,8 @@ namespace Telerik.WebControls
 		}
 
 		/// <summary>
-		/// An insert item in place keeps its cells as a row; otherwise the cells are hidden and one cell
-		/// holds the form. A generated form takes the editable columns' cells (the item's cells by
+		/// An insert item in place keeps its cells as a row; otherwise the row holds only the form's cell,
+		/// spanning the table. A generated form takes the editable columns' cells (the item's cells by
 		/// UniqueName are still those), each after its header text, ColumnNumber to a row.
 		/// </summary>
 		internal override void Arrange(int columnSpan)
@@ -76,7 +76,7 @@ namespace Telerik.WebControls
 			GridTableView view = OwnerTableView;
 			if (view.EditMode == GridEditMode.InPlace) return;
 			bool insert = this is GridEditFormInsertItem;
-			foreach (TableCell cell in Cells) cell.Visible = false;
+			Cells.Clear();
 			var form = new TableCell { ColumnSpan = columnSpan };
 			GridEditFormSettings settings = view.EditFormSettings;
 			switch (settings.EditFormType)
@@ -91,7 +91,6 @@ namespace Telerik.WebControls
 						if (bound == null || bound.ReadOnly) continue;
 						if (count++ % Math.Max(1, settings.ColumnNumber) == 0) table.Rows.Add(row = new TableRow());
 						TableCell cell = this[column.UniqueName];
-						Cells.Remove(cell);
 						cell.Visible = true;
 						row.Cells.Add(new TableCell { Text = column.HeaderText + ":" });
 						row.Cells.Add(cell);

@@ -19,11 +19,12 @@ namespace Telerik.WebControls
 			{
 				int count = view.PagerStyle.PageButtonCount;
 				int first = paging.CurrentPageIndex / count * count;
-				for (int i = first; i < Math.Min(first + count, paging.PageCount); i++)
+				// the block's numbers, with a "..." to the last page of the block before and the first page of the block after
+				for (int i = Math.Max(first - 1, 0); i <= Math.Min(first + count, paging.PageCount - 1); i++)
 				{
 					cell.Controls.Add(new LiteralControl(" "));
 					if (i == paging.CurrentPageIndex) cell.Controls.Add(new Label { Text = (i + 1).ToString(), CssClass = "CurrentPage" });
-					else cell.Controls.Add(Button((i + 1).ToString(), (i + 1).ToString(), true));
+					else cell.Controls.Add(Button(i < first || i == first + count ? "..." : (i + 1).ToString(), (i + 1).ToString(), true));
 				}
 				cell.Controls.Add(new LiteralControl(" "));
 			}

@@ -341,7 +341,7 @@ namespace Telerik.WebControls
 				HttpResponse response = Page.Response;
 				response.Clear();
 				response.ContentType = _export[1];
-				response.AddHeader("Content-Disposition", (_export[3] == "True" ? "inline" : "attachment") + "; filename=" + _export[0]);
+				response.AddHeader("Content-Disposition", (_export[3] == "True" ? "attachment" : "inline") + "; filename=" + _export[0]);
 				response.Write("<html><body>" + text + "</body></html>");
 				response.End();
 				return;

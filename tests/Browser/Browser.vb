@@ -23,6 +23,8 @@ Public Class Browser
 	Public Property Url As Uri
 	''' <summary>The HTTP status of the last response; error pages are read like any other.</summary>
 	Public Property StatusCode As Integer
+	''' <summary>The headers of the last response.</summary>
+	Public Property Headers As WebHeaderCollection
 	''' <summary>The markup of the last response.</summary>
 	Public Property Html As String = ""
 	''' <summary>The fields a browser would post from the last response's form, in page order.</summary>
@@ -159,6 +161,7 @@ Public Class Browser
 		Using response
 			Url = response.ResponseUri
 			StatusCode = CInt(response.StatusCode)
+			Headers = response.Headers
 			Using reader As New StreamReader(response.GetResponseStream(), Encoding.UTF8)
 				Html = reader.ReadToEnd()
 			End Using

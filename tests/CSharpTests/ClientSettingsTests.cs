@@ -80,9 +80,9 @@ namespace CSharpTests
         public void ExportAddsTheExtensionToTheFileName()
         {
             var b = Browser.Open("/003/GeneralFeatures/Exporting/DefaultCS.aspx");
-            Assert.AreEqual(new object[] { "application/msword attachment; filename=RadGridExportToWord.doc", b.Rows("RadGrid1") }, Export(b, "Button2"));
+            Assert.AreEqual(new object[] { "application/msword inline; filename=RadGridExportToWord.doc", b.Rows("RadGrid1") }, Export(b, "Button2"));
             object[] excel = Export(b, "Button1", "CheckBox1", "CheckBox2");
-            Assert.AreEqual("application/vnd.ms-excel inline; filename=RadGridExportToExcel.xls", excel[0]);
+            Assert.AreEqual("application/vnd.ms-excel attachment; filename=RadGridExportToExcel.xls", excel[0]);
             Assert.AreEqual(30, ((List<string[]>)excel[1]).Count);
         }
     }

@@ -45,6 +45,7 @@ namespace CSharpTests
             browser.Submit("btnGroupBy", new Dictionary<string, string> { { "TextBox1", "Country Group By Country" } });
             var countries = Groups(browser, "Country", 1);
             Assert.AreEqual(11, countries.Count);
+            Assert.AreEqual("- Country: Austria; SubTotal: $2,448.78", countries[0].Key);
             Assert.AreEqual(30, countries.Sum(g => g.Value.Count));
             AssertSubTotals(countries);
             browser.Submit("btnClearAll");

@@ -78,6 +78,7 @@ Public Class ClientSettingsTests
 	<Test>
 	Public Sub ColumnFormattingListsFormatTheirColumns()
 		Dim b = Tests.Browser.Open("/002/Client/ColumnFormatting/Default.aspx")
+		Assert.AreEqual({"1", "1/15/2023", "$1,250.50", "0.13", "(206) 555-0144"}, b.Rows("RadGrid1")(0), "en-US")
 		For Each pick In {"ComboDates={0:yyyy-MM-dd HH:mm}", "ComboCurrrency={0:F0}", "ComboNumber={0:E2}", "ComboTelephone={0:###-###-####}"}
 			Change(b, pick.Split("="c)(0), pick.Split("="c)(1))
 		Next
@@ -111,11 +112,13 @@ Public Class ClientSettingsTests
 		Click(b, "&gt;")
 		Dim page2 = b.Rows("RadGrid1")
 		b.Submit("Button1")
+		Assert.AreEqual("inline; filename=RadGridExportToExcel.xls", b.Headers("Content-Disposition"))
 		StringAssert.StartsWith("<html><body><table", b.Html)
 		Assert.AreEqual(page2, b.Rows("RadGrid1_ctl00_Table"))
 		b = Tests.Browser.Open("/002/GeneralFeatures/Exporting/Default.aspx")
-		b.Submit("Button2", New Dictionary(Of String, String) From {{"CheckBox1", "on"}})
+		b.Submit("Button2", New Dictionary(Of String, String) From {{"CheckBox1", "on"}, {"CheckBox2", "on"}})
 		Assert.AreEqual(30, b.Rows("RadGrid1_ctl00_Table").Count)
+		Assert.AreEqual("attachment; filename=RadGridExportToWord.doc", b.Headers("Content-Disposition"), "open in a new window")
 	End Sub
 
 End Class

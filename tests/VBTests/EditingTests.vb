@@ -26,6 +26,11 @@ Public Class EditingTests
 		Return Regex.Matches(list, "<option( selected=""selected"")? value=""[^""]*"">([^<]*)<").Cast(Of Match)().Select(Function(m) If(m.Groups(1).Success, "[" & m.Groups(2).Value & "]", m.Groups(2).Value)).ToArray()
 	End Function
 
+	' the edit form rows that hold only their form's cell, spanning the grid's columns
+	Private Shared Function FormRows(b As Browser, columns As Integer) As Integer
+		Return Regex.Matches(b.Html, "class=""GridEditForm_Default"">\s*<td colspan=""" & columns & """>").Count
+	End Function
+
 	Private Shared Function Value(b As Browser, suffix As String) As String
 		Return b.Fields.First(Function(f) f.Key.EndsWith(suffix)).Value
 	End Function
@@ -88,6 +93,7 @@ Public Class EditingTests
 		Dim b As New Browser()
 		b.Get("/002/DataEditing/MultiColumnEditForm/DefaultVB.aspx")
 		CollectionAssert.Contains(b.Rows("RadGrid1"), {"EmployeeID:", "", "LastName:", ""})
+		Assert.AreEqual(1, FormRows(b, 17))
 		Assert.AreEqual({"2", "Hayes", "Richard"}, {Value(b, "TB_EmployeeID"), Value(b, "TB_LastName"), Value(b, "TB_FirstName")})
 	End Sub
 
@@ -97,6 +103,7 @@ Public Class EditingTests
 		b.Get("/002/DataEditing/TemplateFormUpdate/Default.aspx")
 		b.PostBack(Link(b, "Edit", 1), "")
 		Assert.AreEqual("Dr.", Value(b, "ddlTOC"))
+		Assert.AreEqual(1, FormRows(b, 10))
 		b.Submit(Button(b, "Update"), Changes(Input(b, "TextBox2"), "Rick", Input(b, "ddlTOC"), "Mr."))
 		StringAssert.Contains(">Employee 2 updated<", b.Html)
 		Assert.AreEqual({"2", "Mr.", "Rick", "Hayes"}, Row(b, "2").Skip(1).Take(4).ToArray())
@@ -125,6 +132,7 @@ Public Class EditingTests
 		b.Submit(Button(b, "Update"), Changes(Input(b, "TextBox3"), "Hayes-Smith"))
 		Assert.AreEqual("Hayes-Smith", Row(b, "2")(4))
 		b.PostBack(Link(b, "Add new record"), "")
+		Assert.AreEqual(1, FormRows(b, 10), "the insert form")
 		Assert.AreEqual({"10", "Dr.", "Ann", "Lee"}, InsertAnnLee(b))
 	End Sub
 
@@ -134,6 +142,7 @@ Public Class EditingTests
 		b.Get("/002/DataEditing/UserControlAlternative/DefaultVB.aspx")
 		b.PostBack(Link(b, "Edit", 2), "")
 		Assert.AreEqual({"Julia", "Lawson", "Kirkland"}, {Value(b, "EditFormControl$TextBox2"), Value(b, "EditFormControl$TextBox3"), Value(b, "EditFormControl$TextBox5")})
+		Assert.AreEqual(1, FormRows(b, 17))
 	End Sub
 
 	<Test>

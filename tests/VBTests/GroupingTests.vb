@@ -51,6 +51,7 @@ Public Class GroupingTests
 		AssertGroups(rows, {"Country", "City"}, {1, 2})
 		Assert.AreEqual({"- City: Sao Paulo; Customers: 2"}, rows.Find(Function(r) r(0).StartsWith("- City: Sao Paulo")))
 		Assert.AreEqual(30, rows.FindAll(Function(r) r.Length > 1).Count)
+		Assert.AreEqual("$2,448.78", rows.Find(Function(r) r(0) = "ALPEN")(6))
 		browser.Submit("btnClearAll")
 		Assert.IsFalse(browser.Rows("RadGrid1").Exists(Function(r) r.Length = 1))
 	End Sub

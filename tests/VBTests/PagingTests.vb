@@ -5,11 +5,11 @@ Imports Tests
 
 Public Class PagingTests
 
-	' Clicks the link with that text inside the element (a grid), as its __doPostBack does.
-	Private Shared Sub Click(browser As Browser, element As String, text As String)
-		Dim link = Regex.Match(browser.Html, "__doPostBack\(&#39;(" & element & "\$[^&]*)&#39;,&#39;&#39;\)""[^>]*>" & Regex.Escape(text) & "</a>")
-		Assert.IsTrue(link.Success, element & ": no link " & text)
-		browser.PostBack(link.Groups(1).Value, "")
+	' Clicks the (n-th) link with that text inside the element (a grid), as its __doPostBack does.
+	Private Shared Sub Click(browser As Browser, element As String, text As String, Optional n As Integer = 0)
+		Dim links = Regex.Matches(browser.Html, "__doPostBack\(&#39;(" & element & "\$[^&]*)&#39;,&#39;&#39;\)""[^>]*>" & Regex.Escape(text) & "</a>")
+		Assert.Greater(links.Count, n, element & ": no link " & text)
+		browser.PostBack(links(n).Groups(1).Value, "")
 		Assert.AreEqual(200, browser.StatusCode)
 	End Sub
 
@@ -81,6 +81,13 @@ Public Class PagingTests
 		Click(browser, "RadGrid2", "3")
 		Assert.AreEqual({"10255", "1"}, browser.Rows("RadGrid2")(0).Take(2).ToArray())
 		Assert.AreEqual({"10248", "2"}, browser.Rows("RadGrid1")(0).Take(2).ToArray())
+		' "..." goes to the next block of page numbers (pages 11, then 21) and back to the last page of the block before (20)
+		Click(browser, "RadGrid1", "...")
+		Click(browser, "RadGrid1", "...", 1)
+		Assert.AreEqual("... 21 22 23 24 25 26 27", browser.Rows("RadGrid1").Last()(0))
+		Click(browser, "RadGrid1", "...")
+		Assert.AreEqual({"10311", "8"}, browser.Rows("RadGrid1")(0).Take(2).ToArray())
+		Assert.AreEqual("... 11 12 13 14 15 16 17 18 19 20 ...", browser.Rows("RadGrid1").Last()(0))
 	End Sub
 
 	<Test>
