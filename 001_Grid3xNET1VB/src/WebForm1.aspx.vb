@@ -2,7 +2,7 @@ Imports Telerik.WebControls
 Imports Telerik.WebControls.GridMultiCom
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Imports JetOleDb
+Imports System.Data.OleDb
 
 
 Public Class WebForm1

@@ -2,7 +2,7 @@
 
 Imports System
 Imports System.Data
-Imports JetOleDb
+Imports System.Data.OleDb
 Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls

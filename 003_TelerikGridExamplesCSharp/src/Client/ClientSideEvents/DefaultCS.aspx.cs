@@ -7,7 +7,7 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using Telerik.QuickStart;
 using Telerik.WebControls;
-using JetOleDb;
+using System.Data.OleDb;
 
 namespace Telerik.GridExamplesCSharp.Client.ClientSideEvents
 {

@@ -7,7 +7,7 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using Telerik.WebControls;
 using Telerik.QuickStart;
-using JetOleDb;
+using System.Data.OleDb;
 
 namespace Telerik.GridExamplesCSharp.Client.ColumnsReorder
 {

@@ -1,6 +1,6 @@
 Imports Telerik.WebControls
 Imports Telerik.QuickStart
-Imports JetOleDb
+Imports System.Data.OleDb
 
 
 Namespace Styles.ColorSchemes.Classic
