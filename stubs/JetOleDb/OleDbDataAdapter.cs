@@ -3,7 +3,7 @@ using System.Data.Common;
 
 namespace JetOleDb
 {
-    public sealed class OleDbDataAdapter : DbDataAdapter
-    {
-    }
+	public sealed class OleDbDataAdapter : DbDataAdapter
+	{
+	}
 }
