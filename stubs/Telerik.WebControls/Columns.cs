@@ -23,7 +23,6 @@ namespace Telerik.WebControls
 		public string UniqueName { get { return string.IsNullOrEmpty(_uniqueName) ? DefaultUniqueName : _uniqueName; } set { _uniqueName = value; } }
 		protected virtual string DefaultUniqueName { get { return GetType().Name; } }
 		public virtual string HeaderText { get; set; }
-		public string FooterText { get; set; }
 		public virtual string SortExpression { get; set; }
 		public bool Visible { get; set; }
 		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return _headerStyle; } }
@@ -45,7 +44,7 @@ namespace Telerik.WebControls
 				}
 				else cell.Text = string.IsNullOrEmpty(HeaderText) ? "&nbsp;" : HeaderText;
 			}
-			else if (item is GridFooterItem) cell.Text = string.IsNullOrEmpty(FooterText) ? "&nbsp;" : FooterText;
+			else if (item is GridFooterItem) cell.Text = "&nbsp;";
 			else if (item is GridFilteringItem) InitializeFilterCell(cell, item);
 		}
 

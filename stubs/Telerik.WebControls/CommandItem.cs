@@ -1,6 +1,5 @@
 // Part of the stand-in for the grid control library (namespace Telerik.WebControls): the command item,
-// a row above and/or below the table holding the CommandItemTemplate (or an "Add new record" button),
-// and the button column, whose buttons send their command from each data item.
+// a row above and/or below the table holding the CommandItemTemplate (or an "Add new record" button).
 using System.Web.UI;
 using System.Web.UI.WebControls;
 
@@ -10,7 +9,7 @@ namespace Telerik.WebControls
 
 	public partial class GridTableView
 	{
-		public GridCommandItemDisplay CommandItemDisplay { get { return Own("CommandItemDisplay", GridCommandItemDisplay.None); } set { ViewState["CommandItemDisplay"] = value; } }
+		public GridCommandItemDisplay CommandItemDisplay { get { return Setting("CommandItemDisplay", GridCommandItemDisplay.None); } set { ViewState["CommandItemDisplay"] = value; } }
 		[PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridCommandItem))] public ITemplate CommandItemTemplate { get; set; }
 
 		/// <summary>Creates the command item at that place (Top or Bottom) if the display asks for one there.</summary>

@@ -31,7 +31,7 @@ namespace Telerik.WebControls
 	{
 		private readonly GridEditFormSettings _editFormSettings = new GridEditFormSettings();
 
-		public GridEditMode EditMode { get { return Own("EditMode", GridEditMode.EditForms); } set { ViewState["EditMode"] = value; } }
+		public GridEditMode EditMode { get { return Setting("EditMode", GridEditMode.EditForms); } set { ViewState["EditMode"] = value; } }
 		[PersistenceMode(PersistenceMode.InnerProperty)] public GridEditFormSettings EditFormSettings { get { return _editFormSettings; } }
 
 		/// <summary>The insert item, bound to an empty row of the data's columns.</summary>

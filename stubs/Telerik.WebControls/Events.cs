@@ -53,14 +53,12 @@ namespace Telerik.WebControls
 
 	public class GridSortCommandEventArgs : GridCommandEventArgs
 	{
-		public GridSortCommandEventArgs(GridItem item, object commandSource, CommandEventArgs originalArgs, GridSortOrder oldOrder, GridSortOrder newOrder)
+		public GridSortCommandEventArgs(GridItem item, object commandSource, CommandEventArgs originalArgs, GridSortOrder newOrder)
 			: base(item, commandSource, originalArgs)
 		{
-			OldSortOrder = oldOrder;
 			NewSortOrder = newOrder;
 		}
 		public string SortExpression { get { return (string)CommandArgument; } }
-		public GridSortOrder OldSortOrder { get; private set; }
 		public GridSortOrder NewSortOrder { get; private set; }
 	}
 	public delegate void GridSortCommandEventHandler(object source, GridSortCommandEventArgs e);

@@ -44,8 +44,7 @@ namespace Telerik.WebControls
 		private readonly List<GridColumn> _autoColumns = new List<GridColumn>();
 		private readonly List<GridItem> _dataItems = new List<GridItem>();
 		private readonly GridDataKeyArray _dataKeyValues = new GridDataKeyArray();
-		private readonly TableItemStyle[] _styles;
-		private readonly GridPagerStyle _pagerStyle = new GridPagerStyle();
+		private readonly GridItemStyles _styles = new GridItemStyles();
 		internal readonly List<int> EditIndexSet = new List<int>();
 		internal readonly List<int> SelectedIndexSet = new List<int>();
 		internal readonly List<int> ExpandedIndexSet = new List<int>();
@@ -56,7 +55,6 @@ namespace Telerik.WebControls
 		{
 			_columns = new GridColumnCollection(this);
 			_detailTables = new GridTableViewCollection(this);
-			_styles = new TableItemStyle[] { new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle() };
 			_table.ID = "Table";
 			Controls.Add(_table);
 		}
@@ -77,17 +75,10 @@ namespace Telerik.WebControls
 
 		private object State(string key) { return ViewState[key] ?? (Template != null ? Template.State(key) : null); }
 
+		/// <summary>The view's setting, else its template's, else the grid's.</summary>
 		private T Setting<T>(string key, T defaultValue)
 		{
-			object value = State(key);
-			if (value != null) return (T)value;
-			return OwnerGrid != null ? OwnerGrid.GetSetting(key, defaultValue) : defaultValue;
-		}
-
-		private T Own<T>(string key, T defaultValue)
-		{
-			object value = State(key);
-			return value == null ? defaultValue : (T)value;
+			return GridStateObject.Value(State(key), OwnerGrid != null ? OwnerGrid.GetSetting(key, defaultValue) : defaultValue);
 		}
 
 		public int PageSize { get { return Setting("PageSize", 10); } set { ViewState["PageSize"] = value; } }
@@ -101,14 +92,14 @@ namespace Telerik.WebControls
 		public bool ShowHeader { get { return Setting("ShowHeader", true); } set { ViewState["ShowHeader"] = value; } }
 		public bool ShowFooter { get { return Setting("ShowFooter", false); } set { ViewState["ShowFooter"] = value; } }
 		public bool GroupsDefaultExpanded { get { return Setting("GroupsDefaultExpanded", true); } set { ViewState["GroupsDefaultExpanded"] = value; } }
-		public int CurrentPageIndex { get { return Own("CurrentPageIndex", 0); } set { ViewState["CurrentPageIndex"] = value; } }
-		public int VirtualItemCount { get { return Own("VirtualItemCount", 0); } set { ViewState["VirtualItemCount"] = value; } }
-		public string DataMember { get { return Own("DataMember", ""); } set { ViewState["DataMember"] = value; } }
-		public string FilterExpression { get { return Own("FilterExpression", ""); } set { ViewState["FilterExpression"] = value; } }
-		public bool IsItemInserted { get { return Own("IsItemInserted", false); } set { ViewState["IsItemInserted"] = value; } }
-		public GridDataSourcePersistenceMode DataSourcePersistenceMode { get { return Own("DataSourcePersistenceMode", GridDataSourcePersistenceMode.ViewState); } set { ViewState["DataSourcePersistenceMode"] = value; } }
+		public int CurrentPageIndex { get { return Setting("CurrentPageIndex", 0); } set { ViewState["CurrentPageIndex"] = value; } }
+		public int VirtualItemCount { get { return Setting("VirtualItemCount", 0); } set { ViewState["VirtualItemCount"] = value; } }
+		public string DataMember { get { return Setting("DataMember", ""); } set { ViewState["DataMember"] = value; } }
+		public string FilterExpression { get { return Setting("FilterExpression", ""); } set { ViewState["FilterExpression"] = value; } }
+		public bool IsItemInserted { get { return Setting("IsItemInserted", false); } set { ViewState["IsItemInserted"] = value; } }
+		public GridDataSourcePersistenceMode DataSourcePersistenceMode { get { return Setting("DataSourcePersistenceMode", GridDataSourcePersistenceMode.ViewState); } set { ViewState["DataSourcePersistenceMode"] = value; } }
 		[TypeConverter(typeof(StringArrayConverter))]
-		public string[] DataKeyNames { get { return Own("DataKeyNames", new string[0]); } set { ViewState["DataKeyNames"] = value; } }
+		public string[] DataKeyNames { get { return Setting("DataKeyNames", new string[0]); } set { ViewState["DataKeyNames"] = value; } }
 
 		[Browsable(false)] public object DataSource { get; set; }
 
@@ -119,21 +110,18 @@ namespace Telerik.WebControls
 		[PersistenceMode(PersistenceMode.InnerProperty), TemplateContainer(typeof(GridPagerItem))] public ITemplate PagerTemplate { get { return Template != null ? Template.PagerTemplate : _pagerTemplate; } set { _pagerTemplate = value; } }
 		private ITemplate _pagerTemplate;
 
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle ItemStyle { get { return Styles[0]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle AlternatingItemStyle { get { return Styles[1]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return Styles[2]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle FooterStyle { get { return Styles[3]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle GroupHeaderItemStyle { get { return Styles[4]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle EditItemStyle { get { return Styles[5]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle SelectedItemStyle { get { return Styles[6]; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle ItemStyle { get { return Styles.Item; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle AlternatingItemStyle { get { return Styles.AlternatingItem; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return Styles.Header; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle GroupHeaderItemStyle { get { return Styles.GroupHeader; } }
 		[PersistenceMode(PersistenceMode.InnerProperty)]
 		public GridPagerStyle PagerStyle
 		{
 			get
 			{
 				if (Template != null) return Template.PagerStyle;
-				if (OwnerGrid != null) _pagerStyle.Fallback = OwnerGrid.PagerStyle;
-				return _pagerStyle;
+				if (OwnerGrid != null) _styles.Pager.Fallback = OwnerGrid.PagerStyle;
+				return _styles.Pager;
 			}
 		}
 
@@ -340,20 +328,16 @@ namespace Telerik.WebControls
 		protected override void TrackViewState()
 		{
 			base.TrackViewState();
-			foreach (IStateManager style in _styles) style.TrackViewState();
-			((IStateManager)_pagerStyle).TrackViewState();
+			((IStateManager)_styles).TrackViewState();
 			foreach (GridTableView template in _detailTables) template.TrackViewState();
 		}
 
 		/// <summary>Also keeps what the page set on the detail table templates (their styles, settings).</summary>
 		protected override object SaveViewState()
 		{
-			var styles = new object[_styles.Length + 1];
-			for (int i = 0; i < _styles.Length; i++) styles[i] = ((IStateManager)_styles[i]).SaveViewState();
-			styles[_styles.Length] = ((IStateManager)_pagerStyle).SaveViewState();
 			var templates = new object[_detailTables.Count];
 			for (int i = 0; i < templates.Length; i++) templates[i] = _detailTables[i].SaveViewState();
-			return new object[] { base.SaveViewState(), styles, _sortExpressions.Save(), _groupByExpressions.Save(),
+			return new object[] { base.SaveViewState(), ((IStateManager)_styles).SaveViewState(), _sortExpressions.Save(), _groupByExpressions.Save(),
 				EditIndexSet.ToArray(), SelectedIndexSet.ToArray(), ExpandedIndexSet.ToArray(), _persisted, templates };
 		}
 
@@ -362,9 +346,7 @@ namespace Telerik.WebControls
 			var state = savedState as object[];
 			if (state == null) { base.LoadViewState(savedState); return; }
 			base.LoadViewState(state[0]);
-			var styles = (object[])state[1];
-			for (int i = 0; i < _styles.Length; i++) ((IStateManager)_styles[i]).LoadViewState(styles[i]);
-			((IStateManager)_pagerStyle).LoadViewState(styles[_styles.Length]);
+			((IStateManager)_styles).LoadViewState(state[1]);
 			_sortExpressions.Load(state[2]);
 			_groupByExpressions.Load(state[3]);
 			EditIndexSet.Clear(); EditIndexSet.AddRange((int[])state[4]);
@@ -395,20 +377,20 @@ namespace Telerik.WebControls
 				if (item == null || item is GridNestedViewItem) continue;
 				switch (item.ItemType)
 				{
-					case GridItemType.Header: Merge(item, HeaderStyle, grid.HeaderStyle, "GridHeader_" + skin); break;
-					case GridItemType.Footer: Merge(item, FooterStyle, grid.FooterStyle, "GridFooter_" + skin); break;
-					case GridItemType.Pager: Merge(item, PagerStyle, grid.PagerStyle, "GridPager_" + skin); break;
+					case GridItemType.Header: Merge(item, "GridHeader_" + skin, HeaderStyle, grid.HeaderStyle); break;
+					case GridItemType.Footer: Merge(item, "GridFooter_" + skin); break;
+					case GridItemType.Pager: Merge(item, "GridPager_" + skin, PagerStyle, grid.PagerStyle); break;
 					case GridItemType.FilteringItem: break;
 					case GridItemType.Item:
 					case GridItemType.AlternatingItem:
-						if (item.Selected) Merge(item, SelectedItemStyle, grid.SelectedItemStyle, "SelectedRow_" + skin);
-						if (item.Edit) Merge(item, EditItemStyle, grid.EditItemStyle, "EditRow_" + skin);
-						if (item.ItemType == GridItemType.AlternatingItem) Merge(item, AlternatingItemStyle, grid.AlternatingItemStyle, null);
-						Merge(item, ItemStyle, grid.ItemStyle, item.ItemType == GridItemType.AlternatingItem ? "GridAltRow_" + skin : "GridRow_" + skin);
+						if (item.Selected) Merge(item, "SelectedRow_" + skin);
+						if (item.Edit) Merge(item, "EditRow_" + skin);
+						if (item.ItemType == GridItemType.AlternatingItem) Merge(item, null, AlternatingItemStyle, grid.AlternatingItemStyle);
+						Merge(item, item.ItemType == GridItemType.AlternatingItem ? "GridAltRow_" + skin : "GridRow_" + skin, ItemStyle, grid.ItemStyle);
 						break;
-					case GridItemType.EditFormItem: Merge(item, EditItemStyle, grid.EditItemStyle, "GridEditForm_" + skin); break;
+					case GridItemType.EditFormItem: Merge(item, "GridEditForm_" + skin); break;
 					case GridItemType.CommandItem: item.CssClass = "GridCommandRow_" + skin; break;
-					default: Merge(item, GroupHeaderItemStyle, grid.GroupHeaderItemStyle, "GroupHeader_" + skin); break;
+					default: Merge(item, "GroupHeader_" + skin, GroupHeaderItemStyle, grid.GroupHeaderItemStyle); break;
 				}
 				foreach (GridColumn column in RenderColumns)
 				{
@@ -422,10 +404,10 @@ namespace Telerik.WebControls
 			}
 		}
 
-		private static void Merge(GridItem item, Style own, Style grid, string defaultClass)
+		/// <summary>Merges the styles (the view's, then the grid's) into the item; the class is the default where none was set.</summary>
+		private static void Merge(GridItem item, string defaultClass, params Style[] styles)
 		{
-			item.MergeStyle(own);
-			item.MergeStyle(grid);
+			foreach (Style style in styles) item.MergeStyle(style);
 			if (string.IsNullOrEmpty(item.CssClass) && defaultClass != null) item.CssClass = defaultClass;
 		}
 
@@ -440,9 +422,9 @@ namespace Telerik.WebControls
 
 		/// <summary>Writes the table as the whole response, as Excel or Word reads it.</summary>
 		public void ExportToExcel(string fileName) { ExportToExcel(fileName, false, false); }
-		public void ExportToExcel(string fileName, bool ignorePaging, bool openInNewWindow) { OwnerGrid.Export(this, fileName, ".xls", "application/vnd.ms-excel", ignorePaging, openInNewWindow); }
+		public void ExportToExcel(string fileName, bool ignorePaging, bool openInNewWindow) { OwnerGrid.Export(fileName, ".xls", "application/vnd.ms-excel", ignorePaging, openInNewWindow); }
 		public void ExportToWord(string fileName) { ExportToWord(fileName, false, false); }
-		public void ExportToWord(string fileName, bool ignorePaging, bool openInNewWindow) { OwnerGrid.Export(this, fileName, ".doc", "application/msword", ignorePaging, openInNewWindow); }
+		public void ExportToWord(string fileName, bool ignorePaging, bool openInNewWindow) { OwnerGrid.Export(fileName, ".doc", "application/msword", ignorePaging, openInNewWindow); }
 
 		internal void RenderTable(HtmlTextWriter writer)
 		{

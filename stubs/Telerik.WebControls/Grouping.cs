@@ -105,7 +105,7 @@ namespace Telerik.WebControls
 			}
 		}
 
-		public GridGroupLoadMode GroupLoadMode { get { return Own("GroupLoadMode", GridGroupLoadMode.Server); } set { ViewState["GroupLoadMode"] = value; } }
+		public GridGroupLoadMode GroupLoadMode { get { return Setting("GroupLoadMode", GridGroupLoadMode.Server); } set { ViewState["GroupLoadMode"] = value; } }
 
 		/// <summary>An item of a collapsed group is sent hidden in client load mode, and left out otherwise.</summary>
 		private void HideInCollapsedGroup(GridItem item)
@@ -129,7 +129,7 @@ namespace Telerik.WebControls
 			ViewState["GroupStates"] = states.ToArray();
 		}
 
-		private string[] GroupStates { get { return Own("GroupStates", new string[0]); } }
+		private string[] GroupStates { get { return Setting("GroupStates", new string[0]); } }
 
 		/// <summary>Keeps the data's fields for checking new expressions; with GroupingEnabled, adds a button to each
 		/// bound column's header that groups by its field.</summary>

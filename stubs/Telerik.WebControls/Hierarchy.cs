@@ -68,7 +68,7 @@ namespace Telerik.WebControls
 			ItemsWithChildren = found.ToArray();
 		}
 
-		private TableItemStyle[] Styles { get { return Template != null ? Template.Styles : _styles; } }
+		private GridItemStyles Styles { get { return Template != null ? Template.Styles : _styles; } }
 
 		private GridExpandColumn ExpandColumn
 		{

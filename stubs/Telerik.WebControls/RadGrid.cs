@@ -40,14 +40,13 @@ namespace Telerik.WebControls
 		private readonly GridTableView _master;
 		private readonly GridClientSettings _clientSettings = new GridClientSettings();
 		private readonly GridGroupPanel _groupPanel = new GridGroupPanel();
-		private readonly TableItemStyle[] _styles;
-		private readonly GridPagerStyle _pagerStyle = new GridPagerStyle();
-		private string[] _export;
+		private readonly GridItemStyles _styles = new GridItemStyles();
+		private string _exportFileName, _exportContentType;
+		private bool _exportIgnorePaging, _exportOpenInNewWindow;
 
 		public RadGrid()
 		{
 			_master = new GridTableView(this) { ID = "ctl00" };
-			_styles = new TableItemStyle[] { new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle(), new TableItemStyle() };
 			Controls.Add(_master);
 		}
 
@@ -55,23 +54,16 @@ namespace Telerik.WebControls
 		internal bool Recreated;
 		internal bool RequiresBinding;
 
-		internal T GetSetting<T>(string key, T defaultValue)
-		{
-			object value = ViewState[key];
-			return value == null ? defaultValue : (T)value;
-		}
+		internal T GetSetting<T>(string key, T defaultValue) { return GridStateObject.Value(ViewState[key], defaultValue); }
 
 		[PersistenceMode(PersistenceMode.InnerProperty)] public GridTableView MasterTableView { get { return _master; } }
 		[PersistenceMode(PersistenceMode.InnerProperty)] public GridClientSettings ClientSettings { get { return _clientSettings; } }
 		[PersistenceMode(PersistenceMode.InnerProperty)] public GridGroupPanel GroupPanel { get { return _groupPanel; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle ItemStyle { get { return _styles[0]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle AlternatingItemStyle { get { return _styles[1]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return _styles[2]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle FooterStyle { get { return _styles[3]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle GroupHeaderItemStyle { get { return _styles[4]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle EditItemStyle { get { return _styles[5]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle SelectedItemStyle { get { return _styles[6]; } }
-		[PersistenceMode(PersistenceMode.InnerProperty)] public GridPagerStyle PagerStyle { get { return _pagerStyle; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle ItemStyle { get { return _styles.Item; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle AlternatingItemStyle { get { return _styles.AlternatingItem; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle HeaderStyle { get { return _styles.Header; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public TableItemStyle GroupHeaderItemStyle { get { return _styles.GroupHeader; } }
+		[PersistenceMode(PersistenceMode.InnerProperty)] public GridPagerStyle PagerStyle { get { return _styles.Pager; } }
 
 		public string Skin { get { return GetSetting("Skin", "Default"); } set { ViewState["Skin"] = value; } }
 		public int PageSize { get { return _master.PageSize; } set { ViewState["PageSize"] = value; } }
@@ -191,7 +183,7 @@ namespace Telerik.WebControls
 				RequiresBinding = false;
 				Rebind();
 			}
-			if (_export != null && _export[2] == "True" && _master.AllowPaging)
+			if (_exportFileName != null && _exportIgnorePaging && _master.AllowPaging)
 			{
 				_master.AllowPaging = false;
 				Rebind();
@@ -296,7 +288,7 @@ namespace Telerik.WebControls
 			GridSortExpressionCollection sorts = view.SortExpressions;
 			GridSortExpression existing = sorts[field];
 			GridSortOrder oldOrder = existing != null ? existing.SortOrder : GridSortOrder.None;
-			var args = new GridSortCommandEventArgs(e.Item, e.CommandSource, e, oldOrder, sorts.NextOrder(oldOrder));
+			var args = new GridSortCommandEventArgs(e.Item, e.CommandSource, e, sorts.NextOrder(oldOrder));
 			Raise(SortCommandKey, args);
 			if (args.Canceled) return;
 			// an expression the handler added for the field takes the new order and keeps the others
@@ -319,10 +311,12 @@ namespace Telerik.WebControls
 
 		void IPostBackEventHandler.RaisePostBackEvent(string eventArgument) { RaisePostBackEvent(eventArgument); }
 
-		internal void Export(GridTableView view, string fileName, string extension, string contentType, bool ignorePaging, bool openInNewWindow)
+		internal void Export(string fileName, string extension, string contentType, bool ignorePaging, bool openInNewWindow)
 		{
-			if (string.IsNullOrEmpty(Path.GetExtension(fileName))) fileName += extension;
-			_export = new[] { fileName, contentType, ignorePaging.ToString(), openInNewWindow.ToString() };
+			_exportFileName = string.IsNullOrEmpty(Path.GetExtension(fileName)) ? fileName + extension : fileName;
+			_exportContentType = contentType;
+			_exportIgnorePaging = ignorePaging;
+			_exportOpenInNewWindow = openInNewWindow;
 		}
 
 		protected override HtmlTextWriterTag TagKey { get { return HtmlTextWriterTag.Div; } }
@@ -337,14 +331,14 @@ namespace Telerik.WebControls
 
 		protected override void Render(HtmlTextWriter writer)
 		{
-			if (_export != null)
+			if (_exportFileName != null)
 			{
 				var text = new StringWriter();
 				_master.RenderTable(new HtmlTextWriter(text));
 				HttpResponse response = Page.Response;
 				response.Clear();
-				response.ContentType = _export[1];
-				response.AddHeader("Content-Disposition", (_export[3] == "True" ? "attachment" : "inline") + "; filename=" + _export[0]);
+				response.ContentType = _exportContentType;
+				response.AddHeader("Content-Disposition", (_exportOpenInNewWindow ? "attachment" : "inline") + "; filename=" + _exportFileName);
 				response.Write("<html><body>" + text + "</body></html>");
 				response.End();
 				return;
@@ -365,17 +359,14 @@ namespace Telerik.WebControls
 		protected override void TrackViewState()
 		{
 			base.TrackViewState();
-			foreach (IStateManager style in _styles) style.TrackViewState();
-			((IStateManager)_pagerStyle).TrackViewState();
+			((IStateManager)_styles).TrackViewState();
 			((IStateManager)_clientSettings).TrackViewState();
 			((IStateManager)_groupPanel).TrackViewState();
 		}
 
 		protected override object SaveViewState()
 		{
-			var styles = new object[_styles.Length];
-			for (int i = 0; i < _styles.Length; i++) styles[i] = ((IStateManager)_styles[i]).SaveViewState();
-			return new object[] { base.SaveViewState(), styles, ((IStateManager)_pagerStyle).SaveViewState(), ((IStateManager)_clientSettings).SaveViewState(), ((IStateManager)_groupPanel).SaveViewState() };
+			return new object[] { base.SaveViewState(), ((IStateManager)_styles).SaveViewState(), ((IStateManager)_clientSettings).SaveViewState(), ((IStateManager)_groupPanel).SaveViewState() };
 		}
 
 		protected override void LoadViewState(object savedState)
@@ -383,11 +374,9 @@ namespace Telerik.WebControls
 			var state = savedState as object[];
 			if (state == null) { base.LoadViewState(savedState); return; }
 			base.LoadViewState(state[0]);
-			var styles = (object[])state[1];
-			for (int i = 0; i < _styles.Length; i++) ((IStateManager)_styles[i]).LoadViewState(styles[i]);
-			((IStateManager)_pagerStyle).LoadViewState(state[2]);
-			((IStateManager)_clientSettings).LoadViewState(state[3]);
-			((IStateManager)_groupPanel).LoadViewState(state[4]);
+			((IStateManager)_styles).LoadViewState(state[1]);
+			((IStateManager)_clientSettings).LoadViewState(state[2]);
+			((IStateManager)_groupPanel).LoadViewState(state[3]);
 		}
 	}
 }
