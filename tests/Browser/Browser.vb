@@ -12,6 +12,8 @@ Public Class Browser
 	Private Shared ReadOnly FieldTag As New Regex("<(?<tag>input)\b(?<a>[^>]*)>|<(?<tag>select)\b(?<a>[^>]*)>(?<body>.*?)</select>|<(?<tag>textarea)\b(?<a>[^>]*)>(?<body>.*?)</textarea>", Flags)
 	Private Shared ReadOnly OptionTag As New Regex("<option\b(?<a>[^>]*)>(?<body>.*?)</option>", Flags)
 	Private Shared ReadOnly AttributeText As New Regex("(?<name>[\w:.-]+)(?:\s*=\s*(?:""(?<value>[^""]*)""|'(?<value>[^']*)'|(?<value>[^\s""'>]+)))?")
+	Private Shared ReadOnly RowTag As New Regex("<tr\b[^>]*>((?:(?!<tr\b|</tr>).)*)", Flags)
+	Private Shared ReadOnly CellTag As New Regex("<td\b[^>]*>(.*?)</td>", Flags)
 	Private Shared ReadOnly TableTag As New Regex("<(?<end>/?)(?<tag>table|tr|td|th)\b[^>]*>", RegexOptions.IgnoreCase)
 
 	Private ReadOnly cookies As New CookieContainer()
@@ -70,6 +72,24 @@ Public Class Browser
 		Return Post(changes, clicked)
 	End Function
 
+	''' <summary>Posts back as a click on the n-th link with that text does, changes as PostBack takes them; an answer other than 200
+	''' throws. Where given, only the links of the control with that id (their postback target is inside it) count, and only those in
+	''' a table row with a cell that reads row.</summary>
+	Public Function Click(linkText As String, Optional n As Integer = 0, Optional control As String = Nothing, Optional row As String = Nothing, Optional changes As IDictionary(Of String, String) = Nothing) As String
+		Dim link As New Regex("__doPostBack\(&#39;(?<target>[^&]*)&#39;,&#39;(?<argument>[^&]*)&#39;\)""[^>]*>" & Regex.Escape(WebUtility.HtmlEncode(linkText)) & "</a>")
+		Dim links As New List(Of Match)
+		For Each scope In If(row Is Nothing, {Html}, RowTag.Matches(Html).Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray())
+			If row IsNot Nothing AndAlso Not CellTag.Matches(scope).Cast(Of Match)().Any(Function(c) Text(c.Groups(1).Value) = row) Then Continue For
+			For Each m As Match In link.Matches(scope)
+				If control Is Nothing OrElse m.Groups("target").Value.StartsWith(control & "$") Then links.Add(m)
+			Next
+		Next
+		If links.Count <= n Then Throw New ArgumentException("No link " & linkText & " number " & (n + 1) & If(control Is Nothing, "", " in " & control) & If(row Is Nothing, "", " in a row with " & row))
+		PostBack(links(n).Groups("target").Value, links(n).Groups("argument").Value, changes)
+		If StatusCode <> 200 Then Throw New InvalidOperationException("The link " & linkText & " answered " & StatusCode)
+		Return Html
+	End Function
+
 	''' <summary>The cell texts of each row with &lt;td&gt; cells inside the element with that id in the last response.</summary>
 	Public Function Rows(elementId As String) As List(Of String())
 		Dim start = Regex.Match(Html, "<(?<tag>\w+)\b[^>]*\bid\s*=\s*[""']" & Regex.Escape(elementId) & "[""']", RegexOptions.IgnoreCase)
@@ -109,15 +129,10 @@ Public Class Browser
 		Return result
 	End Function
 
-	''' <summary>The postback target of the link with that text in the (innermost) table row that has a cell holding cellText.</summary>
-	Public Function LinkTarget(cellText As String, linkText As String) As String
-		For Each row As Match In Regex.Matches(Html, "<tr\b[^>]*>((?:(?!<tr\b|</tr>).)*)", Flags)
-			Dim cells = row.Groups(1).Value
-			If Not cells.Contains(">" & cellText & "<") Then Continue For
-			Dim link = Regex.Match(cells, "__doPostBack\(&#39;([^&]+)&#39;,&#39;[^&]*&#39;\)""[^>]*>" & Regex.Escape(linkText) & "</a>")
-			If link.Success Then Return link.Groups(1).Value
-		Next
-		Throw New ArgumentException("No link " & linkText & " in a row with " & cellText)
+	''' <summary>The cell texts at that index in the rows (with &lt;td&gt; cells) of the element with that id that have one, leaving out
+	''' rows whose first cell is empty (filter and footer rows).</summary>
+	Public Function Column(elementId As String, index As Integer) As String()
+		Return Rows(elementId).Where(Function(r) r.Length > index AndAlso r(0) <> "").Select(Function(r) r(index)).ToArray()
 	End Function
 
 	Private Function Post(changes As IDictionary(Of String, String), extra As List(Of KeyValuePair(Of String, String))) As String

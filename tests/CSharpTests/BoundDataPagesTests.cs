@@ -14,12 +14,14 @@ namespace CSharpTests
         private static readonly string[] CustomerIds = { "ALPEN", "ANDES", "BALTI", "BERGE", "BLUEH", "BRIGH", "CAFEL", "CASAV", "CORNE", "DELIZ",
             "ELBEH", "ESTRE", "FRANC", "GREEN", "HAVEN", "IBERI", "JARDI", "KONIG", "LAKES", "MAISO",
             "MERCA", "NORTH", "OLIVA", "PACIF", "QUART", "RIOSU", "SEINE", "SPREE", "TAPAS", "TIDEW" };
+        // The first customer's six columns the pages select.
+        internal static readonly string[] FirstCustomer = { "ALPEN", "Alpenblick Handel", "Greta Hofer", "Owner", "Hauptplatz 12", "8010" };
 
         // The grid shows the first count customers with the six columns the pages select.
         private static void AssertCustomers(List<string[]> rows, int count)
         {
             Assert.AreEqual(CustomerIds.Take(count).ToArray(), rows.Select(r => r[0]).ToArray());
-            Assert.AreEqual(new[] { "ALPEN", "Alpenblick Handel", "Greta Hofer", "Owner", "Hauptplatz 12", "8010" }, rows[0]);
+            Assert.AreEqual(FirstCustomer, rows[0]);
         }
 
         // Opens the page a host page points at with the given attribute (href, src), as a browser resolves it.

@@ -1,8 +1,6 @@
 // Tests of the 003 pages that change grid settings, measure view state and export, through Tests.Browser.
 using System.Collections.Generic;
-using System.IO;
 using System.Linq;
-using System.Net;
 using System.Text.RegularExpressions;
 using NUnit.Framework;
 using Tests;
@@ -62,28 +60,18 @@ namespace CSharpTests
             Assert.AreEqual(rows, b.Rows("RadGrid1"), "rows again from NeedDataSource");
         }
 
-        // Posts the page's form as a click on the button; gives the response's type, disposition and rows.
-        private static object[] Export(Browser b, string button, params string[] boxes)
-        {
-            var fields = b.Fields.Where(f => !f.Key.StartsWith("CheckBox")).Select(f => f.Key + "=" + WebUtility.UrlEncode(f.Value));
-            var request = WebRequest.Create(b.Url);
-            request.Method = "POST";
-            request.ContentType = "application/x-www-form-urlencoded";
-            using (var writer = new StreamWriter(request.GetRequestStream()))
-                writer.Write(string.Join("&", fields.Concat(boxes.Select(x => x + "=on")).Concat(new[] { button + "=x" })));
-            using (var response = request.GetResponse())
-            using (var reader = new StreamReader(response.GetResponseStream()))
-                return new object[] { response.ContentType + " " + response.Headers["Content-Disposition"], new Browser { Html = reader.ReadToEnd() }.Rows("RadGrid1_ctl00_Table") };
-        }
-
         [Test]
         public void ExportAddsTheExtensionToTheFileName()
         {
             var b = Browser.Open("/003/GeneralFeatures/Exporting/DefaultCS.aspx");
-            Assert.AreEqual(new object[] { "application/msword inline; filename=RadGridExportToWord.doc", b.Rows("RadGrid1") }, Export(b, "Button2"));
-            object[] excel = Export(b, "Button1", "CheckBox1", "CheckBox2");
-            Assert.AreEqual("application/vnd.ms-excel attachment; filename=RadGridExportToExcel.xls", excel[0]);
-            Assert.AreEqual(30, ((List<string[]>)excel[1]).Count);
+            var rows = b.Rows("RadGrid1");
+            b.Submit("Button2");
+            Assert.AreEqual("application/msword inline; filename=RadGridExportToWord.doc", b.Headers["Content-Type"] + " " + b.Headers["Content-Disposition"]);
+            Assert.AreEqual(rows, b.Rows("RadGrid1_ctl00_Table"));
+            b = Browser.Open("/003/GeneralFeatures/Exporting/DefaultCS.aspx");
+            b.Submit("Button1", new Dictionary<string, string> { { "CheckBox1", "on" }, { "CheckBox2", "on" } });
+            Assert.AreEqual("application/vnd.ms-excel attachment; filename=RadGridExportToExcel.xls", b.Headers["Content-Type"] + " " + b.Headers["Content-Disposition"]);
+            Assert.AreEqual(30, b.Rows("RadGrid1_ctl00_Table").Count);
         }
     }
 }

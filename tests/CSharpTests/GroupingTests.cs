@@ -49,8 +49,8 @@ namespace CSharpTests
             Assert.AreEqual(30, countries.Sum(g => g.Value.Count));
             AssertSubTotals(countries);
             browser.Submit("btnClearAll");
-            string city = Regex.Match(browser.Html, @"title=""Group by City"" href=""javascript:__doPostBack\(&#39;([^&]+)&#39;").Groups[1].Value;
-            browser.PostBack(city, "");
+            // the Group link of the third column, City
+            browser.Click("Group", 2);
             var cities = Groups(browser, "City", 2);
             Assert.AreEqual(2, cities.Single(g => g.Key.StartsWith("- City: Sao Paulo; SubTotal: ")).Value.Count);
             AssertSubTotals(cities);
@@ -77,8 +77,7 @@ namespace CSharpTests
             browser.Get("/003/GroupBy/OutlookStyle/DefaultCS.aspx");
             var countries = Groups(browser, "Country", 1);
             Assert.AreEqual(new[] { 1, 3, 2, 4, 4, 2, 2, 3, 1, 4, 4 }, countries.Select(g => g.Value.Count));
-            var ungroup = Regex.Match(browser.Html, ">Country <a href=\"javascript:__doPostBack\\(&#39;([^&]+)&#39;,&#39;([^&]+)&#39;\\)");
-            browser.PostBack(ungroup.Groups[1].Value, ungroup.Groups[2].Value);
+            browser.Click("Ungroup");
             Assert.AreEqual(30, browser.Rows("RadGrid1").Count);
             StringAssert.DoesNotContain("GroupPanelItems_Default", browser.Html);
         }

@@ -10,21 +10,21 @@ namespace CSharpTests
     public class HierarchyTests
     {
         // The rows of the n-th detail table (of that detail index) in the page, in document order.
-        static List<string[]> Detail(Browser browser, int n = 0, int index = 0)
+        private static List<string[]> Detail(Browser browser, int n = 0, int index = 0)
         {
             var ids = Regex.Matches(browser.Html, "id=\"([^\"]+_Detail" + index + "_Table)\"");
             return browser.Rows(ids[n].Groups[1].Value);
         }
 
-        static Browser Expand(string page, string cell)
+        private static Browser Expand(string page, string cell)
         {
             var browser = new Browser();
             browser.Get(page);
-            browser.PostBack(browser.LinkTarget(cell, "+"), "");
+            browser.Click("+", row: cell);
             return browser;
         }
 
-        static string[] Selected(Browser browser)
+        private static string[] Selected(Browser browser)
         {
             var row = Regex.Match(browser.Html, "<tr[^>]*class=\"SelectedRow_Default\">(.*?)</tr>", RegexOptions.Singleline);
             return Regex.Matches(row.Groups[1].Value, "<td>(.*?)</td>").Cast<Match>().Select(m => m.Groups[1].Value).ToArray();
@@ -61,7 +61,7 @@ namespace CSharpTests
                 Assert.AreEqual(orders[1][1], Selected(browser)[0]);
                 // expanding another customer keeps the open order and the selected line
                 var selectedLine = Selected(browser);
-                browser.PostBack(browser.LinkTarget("ELBEH", "+"), "");
+                browser.Click("+", row: "ELBEH");
                 Assert.AreEqual(selectedLine, Selected(browser));
             }
         }
@@ -72,7 +72,7 @@ namespace CSharpTests
             var browser = new Browser();
             browser.Get("/003/Hierarchy/TwoTablesAtLevel/DefaultCS/DefaultCS.aspx");
             var order = browser.Rows("RadGrid1")[0];
-            browser.PostBack(browser.LinkTarget(order[1], "+"), "");
+            browser.Click("+", row: order[1]);
             Assert.AreEqual(order[2], Detail(browser, 0, 0)[0][0]);
             Assert.AreEqual(order[3], Detail(browser, 0, 1)[0][0]);
         }
@@ -105,9 +105,9 @@ namespace CSharpTests
             StringAssert.IsMatch("class=\"SelectedRow_Default\">\\s*<td>.*?>Inbox</a>", browser.Html);
             StringAssert.IsMatch("(?s)>Inbox</a>.*?>Customers</a>.*?>Suppliers</a>", browser.Html);
             Assert.AreEqual(10, browser.Rows("RadGrid1").Count(r => r.Length == 4));
-            browser.PostBack(browser.LinkTarget("Junk E-mail", "Junk E-mail"), "");
+            browser.Click("Junk E-mail");
             Assert.AreEqual(2, browser.Rows("RadGrid1").Count(r => r.Length == 4));
-            browser.PostBack(browser.LinkTarget("Customers", "Customers"), "");
+            browser.Click("Customers");
             CollectionAssert.AreEquivalent(new[] { "Felix Wagner", "Beatriz Souza", "Pablo Navarro" }, browser.Rows("RadGrid1").Where(r => r.Length == 4).Select(r => r[1]));
             browser.PostBack("GoToInbox", "");
             Assert.AreEqual(1, Regex.Matches(browser.Html, "class=\"SelectedRow_Default\"").Count);

@@ -13,7 +13,7 @@ namespace CSharpTests
             browser.Get("/003/Client/ClientSideEvents/DefaultCS.aspx");
             var first = browser.Rows("RadGrid1");
             Assert.AreEqual(30, first.Count);
-            Assert.AreEqual(new[] { "ALPEN", "Alpenblick Handel", "Greta Hofer", "Owner", "Hauptplatz 12", "8010" }, first[0]);
+            Assert.AreEqual(BoundDataPagesTests.FirstCustomer, first[0]);
             browser.Submit("Button1");
             Assert.AreEqual(first, browser.Rows("RadGrid1"));
         }

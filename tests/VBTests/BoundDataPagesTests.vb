@@ -8,11 +8,13 @@ Public Class BoundDataPagesTests
 	Private Shared ReadOnly CustomerIds As String() = {"ALPEN", "ANDES", "BALTI", "BERGE", "BLUEH", "BRIGH", "CAFEL", "CASAV", "CORNE", "DELIZ",
 		"ELBEH", "ESTRE", "FRANC", "GREEN", "HAVEN", "IBERI", "JARDI", "KONIG", "LAKES", "MAISO",
 		"MERCA", "NORTH", "OLIVA", "PACIF", "QUART", "RIOSU", "SEINE", "SPREE", "TAPAS", "TIDEW"}
+	' The first customer's six columns the pages select.
+	Friend Shared ReadOnly FirstCustomer As String() = {"ALPEN", "Alpenblick Handel", "Greta Hofer", "Owner", "Hauptplatz 12", "8010"}
 
 	' The grid shows the first count customers with the six columns the pages select.
 	Private Shared Sub AssertCustomers(rows As List(Of String()), count As Integer)
 		Assert.AreEqual(CustomerIds.Take(count).ToArray(), rows.ConvertAll(Function(r) r(0)).ToArray())
-		Assert.AreEqual({"ALPEN", "Alpenblick Handel", "Greta Hofer", "Owner", "Hauptplatz 12", "8010"}, rows(0))
+		Assert.AreEqual(FirstCustomer, rows(0))
 	End Sub
 
 	<Test>

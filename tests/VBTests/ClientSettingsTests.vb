@@ -16,10 +16,6 @@ Public Class ClientSettingsTests
 		Return Regex.Match(b.Html, "window\[""" & grid & "_ClientSettings""\] = (.*?);</script>").Groups(1).Value
 	End Function
 
-	Private Shared Sub Click(b As Browser, text As String)
-		b.PostBack(Regex.Match(b.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)""[^>]*>" & text & "<").Groups(1).Value, "")
-	End Sub
-
 	<TestCase("Client/ClientSideAPI/Default.aspx", "CheckBox1 ReorderColumnsOnClient:true|CheckBox2 ResizeGridOnColumnResize:true|CheckBox3 ClipCellContentOnResize:false")>
 	<TestCase("Client/ColumnsReorder/Default.aspx", "CheckBox1 AllowColumnsReorder:false|CheckBox2 ReorderColumnsOnClient:true")>
 	<TestCase("Client/Resizing/ResizingVB.aspx", "CheckBox1 AllowColumnResize:false|CheckBox2 AllowRowResize:true|CheckBox3 EnableRealTimeResize:true|CheckBox4 ResizeGridOnColumnResize:true|CheckBox5 ClipCellContentOnResize:false")>
@@ -67,9 +63,9 @@ Public Class ClientSettingsTests
 	Public Sub ResetAndRebindReturnsToTheFirstPageUnsortedAndUngrouped()
 		Dim b = Tests.Browser.Open("/002/AJAX/OutOfGrid/DefaultVB.aspx")
 		Dim first = b.Rows("RadGrid1")
-		Click(b, "&gt;")
-		Click(b, "CompanyName")
-		Click(b, "Group")
+		b.Click(">")
+		b.Click("CompanyName")
+		b.Click("Group")
 		Assert.AreEqual("- CustomerID: ELBEH", b.Rows("RadGrid1")(0)(0))
 		b.PostBack("RadGrid1", "ResetAndRebind")
 		Assert.AreEqual(first, b.Rows("RadGrid1"))
@@ -109,7 +105,7 @@ Public Class ClientSettingsTests
 	<Test>
 	Public Sub ExportWritesTheCurrentPageOrAllAsTheWholeResponse()
 		Dim b = Tests.Browser.Open("/002/GeneralFeatures/Exporting/Default.aspx")
-		Click(b, "&gt;")
+		b.Click(">")
 		Dim page2 = b.Rows("RadGrid1")
 		b.Submit("Button1")
 		Assert.AreEqual("inline; filename=RadGridExportToExcel.xls", b.Headers("Content-Disposition"))

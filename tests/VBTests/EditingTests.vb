@@ -5,11 +5,6 @@ Imports Tests
 
 Public Class EditingTests
 
-	' the postback target of the n-th link with that text
-	Private Shared Function Link(b As Browser, text As String, Optional n As Integer = 0) As String
-		Return Regex.Matches(b.Html, "__doPostBack\(&#39;([^&]+)&#39;,&#39;&#39;\)""[^>]*>" & text & "</a>")(n).Groups(1).Value
-	End Function
-
 	' the name of the n-th input of the page (posted or not, e.g. an unchecked box) ending with suffix
 	Private Shared Function Input(b As Browser, suffix As String, Optional n As Integer = 0) As String
 		Return Regex.Matches(b.Html, "name=""([^""]*" & Regex.Escape(suffix) & ")""")(n).Groups(1).Value
@@ -57,7 +52,7 @@ Public Class EditingTests
 	Public Sub WebForm1InsertFormAttachesTheChangeHandlerToItsLastNameBox()
 		Dim b As New Browser()
 		b.Get("/001/WebForm1.aspx")
-		b.PostBack(Link(b, "Add new record"), "")
+		b.Click("Add new record")
 		Dim box = Input(b, "TB_LastName")
 		StringAssert.Contains("window['LastNameBoxName'] = '" & box & "'; AttachOnChangeHandler();", b.Html)
 		StringAssert.Contains("function AttachOnChangeHandler()", b.Html)
@@ -82,7 +77,7 @@ Public Class EditingTests
 	Public Sub ClientDeleteRemovesTheOrderDetailByItsKeys()
 		Dim b As New Browser()
 		b.Get("/002/Client/ClientDelete/Default.aspx")
-		b.PostBack(Link(b, "Delete", 1), "")
+		b.Click("Delete", 1)
 		Dim rows = b.Rows("RadGrid1")
 		Assert.AreEqual(269, rows.Count)
 		Assert.AreEqual({"10248", "2", "10249", "9"}, {rows(0)(1), rows(0)(2), rows(1)(1), rows(1)(2)})
@@ -101,13 +96,13 @@ Public Class EditingTests
 	Public Sub TemplateFormUpdatesAnEmployeeAndKeepsTheFormOpenOnABadDate()
 		Dim b As New Browser()
 		b.Get("/002/DataEditing/TemplateFormUpdate/Default.aspx")
-		b.PostBack(Link(b, "Edit", 1), "")
+		b.Click("Edit", 1)
 		Assert.AreEqual("Dr.", Value(b, "ddlTOC"))
 		Assert.AreEqual(1, FormRows(b, 10))
 		b.Submit(Button(b, "Update"), Changes(Input(b, "TextBox2"), "Rick", Input(b, "ddlTOC"), "Mr."))
 		StringAssert.Contains(">Employee 2 updated<", b.Html)
 		Assert.AreEqual({"2", "Mr.", "Rick", "Hayes"}, Row(b, "2").Skip(1).Take(4).ToArray())
-		b.PostBack(Link(b, "Edit", 2), "")
+		b.Click("Edit", 2)
 		b.Submit(Button(b, "Update"), Changes(Input(b, "TextBox11"), "not a date"))
 		StringAssert.Contains(">Unable to update Employees. Reason: ", b.Html)
 		StringAssert.Contains("in BirthDate Column", b.Html)
@@ -119,7 +114,7 @@ Public Class EditingTests
 	Public Sub TemplateFormInsertsAnEmployeeAfterTheLastID()
 		Dim b As New Browser()
 		b.Get("/002/DataEditing/TemplateFormUpdate/Default.aspx")
-		b.PostBack(Link(b, "Add new record"), "")
+		b.Click("Add new record")
 		Assert.AreEqual("Mrs.", Value(b, "ddlTOC"))
 		Assert.AreEqual({"10", "Mrs.", "Ann", "Lee"}, InsertAnnLee(b))
 	End Sub
@@ -131,7 +126,7 @@ Public Class EditingTests
 		Assert.AreEqual("Hayes", Value(b, "EditFormControl$TextBox3"))
 		b.Submit(Button(b, "Update"), Changes(Input(b, "TextBox3"), "Hayes-Smith"))
 		Assert.AreEqual("Hayes-Smith", Row(b, "2")(4))
-		b.PostBack(Link(b, "Add new record"), "")
+		b.Click("Add new record")
 		Assert.AreEqual(1, FormRows(b, 10), "the insert form")
 		Assert.AreEqual({"10", "Dr.", "Ann", "Lee"}, InsertAnnLee(b))
 	End Sub
@@ -140,7 +135,7 @@ Public Class EditingTests
 	Public Sub UserControlAlternativeShowsTheEditedEmployee()
 		Dim b As New Browser()
 		b.Get("/002/DataEditing/UserControlAlternative/DefaultVB.aspx")
-		b.PostBack(Link(b, "Edit", 2), "")
+		b.Click("Edit", 2)
 		Assert.AreEqual({"Julia", "Lawson", "Kirkland"}, {Value(b, "EditFormControl$TextBox2"), Value(b, "EditFormControl$TextBox3"), Value(b, "EditFormControl$TextBox5")})
 		Assert.AreEqual(1, FormRows(b, 17))
 	End Sub
@@ -150,7 +145,7 @@ Public Class EditingTests
 		Dim b As New Browser()
 		b.Get("/002/GeneralFeatures/ColumnTypes/Default.aspx")
 		StringAssert.IsMatch("<td>ALPEN</td>(<td>[^<]*</td>){5}<td><span class=""aspNetDisabled""><input [^>]*checked[^>]*/></span></td><td>True</td>", b.Html)
-		b.PostBack(Link(b, "Edit", 1), "")
+		b.Click("Edit", 1)
 		Assert.AreEqual({"True", "[False]"}, Options(b, "DDL_DropDownColumn"))
 		StringAssert.IsMatch("<input id=""\w+CB_CheckBoxColumn"" type=""checkbox"" name=""[^""]+"" />", b.Html)
 		b.Submit("btnExport")
@@ -162,7 +157,7 @@ Public Class EditingTests
 	Public Sub AccessingCellsAndRowsRefillsQuantitiesAndColoursTheShipName()
 		Dim b As New Browser()
 		b.Get("/002/Programming/AccessingCellsAndRows/Default.aspx")
-		b.PostBack(Link(b, "Edit", 1), "")
+		b.Click("Edit", 1)
 		Dim orders = Input(b, "DDL_ddlOrderID")
 		b.PostBack(orders, "", Changes(orders, "10250"))
 		Assert.AreEqual({"5", "12", "19", "38"}, Options(b, "DDL_ddlQuantity"))

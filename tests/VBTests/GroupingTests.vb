@@ -31,11 +31,6 @@ Public Class GroupingTests
 		Return top
 	End Function
 
-	' The postback target of the link the pattern finds, {0} standing for the link's script.
-	Private Shared Function Target(browser As Browser, pattern As String) As String
-		Return Regex.Match(browser.Html, String.Format(pattern, "__doPostBack\(&#39;([^&]+)&#39;,&#39;&#39;\)")).Groups(1).Value
-	End Function
-
 	Private Shared Function PanelItems(browser As Browser) As String()
 		Return Regex.Matches(browser.Html, "<span class=""GroupPanelItems_Default"">([^<]*) <a").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
 	End Function
@@ -79,7 +74,7 @@ Public Class GroupingTests
 		Dim rows = browser.Rows("RadGrid1")
 		Assert.AreEqual(11, rows.Count)
 		Assert.IsTrue(rows.TrueForAll(Function(r) r(0).StartsWith("+ Country: ")))
-		browser.PostBack(Target(browser, "{0}"">\+</a> Country: Germany"), "")
+		browser.Click("+", row:="+ Country: Germany")
 		rows = browser.Rows("RadGrid1")
 		AssertGroups(rows, {"Country"}, {1})
 		Assert.AreEqual({"BERGE", "ELBEH", "KONIG", "SPREE"}, rows.FindAll(Function(r) r.Length > 1).ConvertAll(Function(r) r(0)).OrderBy(Function(id) id))
@@ -94,7 +89,7 @@ Public Class GroupingTests
 		Assert.AreEqual({"Country", "City"}, PanelItems(browser))
 		StringAssert.Contains("""GroupLoadMode"":""Client""", browser.Html)
 		' a collapsed group's two cities and three customers are sent hidden
-		browser.PostBack(Target(browser, "{0}"">-</a> Country: Brazil"), "")
+		browser.Click("-", row:="- Country: Brazil")
 		Assert.AreEqual(11 + 22 + 30, browser.Rows("RadGrid1").Count)
 		Assert.AreEqual(5, Regex.Matches(browser.Html, "style=""display:none;""").Count)
 	End Sub
@@ -105,11 +100,11 @@ Public Class GroupingTests
 		browser.Get("/002/GroupBy/OutlookStyle/default.aspx")
 		AssertGroups(browser.Rows("RadGrid1"), {"Country"}, {1})
 		Assert.AreEqual({"Country"}, PanelItems(browser))
-		browser.PostBack(Target(browser, "title=""Group by City"" href=""javascript:{0}"""), "")
+		' the Group link of the third column, City
+		browser.Click("Group", 2)
 		AssertGroups(browser.Rows("RadGrid1"), {"Country", "City"}, {1, 2})
 		Assert.AreEqual({"Country", "City"}, PanelItems(browser))
-		Dim ungroup = Regex.Match(browser.Html, ">Country <a href=""javascript:__doPostBack\(&#39;([^&]+)&#39;,&#39;([^&]+)&#39;\)")
-		browser.PostBack(ungroup.Groups(1).Value, ungroup.Groups(2).Value)
+		browser.Click("Ungroup")
 		AssertGroups(browser.Rows("RadGrid1"), {"City"}, {2})
 		Assert.AreEqual({"City"}, PanelItems(browser))
 	End Sub

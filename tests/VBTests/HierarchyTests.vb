@@ -15,7 +15,7 @@ Public Class HierarchyTests
 		Dim browser As New Browser()
 		browser.Get(page)
 		For Each cell In cells
-			browser.PostBack(browser.LinkTarget(cell, "+"), "")
+			browser.Click("+", row:=cell)
 		Next
 		Return browser
 	End Function
@@ -31,7 +31,7 @@ Public Class HierarchyTests
 		Dim orders = Detail(browser)
 		Assert.AreEqual(4, orders.Count)
 		Assert.IsTrue(orders.TrueForAll(Function(r) r(2) = "ANDES"))
-		browser.PostBack(browser.LinkTarget(orders(1)(1), "+"), "")
+		browser.Click("+", row:=orders(1)(1))
 		Dim lines = Detail(browser, 1)
 		Assert.That(lines.Count, Iz.GreaterThan(1))
 		Assert.IsTrue(lines.TrueForAll(Function(r) r(0) = orders(1)(1)))
@@ -50,7 +50,7 @@ Public Class HierarchyTests
 		Dim browser As New Browser()
 		browser.Get("/002/Hierarchy/HierarchyLoadModeMixed/Default.aspx")
 		StringAssert.DoesNotContain("_Detail0_Table", browser.Html)
-		browser.PostBack(browser.LinkTarget("ANDES", "+"), "")
+		browser.Click("+", row:="ANDES")
 		Assert.AreEqual(1 + 4, Regex.Matches(browser.Html, "_Detail0_Table""").Count)
 	End Sub
 
@@ -64,7 +64,7 @@ Public Class HierarchyTests
 		Assert.AreEqual(orders(1)(1), Selected(browser)(0))
 		' expanding another customer leaves the open order and its selected line as they are
 		Dim selectedLine = Selected(browser)
-		browser.PostBack(browser.LinkTarget("ELBEH", "+"), "")
+		browser.Click("+", row:="ELBEH")
 		Assert.AreEqual(selectedLine, Selected(browser))
 		Assert.AreEqual(3, Regex.Matches(browser.Html, "_Detail0_Table""").Count)
 	End Sub
@@ -77,7 +77,7 @@ Public Class HierarchyTests
 		Dim box = Regex.Match(browser.Html, "name=""([^""]+\$Detail0\$\w+\$FilterTextBox_OrderID)""").Groups(1).Value
 		browser.Submit(box.Replace("FilterTextBox_", "Filter_"), New Dictionary(Of String, String) From {{box, "10309"}})
 		Assert.AreEqual({"10309"}, Detail(browser).FindAll(Function(r) r.Length > 5 AndAlso r(1) <> "").Select(Function(r) r(1)).ToArray())
-		browser.PostBack(browser.LinkTarget("ELBEH", "+"), "")
+		browser.Click("+", row:="ELBEH")
 		Assert.AreEqual({"10309"}, Detail(browser).FindAll(Function(r) r.Length > 5 AndAlso r(1) <> "").Select(Function(r) r(1)).ToArray())
 	End Sub
 
@@ -86,7 +86,7 @@ Public Class HierarchyTests
 		Dim browser As New Browser()
 		browser.Get("/002/Hierarchy/TwoTablesAtLevel/Default.aspx")
 		Dim order = browser.Rows("RadGrid1")(0)
-		browser.PostBack(browser.LinkTarget(order(1), "+"), "")
+		browser.Click("+", row:=order(1))
 		Assert.AreEqual(order(2), Detail(browser, 0, 0)(0)(0))
 		Assert.AreEqual(order(3), Detail(browser, 0, 1)(0)(0))
 	End Sub
@@ -97,7 +97,7 @@ Public Class HierarchyTests
 		browser.Get("/002/Hierarchy/DefiningStructure/Default.aspx")
 		Assert.AreEqual(15, Regex.Matches(browser.Html, "<tr id=""ctl00_ctl00_ctl\d+"" class=""GridRow"">").Count)
 		StringAssert.Contains("Country: Brazil", browser.Html)
-		browser.PostBack(browser.LinkTarget("ANDES", "+"), "")
+		browser.Click("+", row:="ANDES")
 		Assert.AreEqual({"10249", "10279", "10309", "10328"}, Detail(browser).FindAll(Function(r) r.Length = 3).Select(Function(r) r(1)).ToArray())
 		StringAssert.IsMatch("Required shipping date: [^;<]+; Freight: Total shipping cost is ", browser.Html)
 	End Sub
@@ -110,9 +110,9 @@ Public Class HierarchyTests
 		Assert.AreEqual({"Beverages", "Coffee", "Espresso", "Cold Brew", "Tea", "Green Tea", "Black Tea", "Pantry"}, names.Take(8).ToArray())
 		StringAssert.Contains("<tr id=""RadGrid1_ctl00_ctl01"" class=""GridHeader_Default"" style=""display:none;"">", browser.Html)
 		' Coffee collapses, and stays so while its sibling Tea closes and opens again
-		browser.PostBack(browser.LinkTarget("Coffee", "-"), "")
-		browser.PostBack(browser.LinkTarget("Tea", "-"), "")
-		browser.PostBack(browser.LinkTarget("Tea", "+"), "")
+		browser.Click("-", row:="Coffee")
+		browser.Click("-", row:="Tea")
+		browser.Click("+", row:="Tea")
 		names = Regex.Matches(browser.Html, "<td>([^<]+)</td>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
 		Assert.AreEqual({"Beverages", "Coffee", "Tea", "Green Tea", "Black Tea", "Pantry"}, names.Take(6).ToArray())
 	End Sub

@@ -4,15 +4,11 @@ Imports Tests
 
 Public Class PageTests
 
-	Private Shared Function Column(rows As List(Of String()), index As Integer) As String()
-		Return rows.ConvertAll(Function(r) r(index)).ToArray()
-	End Function
-
 	<Test>
 	Public Sub WebForm1ListsTheEmployeesLastNames()
 		Dim browser As New Browser()
 		browser.Get("/001/WebForm1.aspx")
-		Assert.AreEqual({"Morgan", "Hayes", "Lawson", "Brennan", "Holt", "Tanaka", "Foster", "Reed", "Palmer"}, Column(browser.Rows("RadGrid1"), 0))
+		Assert.AreEqual({"Morgan", "Hayes", "Lawson", "Brennan", "Holt", "Tanaka", "Foster", "Reed", "Palmer"}, browser.Column("RadGrid1", 0))
 	End Sub
 
 	<Test>
@@ -31,7 +27,7 @@ Public Class PageTests
 		StringAssert.Contains("<th>CustomerID</th><th>CompanyName</th><th>ContactName</th><th>ContactTitle</th><th>Address</th><th>PostalCode</th>", browser.Html)
 		Dim rows = browser.Rows("RadGrid1")
 		Assert.AreEqual(30, rows.Count)
-		Assert.AreEqual({"ALPEN", "Alpenblick Handel", "Greta Hofer", "Owner", "Hauptplatz 12", "8010"}, rows(0))
+		Assert.AreEqual(BoundDataPagesTests.FirstCustomer, rows(0))
 	End Sub
 
 End Class

@@ -5,14 +5,6 @@ Imports Tests
 
 Public Class PagingTests
 
-	' Clicks the (n-th) link with that text inside the element (a grid), as its __doPostBack does.
-	Private Shared Sub Click(browser As Browser, element As String, text As String, Optional n As Integer = 0)
-		Dim links = Regex.Matches(browser.Html, "__doPostBack\(&#39;(" & element & "\$[^&]*)&#39;,&#39;&#39;\)""[^>]*>" & Regex.Escape(text) & "</a>")
-		Assert.Greater(links.Count, n, element & ": no link " & text)
-		browser.PostBack(links(n).Groups(1).Value, "")
-		Assert.AreEqual(200, browser.StatusCode)
-	End Sub
-
 	' Types into the pager's box (the field whose name ends in box) and presses the pager's button (the one with that text).
 	Private Shared Sub EnterPage(browser As Browser, grid As String, box As String, button As String, page As String)
 		Dim field = browser.Fields.Find(Function(f) f.Key.StartsWith(grid & "$") AndAlso f.Key.EndsWith("$" & box)).Key
@@ -21,27 +13,23 @@ Public Class PagingTests
 		Assert.AreEqual(200, browser.StatusCode)
 	End Sub
 
-	Private Shared Function Column(browser As Browser, grid As String, index As Integer) As String()
-		Return browser.Rows(grid).Where(Function(r) r.Length > index).Select(Function(r) r(index)).ToArray()
-	End Function
-
 	<Test>
 	Public Sub PagingMovesEachGridAndFiltersTheContactsByLetter()
 		Dim browser = Tests.Browser.Open("/002/GeneralFeatures/Paging/Default.aspx")
-		Click(browser, "RadGrid1", "3")
+		browser.Click("3", control:="RadGrid1")
 		Assert.AreEqual("MERCA", browser.Rows("RadGrid1")(0)(0))
-		Click(browser, "RadGrid2", "2")
+		browser.Click("2", control:="RadGrid2")
 		Assert.AreEqual("ELBEH", browser.Rows("RadGrid2")(1)(0), "the pager is on top")
 		EnterPage(browser, "RadGrid3", "PageBox", "Go", "3")
 		Assert.AreEqual("MERCA", browser.Rows("RadGrid3")(1)(0))
 		EnterPage(browser, "RadGrid3", "PageBox", "Go", "x")
 		Assert.AreEqual("MERCA", browser.Rows("RadGrid3")(1)(0), "a box that isn't a number keeps the page")
-		Click(browser, "RadGrid4", "M")
-		Assert.AreEqual({"Miguel Torres", "Marco Rossi", "A B C D E F G H I J K L M N O P Q R S T U V W X Y Z"}, Column(browser, "RadGrid4", 0))
-		Click(browser, "RadGrid1", "&lt;")
+		browser.Click("M", control:="RadGrid4")
+		Assert.AreEqual({"Miguel Torres", "Marco Rossi", "A B C D E F G H I J K L M N O P Q R S T U V W X Y Z"}, browser.Column("RadGrid4", 0))
+		browser.Click("<", control:="RadGrid1")
 		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
-		Assert.AreEqual({"Miguel Torres", "Marco Rossi"}, Column(browser, "RadGrid4", 0).Take(2).ToArray())
-		Click(browser, "RadGrid4", "All")
+		Assert.AreEqual({"Miguel Torres", "Marco Rossi"}, browser.Column("RadGrid4", 0).Take(2).ToArray())
+		browser.Click("All", control:="RadGrid4")
 		Assert.AreEqual(11, browser.Rows("RadGrid4").Count)
 	End Sub
 
@@ -78,14 +66,14 @@ Public Class PagingTests
 	<Test>
 	Public Sub SeoPagingPagesEachGridOnItsOwn()
 		Dim browser = Tests.Browser.Open("/002/Programming/SEOPaging/Default.aspx")
-		Click(browser, "RadGrid2", "3")
+		browser.Click("3", control:="RadGrid2")
 		Assert.AreEqual({"10255", "1"}, browser.Rows("RadGrid2")(0).Take(2).ToArray())
 		Assert.AreEqual({"10248", "2"}, browser.Rows("RadGrid1")(0).Take(2).ToArray())
 		' "..." goes to the next block of page numbers (pages 11, then 21) and back to the last page of the block before (20)
-		Click(browser, "RadGrid1", "...")
-		Click(browser, "RadGrid1", "...", 1)
+		browser.Click("...", control:="RadGrid1")
+		browser.Click("...", 1, control:="RadGrid1")
 		Assert.AreEqual("... 21 22 23 24 25 26 27", browser.Rows("RadGrid1").Last()(0))
-		Click(browser, "RadGrid1", "...")
+		browser.Click("...", control:="RadGrid1")
 		Assert.AreEqual({"10311", "8"}, browser.Rows("RadGrid1")(0).Take(2).ToArray())
 		Assert.AreEqual("... 11 12 13 14 15 16 17 18 19 20 ...", browser.Rows("RadGrid1").Last()(0))
 	End Sub
@@ -94,7 +82,7 @@ Public Class PagingTests
 	Public Sub VirtualScrollPagingFetchesEachPageByIdRange()
 		Dim browser = Tests.Browser.Open("/002/AJAX/VirtualScrollPaging/Default.aspx")
 		StringAssert.EndsWith("of 60", browser.Rows("RadGrid1")(50)(0))
-		Click(browser, "RadGrid1", "&gt;")
+		browser.Click(">", control:="RadGrid1")
 		' IDs 50 to 100 asked, the first 50 shown: ID 50 is order 10260, product 43
 		Dim rows = browser.Rows("RadGrid1")
 		Assert.AreEqual({"10260", "43"}, rows(0).Take(2).ToArray())
@@ -104,11 +92,11 @@ Public Class PagingTests
 	<Test>
 	Public Sub MigrationPagesTheDataGridAndBothGrids()
 		Dim browser = Tests.Browser.Open("/002/GeneralFeatures/Migration/Default.aspx")
-		Click(browser, "DataGrid1", "&gt;")
+		browser.Click(">", control:="DataGrid1")
 		Assert.AreEqual("ELBEH", browser.Rows("DataGrid1")(1)(0))
-		Click(browser, "RadGrid1", "&gt;")
+		browser.Click(">", control:="RadGrid1")
 		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
-		Click(browser, "RadGrid2", "3")
+		browser.Click("3", control:="RadGrid2")
 		Assert.AreEqual("MERCA", browser.Rows("RadGrid2")(0)(0))
 		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
 	End Sub
@@ -116,12 +104,12 @@ Public Class PagingTests
 	<Test>
 	Public Sub SimpleBindingPagesAndSortsThroughItsHandlers()
 		Dim browser = Tests.Browser.Open("/002/Programming/SimpleBinding/Default.aspx")
-		Click(browser, "RadGrid1", "&gt;")
+		browser.Click(">", control:="RadGrid1")
 		Assert.AreEqual("ELBEH", browser.Rows("RadGrid1")(0)(0))
-		Click(browser, "RadGrid1", "ContactName")
-		Assert.AreEqual({"Ingrid Vogel", "Isabel Ramirez", "Jonas Krueger"}, Column(browser, "RadGrid1", 2).Take(3).ToArray())
-		Click(browser, "RadGrid1", "&gt;")
-		Assert.AreEqual({"Pablo Navarro", "Quentin Roy"}, Column(browser, "RadGrid1", 2).Take(2).ToArray())
+		browser.Click("ContactName", control:="RadGrid1")
+		Assert.AreEqual({"Ingrid Vogel", "Isabel Ramirez", "Jonas Krueger"}, browser.Column("RadGrid1", 2).Take(3).ToArray())
+		browser.Click(">", control:="RadGrid1")
+		Assert.AreEqual({"Pablo Navarro", "Quentin Roy"}, browser.Column("RadGrid1", 2).Take(2).ToArray())
 	End Sub
 
 End Class

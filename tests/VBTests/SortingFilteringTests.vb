@@ -11,19 +11,10 @@ Public Class SortingFilteringTests
 	Private Const Sort As String = "/002/Programming/Sort/Default.aspx"
 	Private Const Filt As String = "/002/GeneralFeatures/Filt/Default.aspx"
 
-	Private Shared Function Column(browser As Browser, index As Integer) As String()
-		Return browser.Rows("RadGrid1").Where(Function(r) r(0) <> "").Select(Function(r) r(index)).ToArray()
-	End Function
-
 	Private Shared Function Ordered(values As String(), descending As Boolean) As String()
 		Dim sorted = values.OrderBy(Function(v) v, StringComparer.InvariantCultureIgnoreCase).ToArray()
 		Return If(descending, sorted.Reverse().ToArray(), sorted)
 	End Function
-
-	' clicks the sort link in the header with that text
-	Private Shared Sub SortBy(browser As Browser, header As String, Optional changes As IDictionary(Of String, String) = Nothing)
-		browser.PostBack(Regex.Match(browser.Html, "__doPostBack\(&#39;([^&]+)&#39;,&#39;&#39;\)"">" & header & "<").Groups(1).Value, "", changes)
-	End Sub
 
 	' types the value in the column's filter box and clicks its Filter button
 	Private Shared Sub FilterBy(browser As Browser, uniqueName As String, value As String)
@@ -36,30 +27,20 @@ Public Class SortingFilteringTests
 	End Function
 
 	<Test>
-	Public Sub SortingOrdersTheTenCustomersByTheClickedHeader()
-		Dim browser As New Browser()
-		browser.Get(Sorting)
-		Dim titles = Column(browser, 3)
-		StringAssert.Contains(">Customized</a>", browser.Html)
-		SortBy(browser, "ContactTitle")
-		Assert.AreEqual(Ordered(titles, False), Column(browser, 3))
-	End Sub
-
-	<Test>
 	Public Sub NaturalSortEndsInSourceOrderAndWithoutItGoesBackToAscending()
 		Dim browser As New Browser()
 		browser.Get(Sorting)
-		Dim names = Column(browser, 1)
-		SortBy(browser, "CompanyName")
-		SortBy(browser, "CompanyName")
-		Assert.AreEqual(Ordered(names, True), Column(browser, 1))
-		SortBy(browser, "CompanyName")
-		Assert.AreEqual(names, Column(browser, 1))
+		Dim names = browser.Column("RadGrid1", 1)
+		browser.Click("CompanyName")
+		browser.Click("CompanyName")
+		Assert.AreEqual(Ordered(names, True), browser.Column("RadGrid1", 1))
+		browser.Click("CompanyName")
+		Assert.AreEqual(names, browser.Column("RadGrid1", 1))
 		browser.PostBack("Dropdownlist2", "", New Dictionary(Of String, String) From {{"Dropdownlist2", "False"}})
 		For i = 1 To 3
-			SortBy(browser, "CompanyName")
+			browser.Click("CompanyName")
 		Next
-		Assert.AreEqual(Ordered(names, False), Column(browser, 1))
+		Assert.AreEqual(Ordered(names, False), browser.Column("RadGrid1", 1))
 	End Sub
 
 	<Test>
@@ -67,25 +48,27 @@ Public Class SortingFilteringTests
 		Dim browser As New Browser()
 		browser.Get(Sorting)
 		Dim rows = browser.Rows("RadGrid1")
-		SortBy(browser, "ContactTitle")
-		SortBy(browser, "CompanyName", New Dictionary(Of String, String) From {{"CheckBox1", "on"}})
+		StringAssert.Contains(">Customized</a>", browser.Html)
+		browser.Click("ContactTitle")
+		Assert.AreEqual(Ordered(rows.Select(Function(r) r(3)).ToArray(), False), browser.Column("RadGrid1", 3))
+		browser.Click("CompanyName", changes:=New Dictionary(Of String, String) From {{"CheckBox1", "on"}})
 		Dim expected = rows.OrderBy(Function(r) r(3), StringComparer.InvariantCultureIgnoreCase).ThenBy(Function(r) r(1), StringComparer.InvariantCultureIgnoreCase).Select(Function(r) r(1)).ToArray()
-		Assert.AreEqual(expected, Column(browser, 1))
+		Assert.AreEqual(expected, browser.Column("RadGrid1", 1))
 	End Sub
 
 	<Test>
 	Public Sub CustomSortingOrdersTheQueryAndShowsTheSortString()
 		Dim browser As New Browser()
 		browser.Get(Sort)
-		Dim ids = Column(browser, 0)
+		Dim ids = browser.Column("RadGrid1", 0)
 		browser.Get(Sorting)
 		browser.PostBack("CheckBox2", "", New Dictionary(Of String, String) From {{"CheckBox2", "on"}})
 		Assert.AreEqual("Grid sort string: [empty]", Label(browser))
-		SortBy(browser, "Customized")
-		SortBy(browser, "Customized")
+		browser.Click("Customized")
+		browser.Click("Customized")
 		Assert.AreEqual("Grid sort string: CustomerID DESC", Label(browser))
 		' the ten rows are the last ten of all the customers, not the first ten reversed
-		Assert.AreEqual(Ordered(ids, True).Take(10).ToArray(), Column(browser, 0))
+		Assert.AreEqual(Ordered(ids, True).Take(10).ToArray(), browser.Column("RadGrid1", 0))
 	End Sub
 
 	<Test>
@@ -106,13 +89,13 @@ Public Class SortingFilteringTests
 		Dim browser As New Browser()
 		browser.Get(Sort)
 		Dim rows = browser.Rows("RadGrid1")
-		SortBy(browser, "City")
-		SortBy(browser, "Country")
-		Assert.AreEqual(rows.OrderBy(Function(r) r(1), StringComparer.InvariantCultureIgnoreCase).Select(Function(r) r(0)).ToArray(), Column(browser, 0))
+		browser.Click("City")
+		browser.Click("Country")
+		Assert.AreEqual(rows.OrderBy(Function(r) r(1), StringComparer.InvariantCultureIgnoreCase).Select(Function(r) r(0)).ToArray(), browser.Column("RadGrid1", 0))
 		browser.PostBack("DropDownList1", "", New Dictionary(Of String, String) From {{"DropDownList1", "True"}})
-		SortBy(browser, "City")
+		browser.Click("City")
 		Dim expected = rows.OrderBy(Function(r) r(1), StringComparer.InvariantCultureIgnoreCase).ThenBy(Function(r) r(2), StringComparer.InvariantCultureIgnoreCase).Select(Function(r) r(0)).ToArray()
-		Assert.AreEqual(expected, Column(browser, 0))
+		Assert.AreEqual(expected, browser.Column("RadGrid1", 0))
 	End Sub
 
 	<Test>
@@ -120,7 +103,7 @@ Public Class SortingFilteringTests
 		Dim browser As New Browser()
 		browser.Get(Filt)
 		FilterBy(browser, "ProductName", "JAM")
-		Assert.AreEqual({"Wild Blueberry Jam"}, Column(browser, 1))
+		Assert.AreEqual({"Wild Blueberry Jam"}, browser.Column("RadGrid1", 1))
 		Assert.AreEqual("$11.8", browser.Rows("RadGrid1").Last()(3))
 	End Sub
 
@@ -129,15 +112,15 @@ Public Class SortingFilteringTests
 		Dim browser As New Browser()
 		browser.Get(Filt)
 		FilterBy(browser, "Discontinued", "True")
-		Assert.AreEqual({"Fig Balsamic Vinegar", "Pesto Genovese"}, Column(browser, 1))
+		Assert.AreEqual({"Fig Balsamic Vinegar", "Pesto Genovese"}, browser.Column("RadGrid1", 1))
 		FilterBy(browser, "UnitPrice", "15.20")
-		Assert.AreEqual({"Pesto Genovese"}, Column(browser, 1))
+		Assert.AreEqual({"Pesto Genovese"}, browser.Column("RadGrid1", 1))
 		FilterBy(browser, "UnitPrice", "abc")
-		Assert.AreEqual(0, Column(browser, 1).Length)
+		Assert.AreEqual(0, browser.Column("RadGrid1", 1).Length)
 		Assert.AreEqual("$0", browser.Rows("RadGrid1").Last()(3))
 		FilterBy(browser, "UnitPrice", "")
 		FilterBy(browser, "Discontinued", "")
-		Assert.AreEqual(20, Column(browser, 1).Length)
+		Assert.AreEqual(20, browser.Column("RadGrid1", 1).Length)
 	End Sub
 
 End Class
