@@ -91,7 +91,6 @@ namespace Telerik.WebControls
 						if (bound == null || bound.ReadOnly) continue;
 						if (count++ % Math.Max(1, settings.ColumnNumber) == 0) table.Rows.Add(row = new TableRow());
 						TableCell cell = this[column.UniqueName];
-						cell.Visible = true;
 						row.Cells.Add(new TableCell { Text = column.HeaderText + ":" });
 						row.Cells.Add(cell);
 					}

@@ -108,9 +108,12 @@ namespace Telerik.WebControls
 		public GridGroupLoadMode GroupLoadMode { get { return Setting("GroupLoadMode", GridGroupLoadMode.Server); } set { ViewState["GroupLoadMode"] = value; } }
 
 		/// <summary>An item of a collapsed group is sent hidden in client load mode, and left out otherwise.</summary>
-		private void HideInCollapsedGroup(GridItem item)
+		private void HideInCollapsedGroup(GridItem item) { Hide(item, GroupLoadMode == GridGroupLoadMode.Client); }
+
+		/// <summary>Hides an item: sent with display:none where the client may show it, left out of the output otherwise.</summary>
+		private static void Hide(GridItem item, bool sent)
 		{
-			if (GroupLoadMode == GridGroupLoadMode.Client) item.Style["display"] = "none";
+			if (sent) item.Style["display"] = "none";
 			else item.Visible = false;
 		}
 

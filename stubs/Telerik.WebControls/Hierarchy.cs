@@ -64,7 +64,7 @@ namespace Telerik.WebControls
 			if (!IsSelfReferencing) return;
 			var found = new List<int>();
 			for (int i = 0; i < rows.Count; i++)
-				if (data.Select(SelfHierarchySettings.ParentKeyName + " = " + Literal(rows[i][SelfHierarchySettings.KeyName])).Length > 0) found.Add(i);
+				if (data.Select(ChildRowsFilter(rows[i][SelfHierarchySettings.KeyName])).Length > 0) found.Add(i);
 			ItemsWithChildren = found.ToArray();
 		}
 
@@ -127,9 +127,9 @@ namespace Telerik.WebControls
 
 		private void ShowNestedViews(GridNestedViewItem nested, bool expanded)
 		{
-			nested.Visible = expanded || ClientLoaded;
-			if (expanded) nested.Style.Remove("display");
-			else nested.Style["display"] = "none";
+			nested.Visible = true;
+			nested.Style.Remove("display");
+			if (!expanded) Hide(nested, ClientLoaded);
 		}
 
 		/// <summary>Expands or collapses one item; the detail tables under the other items keep their state.</summary>
@@ -172,12 +172,15 @@ namespace Telerik.WebControls
 				if (IsSelfReferencing && t == templates.Count - 1)
 				{
 					view.DataSource = _fullData ?? OwnerGrid.MasterTableView.DataSource;
-					view.FilterExpression = SelfHierarchySettings.ParentKeyName + " = " + Literal(DataBinder.Eval(item.DataItem, SelfHierarchySettings.KeyName));
+					view.FilterExpression = ChildRowsFilter(DataBinder.Eval(item.DataItem, SelfHierarchySettings.KeyName));
 				}
 				else view.PrepareDetailSource();
 				view.DataBind();
 			}
 		}
+
+		/// <summary>The filter of a self-referencing table's rows under the row with that key.</summary>
+		private string ChildRowsFilter(object key) { return SelfHierarchySettings.ParentKeyName + " = " + Literal(key); }
 
 		private static string Literal(object value)
 		{
