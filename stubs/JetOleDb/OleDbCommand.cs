@@ -1,5 +1,5 @@
 // Stand-in for System.Data.OleDb.OleDbCommand (Jet SQL): runs the statement on SQLite, with Jet's
-// "SELECT TOP n" (also "TOP n,") turned into "LIMIT n" and the parameters bound by position.
+// "SELECT TOP n" turned into "LIMIT n" and the parameters bound by position.
 using System.Data;
 using System.Data.Common;
 using System.Text.RegularExpressions;
@@ -9,7 +9,7 @@ namespace JetOleDb
 {
 	public sealed class OleDbCommand : DbCommand
 	{
-		private static readonly Regex Top = new Regex(@"^(\s*SELECT\s+)TOP\s+(\d+)\s*,?", RegexOptions.IgnoreCase);
+		private static readonly Regex Top = new Regex(@"^(\s*SELECT\s+)TOP\s+(\d+)", RegexOptions.IgnoreCase);
 
 		private OleDbConnection _connection;
 		private readonly OleDbParameterCollection _parameters = new OleDbParameterCollection();

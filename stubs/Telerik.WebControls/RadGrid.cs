@@ -291,14 +291,14 @@ namespace Telerik.WebControls
 			var args = new GridSortCommandEventArgs(e.Item, e.CommandSource, e, sorts.NextOrder(oldOrder));
 			Raise(SortCommandKey, args);
 			if (args.Canceled) return;
-			// an expression the handler added for the field takes the new order and keeps the others
-			existing = sorts[field];
-			if (existing != null) existing.SortOrder = args.NewSortOrder;
-			else
+			// the field's expression takes the new order; one the handler added keeps its own order and the others
+			GridSortExpression current = sorts[field];
+			if (current == null)
 			{
 				if (!view.AllowMultiColumnSorting) sorts.Clear();
 				sorts.AddSortExpression(new GridSortExpression { FieldName = field, SortOrder = args.NewSortOrder });
 			}
+			else if (current == existing) existing.SortOrder = args.NewSortOrder;
 			view.Rebind();
 		}
 

@@ -82,6 +82,7 @@ namespace CSharpTests
         {
             var browser = Expand("/003/Hierarchy/DefiningStructure/DefaultCS.aspx", "ANDES");
             Assert.AreEqual(new[] { "10249", "10279", "10309", "10328" }, Detail(browser).Where(r => r.Length == 3).Select(r => r[1]).ToArray());
+            StringAssert.Contains("SumOfFreight: Total shipping cost is 186.25", browser.Html, "10309 and 10328 share the date");
         }
 
         [Test]

@@ -58,9 +58,9 @@ namespace CSharpTests
             Assert.AreEqual(Enumerable.Range(10, 10).Select(i => i.ToString()), browser.Column("RadGrid1", 1));
             browser.Click("Delete", 1, control: "RadGrid1");
             Assert.AreEqual(new[] { "10", "12", "13", "14", "15", "16", "17", "18", "19", "20" }, browser.Column("RadGrid1", 1));
-            // 99 items left: the last page holds 9
+            // 99 items left: the last page holds 9, past the deleted ID 11
             browser.Click("10", control: "RadGrid1");
-            Assert.AreEqual(Enumerable.Range(90, 9).Select(i => i.ToString()), browser.Column("RadGrid1", 1));
+            Assert.AreEqual(Enumerable.Range(91, 9).Select(i => i.ToString()), browser.Column("RadGrid1", 1));
             browser.Submit("Button1", new Dictionary<string, string> { { "TextBox1", "25" } });
             Assert.AreEqual(Enumerable.Range(0, 10).Select(i => i.ToString()), browser.Column("RadGrid1", 1));
             Assert.AreEqual("< 1 2 3 >", browser.Rows("RadGrid1")[10][0]);

@@ -99,7 +99,7 @@ Public Class HierarchyTests
 		StringAssert.Contains("Country: Brazil", browser.Html)
 		browser.Click("+", row:="ANDES")
 		Assert.AreEqual({"10249", "10279", "10309", "10328"}, Detail(browser).FindAll(Function(r) r.Length = 3).Select(Function(r) r(1)).ToArray())
-		StringAssert.IsMatch("Required shipping date: [^;<]+; Freight: Total shipping cost is ", browser.Html)
+		StringAssert.Contains("Required shipping date: 8/1/2023 12:00:00 AM; SumOfFreight: Total shipping cost is 186.25", browser.Html, "10309 and 10328 share the date")
 	End Sub
 
 	<Test>

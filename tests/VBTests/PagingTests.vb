@@ -51,10 +51,10 @@ Public Class PagingTests
 		Dim browser = Tests.Browser.Open("/002/Programming/Slider/Default.aspx")
 		Dim list = browser.Fields.Find(Function(f) f.Key.EndsWith("$PageList")).Key
 		browser.PostBack(list, "", New Dictionary(Of String, String) From {{list, "3"}})
-		' page 3 of 15 rows asks for IDs 30 to 45 and shows 15 of them: ID 30 is order 10255, product 57
+		' page 3 of 15 rows asks for IDs 31 to 45: ID 31 is order 10255, product 64
 		Dim rows = browser.Rows("RadGrid1")
 		Assert.AreEqual(16, rows.Count)
-		Assert.AreEqual({"10255", "57"}, rows(0).Take(2).ToArray())
+		Assert.AreEqual({"10255", "64"}, rows(0).Take(2).ToArray())
 		StringAssert.EndsWith("of 200", rows(15)(0))
 		browser.PostBack("ddlPagerMode", "", New Dictionary(Of String, String) From {{"ddlPagerMode", "Advanced"}})
 		' the grid pages the first 200 rows itself: page 3 starts at the 31st row (ID 31, product 64)
@@ -83,10 +83,10 @@ Public Class PagingTests
 		Dim browser = Tests.Browser.Open("/002/AJAX/VirtualScrollPaging/Default.aspx")
 		StringAssert.EndsWith("of 60", browser.Rows("RadGrid1")(50)(0))
 		browser.Click(">", control:="RadGrid1")
-		' IDs 50 to 100 asked, the first 50 shown: ID 50 is order 10260, product 43
+		' IDs 51 to 100 asked: ID 51 is order 10260, product 50; ID 100 is order 10272, product 8
 		Dim rows = browser.Rows("RadGrid1")
-		Assert.AreEqual({"10260", "43"}, rows(0).Take(2).ToArray())
-		Assert.AreEqual({"10272", "1"}, rows(49).Take(2).ToArray())
+		Assert.AreEqual({"10260", "50"}, rows(0).Take(2).ToArray())
+		Assert.AreEqual({"10272", "8"}, rows(49).Take(2).ToArray())
 	End Sub
 
 	<Test>

@@ -51,9 +51,9 @@ Public Class SortingFilteringTests
 		StringAssert.Contains(">Customized</a>", browser.Html)
 		browser.Click("ContactTitle")
 		Assert.AreEqual(Ordered(rows.Select(Function(r) r(3)).ToArray(), False), browser.Column("RadGrid1", 3))
-		browser.Click("CompanyName", changes:=New Dictionary(Of String, String) From {{"CheckBox1", "on"}})
-		Dim expected = rows.OrderBy(Function(r) r(3), StringComparer.InvariantCultureIgnoreCase).ThenBy(Function(r) r(1), StringComparer.InvariantCultureIgnoreCase).Select(Function(r) r(1)).ToArray()
-		Assert.AreEqual(expected, browser.Column("RadGrid1", 1))
+		browser.Click("ContactName", changes:=New Dictionary(Of String, String) From {{"CheckBox1", "on"}})
+		Dim expected = rows.OrderBy(Function(r) r(3), StringComparer.InvariantCultureIgnoreCase).ThenBy(Function(r) r(2), StringComparer.InvariantCultureIgnoreCase).Select(Function(r) r(2)).ToArray()
+		Assert.AreEqual(expected, browser.Column("RadGrid1", 2))
 	End Sub
 
 	<Test>

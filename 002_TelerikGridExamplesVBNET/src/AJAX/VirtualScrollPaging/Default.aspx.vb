@@ -4,13 +4,13 @@ Namespace AJAX.VirtualScrollPaging
 
         ''' <summary>
         ''' Only the current page is fetched, by ID range. Example: page index 2 with PageSize 50
-        ''' gives "BETWEEN 100 AND 150"; BETWEEN includes both ends. The query relies on the ID
-        ''' column of LargeOrderDetails.
+        ''' gives "BETWEEN 101 AND 150"; BETWEEN includes both ends. The query relies on the ID
+        ''' column of LargeOrderDetails, numbered from 1.
         ''' </summary>
         Private Sub RadGrid1_NeedDataSource(ByVal source As Object, ByVal e As Telerik.WebControls.GridNeedDataSourceEventArgs) Handles RadGrid1.NeedDataSource
             RadGrid1.DataSource = Telerik.QuickStart.Grid.DataSourceHelperVB.GetDataTable("SELECT [OrderID], [ProductID], [Quantity], [Discount] " & _
                                                                                         "FROM [LargeOrderDetails] " & _
-                                                                                        "WHERE ID BETWEEN " & (RadGrid1.CurrentPageIndex * RadGrid1.PageSize).ToString() & _
+                                                                                        "WHERE ID BETWEEN " & (RadGrid1.CurrentPageIndex * RadGrid1.PageSize + 1).ToString() & _
                                                                                         " AND  " & _
                                                                                         ((RadGrid1.CurrentPageIndex + 1) * RadGrid1.PageSize).ToString(), _
                                                                                         "~/Grid/Data/Access/db1.mdb")

@@ -109,6 +109,7 @@ Namespace DataEditing.UserControlEditForm
             Catch ex As Exception
                 matchedRows(0).CancelEdit()
                 'There was an error in updating the DB. Keep the EditForm open
+                RadGrid1.Controls.Add(New LiteralControl("Unable to update Employees. Reason: " + ex.Message))
                 e.Canceled = True
             End Try
         End Sub

@@ -100,7 +100,7 @@ Public MustInherit Class [DefaultVB]
         If Not e.Item.OwnerTableView.SortExpressions.ContainsExpression(e.SortExpression) Then
             Dim sortExpr As New GridSortExpression()
             sortExpr.FieldName = e.SortExpression
-            sortExpr.SortOrder = GridSortOrder.None
+            sortExpr.SortOrder = GridSortOrder.Ascending
             e.Item.OwnerTableView.SortExpressions.AddSortExpression(sortExpr)
         End If
 

@@ -57,8 +57,11 @@ Public Class [DefaultVB]
         Adapter.SelectCommand = New OleDbCommand(SelectCommand, Connection)
         Dim DataSet1 As New DataSet
         Connection.Open()
-        Adapter.Fill(DataSet1)
-        Connection.Close()
+        Try
+            Adapter.Fill(DataSet1)
+        Finally
+            Connection.Close()
+        End Try
 
         ' The grid is bound to the single table produced by the query.
         RadGrid1.DataSource = DataSet1.Tables(0)

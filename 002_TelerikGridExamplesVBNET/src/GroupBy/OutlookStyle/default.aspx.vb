@@ -59,8 +59,11 @@ Namespace GroupBy.OutlookStyle
             ' Fill would open and close a closed connection itself; here it stays open from Open
             ' until Close.
             Connection.Open()
-            Adapter.Fill(DataSet1)
-            Connection.Close()
+            Try
+                Adapter.Fill(DataSet1)
+            Finally
+                Connection.Close()
+            End Try
 
             ' Only the first table that Fill created is bound.
             RadGrid1.DataSource = DataSet1.Tables(0)

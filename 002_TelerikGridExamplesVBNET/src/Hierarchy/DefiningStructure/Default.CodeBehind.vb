@@ -80,8 +80,8 @@ Namespace Hierarchy.DefiningStructure
 			detailTable1.DataMember = "Orders"
 			RadGrid1.MasterTableView.DetailTables.Add(detailTable1)
 
-			' Orders are grouped by RequiredDate, and each header shows the date and freight
-			' through the format strings, e.g. "Total shipping cost is {0}".
+			' Orders are grouped by RequiredDate, and each header shows the date and the group's
+			' summed freight through the format strings, e.g. "Total shipping cost is {0}".
 			Dim groupExpression As New GridGroupByExpression()
 
 			Dim fieldShippingDate As New GridGroupByField()
@@ -92,6 +92,7 @@ Namespace Hierarchy.DefiningStructure
 
 			Dim fieldFreight As New GridGroupByField()
 			fieldFreight.FieldName = "Freight"
+			fieldFreight.Aggregate = GridAggregateFunction.Sum
 			fieldFreight.FormatString = "Total shipping cost is {0}"
 			groupExpression.SelectFields.Add(fieldFreight)
 

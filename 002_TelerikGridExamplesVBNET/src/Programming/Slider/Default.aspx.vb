@@ -12,11 +12,11 @@ Namespace Programming.Slider
 
 		''' <summary>
 		''' In Slider mode only one page is fetched, by ID range, because custom paging is on. For
-		''' example, page index 2 with PageSize 15 asks for IDs 30 to 45.
+		''' example, page index 2 with PageSize 15 asks for IDs 31 to 45.
 		''' </summary>
 		Private Sub RadGrid1_NeedDataSource(ByVal source As Object, ByVal e As Telerik.WebControls.GridNeedDataSourceEventArgs) Handles RadGrid1.NeedDataSource
 			If (ddlPagerMode.SelectedItem.Value = "Slider") Then
-				RadGrid1.DataSource = DataSourceHelperVB.GetDataTable("SELECT [OrderID], [ProductID], [Quantity], [Discount] FROM [LargeOrderDetails] WHERE ID BETWEEN " & RadGrid1.CurrentPageIndex * RadGrid1.PageSize & " AND  " & (RadGrid1.CurrentPageIndex + 1) * RadGrid1.PageSize, "~/Grid/Data/Access/db1.mdb")
+				RadGrid1.DataSource = DataSourceHelperVB.GetDataTable("SELECT [OrderID], [ProductID], [Quantity], [Discount] FROM [LargeOrderDetails] WHERE ID BETWEEN " & RadGrid1.CurrentPageIndex * RadGrid1.PageSize + 1 & " AND  " & (RadGrid1.CurrentPageIndex + 1) * RadGrid1.PageSize, "~/Grid/Data/Access/db1.mdb")
 			Else
 				' The other modes load 200 rows, and the grid pages them itself.
 				RadGrid1.DataSource = DataSourceHelperVB.GetDataTable("SELECT TOP 200 [OrderID], [ProductID], [Quantity], [Discount] FROM [LargeOrderDetails]", "~/Grid/Data/Access/db1.mdb")

@@ -11,7 +11,7 @@ Namespace Programming.ViewState
 		''' The grid raises this whenever it needs data, so no handler has to bind it by hand.
 		''' </summary>
 		Private Sub RadGrid1_NeedDataSource(ByVal source As Object, ByVal e As Telerik.WebControls.GridNeedDataSourceEventArgs) Handles RadGrid1.NeedDataSource
-			RadGrid1.DataSource = DataSourceHelperVB.GetDataTable("SELECT TOP 600, * FROM Invoices")
+			RadGrid1.DataSource = DataSourceHelperVB.GetDataTable("SELECT TOP 600 * FROM Invoices")
 		End Sub
 
 		''' <summary>

@@ -44,8 +44,14 @@ namespace Telerik.GridExamplesCSharp.GroupBy.Expressions
 			DataSet dataSource = new DataSet();
 			
 			cnn.Open();
-			adapter.Fill(dataSource);
-			cnn.Close();
+			try
+			{
+				adapter.Fill(dataSource);
+			}
+			finally
+			{
+				cnn.Close();
+			}
 			
 			// Case-insensitive comparison affects how the grid compares text values when it groups
 			// and filters.

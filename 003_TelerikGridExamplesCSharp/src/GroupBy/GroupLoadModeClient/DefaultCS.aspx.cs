@@ -30,8 +30,14 @@ namespace Telerik.GridExamplesCSharp.GroupBy.GroupLoadModeClient
 			
 			DataSet dataSource = new DataSet();
 			cnn.Open();
-			adapter.Fill(dataSource);
-			cnn.Close();
+			try
+			{
+				adapter.Fill(dataSource);
+			}
+			finally
+			{
+				cnn.Close();
+			}
 			
 			RadGrid1.DataSource = dataSource.Tables[0];
 		}

@@ -90,6 +90,7 @@ namespace Telerik.GridExamplesCSharp.Hierarchy.DefiningStructure
             groupByExpr.SelectFields.Add(groupByField);
             groupByField = new GridGroupByField();
             groupByField.FieldName = "Freight";
+            groupByField.Aggregate = GridAggregateFunction.Sum;
             groupByField.FormatString = "Total shipping cost is {0}";            
             groupByExpr.SelectFields.Add(groupByField);
 

@@ -187,9 +187,9 @@ namespace Telerik.GridExamplesCSharp.Programming.CommandItem
             }
             catch (Exception) 
             {
-                // Marking the command canceled does not stop the Add below, so a partly filled row
-                // is still inserted.
+                // The command is canceled and the partly filled row is not added.
                 e.Canceled = true;
+                return;
             }
             // The row is added to the session table; NewRow does not add it by itself.
             dt.Rows.Add(newRow);

@@ -96,10 +96,17 @@ namespace Telerik.GridExamplesCSharp.Programming.CustomPaging
                 _DataSource.Columns.Add(new DataColumn("Property2", typeof(double)));
                 //Creating new rows
                 DataRow row;
+                // The page's first ID is past startIndex by the IDs deleted before it.
+                int firstID = 0;
+                for (int k = 0; k < startIndex; firstID++)
+                {
+                    if (DeletedItems[firstID] == null)
+                        k++;
+                }
                 // i walks the item IDs and j counts the rows the list holds; deleted IDs advance i
                 // only, so the loop stops after PageSize rows or when j reaches Count, whichever
                 // comes first.
-                for (int i = startIndex, j = startIndex; j < startIndex + PageSize; i++)
+                for (int i = firstID, j = startIndex; j < startIndex + PageSize; i++)
                 {
                     if (j >= Count)
                     {

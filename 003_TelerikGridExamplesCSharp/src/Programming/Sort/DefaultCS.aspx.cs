@@ -52,8 +52,14 @@ namespace Telerik.GridExamplesCSharp.Programming.Sort
 			DataSet myDataSet = new DataSet();
 
 			myConnection.Open();
-			myCommand.Fill(myDataSet);
-			myConnection.Close();
+			try
+			{
+				myCommand.Fill(myDataSet);
+			}
+			finally
+			{
+				myConnection.Close();
+			}
 	
 			// Filling a DataSet puts the query result in its first table, Tables[0].
 			RadGrid1.DataSource = myDataSet.Tables[0];

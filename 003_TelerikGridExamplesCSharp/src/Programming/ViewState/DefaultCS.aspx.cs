@@ -30,7 +30,7 @@ namespace Telerik.GridExamplesCSharp.Programming.ViewState
 			 * YOU WILL FIND _README_FOR_SQLSERVER.TXT FILE THAT CONTAINS DETAILED INSTRUCTIONS ON WHAT NEEDS TO BE DONE. */
 			OleDbConnection myConnection = new OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb"));
 			OleDbDataAdapter myCommand = new OleDbDataAdapter();
-			myCommand.SelectCommand = new OleDbCommand("SELECT Top 600, * FROM Invoices", myConnection);
+			myCommand.SelectCommand = new OleDbCommand("SELECT Top 600 * FROM Invoices", myConnection);
 			DataTable myTable = new DataTable();
 			myConnection.Open();
 			try 

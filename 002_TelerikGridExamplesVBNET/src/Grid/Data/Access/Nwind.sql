@@ -137,6 +137,8 @@ SELECT 10248 + s, CustomerID, s % 9 + 1,
     s % 3 + 1, round(4.5 + (s * 37) % 180 + (s % 4) * 0.25, 2),
     CompanyName, Address, City, Region, PostalCode, Country
 FROM Placed ORDER BY s;
+-- Two of ANDES's orders are due on the same day.
+UPDATE Orders SET RequiredDate = (SELECT RequiredDate FROM Orders WHERE OrderID = 10309) WHERE OrderID = 10328;
 
 CREATE TABLE [Order Details] (
     OrderID INT NOT NULL,
