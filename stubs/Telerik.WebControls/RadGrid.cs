@@ -291,7 +291,7 @@ namespace Telerik.WebControls
 			var args = new GridSortCommandEventArgs(e.Item, e.CommandSource, e, sorts.NextOrder(oldOrder));
 			Raise(SortCommandKey, args);
 			if (args.Canceled) return;
-			// the field's expression takes the new order; one the handler added keeps its own order and the others
+			// the field's expression takes the new order; one the handler added keeps the order it set (and the others stay)
 			GridSortExpression current = sorts[field];
 			if (current == null)
 			{
