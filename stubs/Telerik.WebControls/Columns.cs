@@ -38,10 +38,7 @@ namespace Telerik.WebControls
 			{
 				string sort = SortExpression;
 				if (item.OwnerTableView.AllowSorting && !string.IsNullOrEmpty(sort))
-				{
-					var link = new LinkButton { Text = HeaderText, CommandName = "Sort", CommandArgument = sort, CausesValidation = false };
-					cell.Controls.Add(link);
-				}
+					cell.Controls.Add(new LinkButton { Text = HeaderText, CommandName = "Sort", CommandArgument = sort, CausesValidation = false });
 				else cell.Text = string.IsNullOrEmpty(HeaderText) ? "&nbsp;" : HeaderText;
 			}
 			else if (item is GridFooterItem) cell.Text = "&nbsp;";

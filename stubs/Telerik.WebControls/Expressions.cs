@@ -48,7 +48,7 @@ namespace Telerik.WebControls
 
 		public bool ContainsExpression(string fieldName) { return this[fieldName] != null; }
 
-		/// <summary>The expressions in sort order, as a SQL ORDER BY list; Nothing when none sorts.</summary>
+		/// <summary>The expressions in sort order, as a SQL ORDER BY list; null when none sorts.</summary>
 		public string GetSortString()
 		{
 			var parts = new List<string>();

@@ -14,7 +14,7 @@ namespace Telerik.WebControls
 			bool nextPrev = mode == GridPagerMode.NextPrev || mode == GridPagerMode.NextPrevAndNumeric || mode == GridPagerMode.NextPrevNumericAndAdvanced;
 			bool numeric = mode == GridPagerMode.NumericPages || mode == GridPagerMode.NextPrevAndNumeric || mode == GridPagerMode.NextPrevNumericAndAdvanced;
 			bool advanced = mode == GridPagerMode.Advanced || mode == GridPagerMode.NextPrevNumericAndAdvanced;
-			if (nextPrev) cell.Controls.Add(Button(view.PagerStyle.PrevPageText, "Prev", !paging.IsFirstPage));
+			if (nextPrev) cell.Controls.Add(PageLink(view.PagerStyle.PrevPageText, "Prev", !paging.IsFirstPage));
 			if (numeric)
 			{
 				int count = view.PagerStyle.PageButtonCount;
@@ -24,11 +24,11 @@ namespace Telerik.WebControls
 				{
 					cell.Controls.Add(new LiteralControl(" "));
 					if (i == paging.CurrentPageIndex) cell.Controls.Add(new Label { Text = (i + 1).ToString(), CssClass = "CurrentPage" });
-					else cell.Controls.Add(Button(i < first || i == first + count ? "..." : (i + 1).ToString(), (i + 1).ToString(), true));
+					else cell.Controls.Add(PageLink(i < first || i == first + count ? "..." : (i + 1).ToString(), (i + 1).ToString(), true));
 				}
 				cell.Controls.Add(new LiteralControl(" "));
 			}
-			if (nextPrev) cell.Controls.Add(Button(view.PagerStyle.NextPageText, "Next", !paging.IsLastPage));
+			if (nextPrev) cell.Controls.Add(PageLink(view.PagerStyle.NextPageText, "Next", !paging.IsLastPage));
 			if (advanced)
 			{
 				cell.Controls.Add(new LiteralControl(" Page: "));
@@ -47,7 +47,7 @@ namespace Telerik.WebControls
 			}
 		}
 
-		private static LinkButton Button(string text, string argument, bool enabled)
+		private static LinkButton PageLink(string text, string argument, bool enabled)
 		{
 			return new LinkButton { Text = text, CommandName = "Page", CommandArgument = argument, Enabled = enabled, CausesValidation = false };
 		}

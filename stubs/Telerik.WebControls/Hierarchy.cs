@@ -107,7 +107,7 @@ namespace Telerik.WebControls
 			{
 				int[] indexes = path.Value;
 				if (indexes.Length == 1) SetIndex(path.Key ? SelectedIndexSet : EditIndexSet, indexes[0], true);
-				else SetIndex(ExpandedIndexSet, indexes[0], !HierarchyDefaultExpanded);
+				else SetIndex(ExpandToggledIndexSet, indexes[0], !HierarchyDefaultExpanded);
 			}
 		}
 

@@ -49,8 +49,8 @@ namespace Telerik.WebControls
 		/// <summary>The view keeps the items whose state differs from its HierarchyDefaultExpanded.</summary>
 		public virtual bool Expanded
 		{
-			get { return ItemIndex >= 0 && OwnerTableView.ExpandedIndexSet.Contains(ItemIndex) != OwnerTableView.HierarchyDefaultExpanded; }
-			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.ExpandedIndexSet, ItemIndex, value != OwnerTableView.HierarchyDefaultExpanded); }
+			get { return ItemIndex >= 0 && OwnerTableView.ExpandToggledIndexSet.Contains(ItemIndex) != OwnerTableView.HierarchyDefaultExpanded; }
+			set { if (ItemIndex >= 0) OwnerTableView.SetIndex(OwnerTableView.ExpandToggledIndexSet, ItemIndex, value != OwnerTableView.HierarchyDefaultExpanded); }
 		}
 
 		/// <summary>The cell of the column with this UniqueName.</summary>

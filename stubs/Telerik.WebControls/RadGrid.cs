@@ -207,7 +207,7 @@ namespace Telerik.WebControls
 			GridTableView view = e.Item.OwnerTableView;
 			switch (e.CommandName)
 			{
-				case "Page": Page_(e, view); break;
+				case "Page": ChangePage(e, view); break;
 				case "Sort": Sort(e, view); break;
 				case "Filter": Filter(e, view); break;
 				case "Edit":
@@ -251,7 +251,7 @@ namespace Telerik.WebControls
 			}
 		}
 
-		private void Page_(GridCommandEventArgs e, GridTableView view)
+		private void ChangePage(GridCommandEventArgs e, GridTableView view)
 		{
 			GridPagingManager paging = view.PagingManager;
 			int pageCount = paging != null ? paging.PageCount : 1;
