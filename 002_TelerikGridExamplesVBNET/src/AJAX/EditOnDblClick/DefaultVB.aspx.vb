@@ -20,8 +20,7 @@ Namespace AJAX.EditOnDblClick
             MyBase.RaisePostBackEvent(source, eventArgument)
             If TypeOf source Is RadGrid Then
                 Dim arguments() As String = eventArgument.Split(":"c)
-                Dim args As String = arguments(0)
-                Select Case args
+                Select Case arguments(0)
                     Case "Edit"
                         Dim index As Integer = Integer.Parse(arguments(1))
                         ' Edit mode is set before Rebind so the row renders with editors.
@@ -73,13 +72,13 @@ Namespace AJAX.EditOnDblClick
             Dim dt As DataTable = Me.OrderDetails
             Dim rows() As DataRow = dt.Select("OrderID = " & editedItem("OrderID").Text & " AND  ProductID = " & editedItem("ProductID").Text)
 
-            Dim labeID As String = Me.Label1.ClientID
+            Dim labelID As String = Me.Label1.ClientID
             ' By default the script clears the message label.
-            Dim script As String = String.Format("document.getElementById('{0}').innerHTML = '{1}';", labeID, "")
+            Dim script As String = String.Format("document.getElementById('{0}').innerHTML = '{1}';", labelID, "")
 
             ' Zero or several matches both abort, so no row is changed.
             If rows.Length <> 1 Then
-                script = String.Format("document.getElementById('{0}').innerHTML = '{1}';", labeID, "Unbale to locate the Order for updating.")
+                script = String.Format("document.getElementById('{0}').innerHTML = '{1}';", labelID, "Unbale to locate the Order for updating.")
                 ' OnGridCreated runs this script on the client once the grid is built, showing the
                 ' message.
                 Me.RadGrid1.ClientSettings.ClientEvents.OnGridCreated = script
@@ -102,20 +101,20 @@ Namespace AJAX.EditOnDblClick
                 dr.CancelEdit()
                 ' The text is HTML-encoded and single quotes are escaped so the JavaScript literal
                 ' stays intact. Line breaks become <br />.
-                script = String.Format("document.getElementById('{0}').innerHTML = '{1}';", labeID, Me.Server.HtmlEncode("Unable to update Orders. Reason: " & ex.Message).Replace("'", "&#39;").Replace(Microsoft.VisualBasic.vbCrLf, "<br />"))
+                script = String.Format("document.getElementById('{0}').innerHTML = '{1}';", labelID, Me.Server.HtmlEncode("Unable to update Orders. Reason: " & ex.Message).Replace("'", "&#39;").Replace(Microsoft.VisualBasic.vbCrLf, "<br />"))
                 Me.RadGrid1.ClientSettings.ClientEvents.OnGridCreated = script
                 Return
             End Try
 
-            script = String.Format("document.getElementById('{0}').innerHTML = '{1}';", labeID, "Order " & dr("OrderID") & ", ProductID " & dr("ProductID") & " updated")
+            script = String.Format("document.getElementById('{0}').innerHTML = '{1}';", labelID, "Order " & dr("OrderID") & ", ProductID " & dr("ProductID") & " updated")
             Me.RadGrid1.ClientSettings.ClientEvents.OnGridCreated = script
         End Sub
 
         Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-            Dim labeID As String = Me.Label1.ClientID
+            Dim labelID As String = Me.Label1.ClientID
             ' Load runs before postback events, so this clearing script is replaced whenever
             ' UpdateItem reports a result.
-            Dim script As String = String.Format("document.getElementById('{0}').innerHTML = '';", labeID)
+            Dim script As String = String.Format("document.getElementById('{0}').innerHTML = '';", labelID)
             Me.RadGrid1.ClientSettings.ClientEvents.OnGridCreated = script
         End Sub
     End Class

@@ -10,7 +10,7 @@ Partial Public MustInherit Class DefaultVB
     '''</summary>
     '''<remarks>
     '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-end file.
+    '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
     Protected Button1 As Global.System.Web.UI.WebControls.Button
 
@@ -19,7 +19,7 @@ Partial Public MustInherit Class DefaultVB
     '''</summary>
     '''<remarks>
     '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-end file.
+    '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
     Protected Label1 As Global.System.Web.UI.WebControls.Label
 
@@ -28,7 +28,7 @@ Partial Public MustInherit Class DefaultVB
     '''</summary>
     '''<remarks>
     '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-end file.
+    '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
     Protected RadGrid1 As Global.Telerik.WebControls.RadGrid
 
@@ -37,7 +37,7 @@ Partial Public MustInherit Class DefaultVB
     '''</summary>
     '''<remarks>
     '''Auto-generated field.
-    '''To modify move field declaration from designer file to code-end file.
+    '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
     Protected TextBox1 As Global.System.Web.UI.WebControls.TextBox
 End Class

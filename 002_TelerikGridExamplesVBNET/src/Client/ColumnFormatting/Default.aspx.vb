@@ -10,17 +10,17 @@ Namespace Client.ColumnFormatting
         ''' column's unique name exactly as spelled.
         ''' </summary>
         Protected Sub SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-            Dim boundColumn0 As GridBoundColumn = DirectCast(RadGrid1.Columns.FindByUniqueName("Dates"), GridBoundColumn)
-            boundColumn0.DataFormatString = ComboDates.SelectedItem.Value
+            Dim datesColumn As GridBoundColumn = DirectCast(RadGrid1.Columns.FindByUniqueName("Dates"), GridBoundColumn)
+            datesColumn.DataFormatString = ComboDates.SelectedItem.Value
 
-            Dim boundColumn1 As GridBoundColumn = DirectCast(RadGrid1.Columns.FindByUniqueName("Currrency"), GridBoundColumn)
-            boundColumn1.DataFormatString = ComboCurrrency.SelectedItem.Value
+            Dim currencyColumn As GridBoundColumn = DirectCast(RadGrid1.Columns.FindByUniqueName("Currrency"), GridBoundColumn)
+            currencyColumn.DataFormatString = ComboCurrrency.SelectedItem.Value
 
-            Dim boundColumn2 As GridBoundColumn = DirectCast(RadGrid1.Columns.FindByUniqueName("Number"), GridBoundColumn)
-            boundColumn2.DataFormatString = ComboNumber.SelectedItem.Value
+            Dim numberColumn As GridBoundColumn = DirectCast(RadGrid1.Columns.FindByUniqueName("Number"), GridBoundColumn)
+            numberColumn.DataFormatString = ComboNumber.SelectedItem.Value
 
-            Dim boundColumn3 As GridBoundColumn = DirectCast(RadGrid1.Columns.FindByUniqueName("Telephone"), GridBoundColumn)
-            boundColumn3.DataFormatString = ComboTelephone.SelectedItem.Value
+            Dim telephoneColumn As GridBoundColumn = DirectCast(RadGrid1.Columns.FindByUniqueName("Telephone"), GridBoundColumn)
+            telephoneColumn.DataFormatString = ComboTelephone.SelectedItem.Value
 
             ' Rebind so the grid fetches its data again and renders the cells with the new format
             ' strings.

@@ -32,7 +32,6 @@ Namespace DataEditing.TemplateFormUpdate
                 If (dt IsNot Nothing) Then
                     Return CType(dt, DataTable)
                 End If
-                dt = New DataTable()
                 dt = DataSourceHelperVB.GetDataTable("SELECT * FROM Employees")
                 Session("Employees") = dt
                 Return dt
@@ -138,28 +137,28 @@ Namespace DataEditing.TemplateFormUpdate
                 'Create a new row in the datatable and fill its fields with the new values
                 Dim newRow As DataRow = Employees.NewRow()
                 ' These are the same fields as the update, plus a computed EmployeeID.
-                Dim updatedValues As Hashtable = New Hashtable()
-                updatedValues.Add("Country", DirectCast(item.FindControl("TextBox7"), TextBox).Text)
-                updatedValues.Add("City", DirectCast(item.FindControl("TextBox8"), TextBox).Text)
-                updatedValues.Add("Region", DirectCast(item.FindControl("TextBox9"), TextBox).Text)
-                updatedValues.Add("HomePhone", DirectCast(item.FindControl("TextBox10"), TextBox).Text)
-                updatedValues.Add("BirthDate", DirectCast(item.FindControl("TextBox11"), TextBox).Text)
-                updatedValues.Add("TitleOfCourtesy", DirectCast(item.FindControl("ddlTOC"), DropDownList).SelectedItem.Value)
-                updatedValues.Add("Notes", DirectCast(item.FindControl("TextBox1"), TextBox).Text)
-                updatedValues.Add("Address", DirectCast(item.FindControl("TextBox6"), TextBox).Text)
+                Dim newValues As Hashtable = New Hashtable()
+                newValues.Add("Country", DirectCast(item.FindControl("TextBox7"), TextBox).Text)
+                newValues.Add("City", DirectCast(item.FindControl("TextBox8"), TextBox).Text)
+                newValues.Add("Region", DirectCast(item.FindControl("TextBox9"), TextBox).Text)
+                newValues.Add("HomePhone", DirectCast(item.FindControl("TextBox10"), TextBox).Text)
+                newValues.Add("BirthDate", DirectCast(item.FindControl("TextBox11"), TextBox).Text)
+                newValues.Add("TitleOfCourtesy", DirectCast(item.FindControl("ddlTOC"), DropDownList).SelectedItem.Value)
+                newValues.Add("Notes", DirectCast(item.FindControl("TextBox1"), TextBox).Text)
+                newValues.Add("Address", DirectCast(item.FindControl("TextBox6"), TextBox).Text)
 
-                updatedValues.Add("FirstName", DirectCast(item.FindControl("TextBox2"), TextBox).Text)
-                updatedValues.Add("LastName", DirectCast(item.FindControl("TextBox3"), TextBox).Text)
-                updatedValues.Add("HireDate", DirectCast(item.FindControl("Textbox5"), TextBox).Text)
-                updatedValues.Add("Title", DirectCast(item.FindControl("TextBox4"), TextBox).Text)
+                newValues.Add("FirstName", DirectCast(item.FindControl("TextBox2"), TextBox).Text)
+                newValues.Add("LastName", DirectCast(item.FindControl("TextBox3"), TextBox).Text)
+                newValues.Add("HireDate", DirectCast(item.FindControl("Textbox5"), TextBox).Text)
+                newValues.Add("Title", DirectCast(item.FindControl("TextBox4"), TextBox).Text)
 
                 ' The new ID is the last row's ID plus one, so a last row with ID 9 gives 10. The
                 ' table must hold at least one row, and its last row must carry the highest ID.
-                updatedValues.Add("EmployeeID", CType(Employees.Rows(Employees.Rows.Count - 1)("EmployeeID"), Integer) + 1)
+                newValues.Add("EmployeeID", CType(Employees.Rows(Employees.Rows.Count - 1)("EmployeeID"), Integer) + 1)
 
                 'Update the value in the DataBase
                 Try
-                    For Each entry As DictionaryEntry In updatedValues
+                    For Each entry As DictionaryEntry In newValues
                         newRow(CType(entry.Key, String)) = entry.Value
                     Next
 

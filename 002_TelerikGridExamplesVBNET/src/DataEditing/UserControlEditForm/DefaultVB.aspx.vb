@@ -47,7 +47,6 @@ Namespace DataEditing.UserControlEditForm
                 If (dt IsNot Nothing) Then
                     Return CType(dt, DataTable)
                 End If
-                dt = New DataTable()
                 dt = DataSourceHelperVB.GetDataTable("SELECT * FROM Employees")
                 Session("Employees") = dt
                 Return dt

@@ -48,10 +48,10 @@ Partial Public MustInherit Class DefaultVB
 
     Private Sub RadGrid1_CreateColumnEditor(ByVal sender As Object, ByVal e As Telerik.WebControls.GridCreateColumnEditorEventArgs) Handles RadGrid1.CreateColumnEditor
         If TypeOf e.ColumnEditor Is Telerik.WebControls.GridDropDownColumnEditor Then
-            Dim dropdownColumn As Telerik.WebControls.GridDropDownColumnEditor = CType(e.ColumnEditor, Telerik.WebControls.GridDropDownColumnEditor)
+            Dim dropDownEditor As Telerik.WebControls.GridDropDownColumnEditor = CType(e.ColumnEditor, Telerik.WebControls.GridDropDownColumnEditor)
             ' Only drop-down editors get the yes/no list; other editor types are left as the grid
             ' built them.
-            dropdownColumn.DataSource = GetList()
+            dropDownEditor.DataSource = GetList()
         End If
     End Sub
 

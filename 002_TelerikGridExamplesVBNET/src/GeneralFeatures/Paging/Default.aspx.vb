@@ -49,16 +49,14 @@ Partial Public MustInherit Class DefaultVB
         If e.CommandName = "alpha" Then
             ' The argument is one letter from the pager, so "C" gives LIKE 'C%'. Quotes are
             ' doubled so the argument stays inside the string literal.
-            Dim tbl As DataTable = Telerik.QuickStart.Grid.DataSourceHelperVB.GetDataTable("SELECT ContactName FROM Customers WHERE ContactName LIKE '" & Replace(CStr(e.CommandArgument), "'", "''") & "%'")
-            ViewState("GridSource") = tbl
+            ViewState("GridSource") = Telerik.QuickStart.Grid.DataSourceHelperVB.GetDataTable("SELECT ContactName FROM Customers WHERE ContactName LIKE '" & Replace(CStr(e.CommandArgument), "'", "''") & "%'")
             ' The new table must be stored before Rebind, because Rebind runs NeedDataSource,
             ' which reads it back from ViewState.
             RadGrid4.MasterTableView.Rebind()
         End If
         ' Clears the letter filter by storing the unfiltered table.
         If e.CommandName = "ShowAll" Then
-            Dim tbl As DataTable = Telerik.QuickStart.Grid.DataSourceHelperVB.GetDataTable("SELECT ContactName FROM Customers")
-            ViewState("GridSource") = tbl
+            ViewState("GridSource") = Telerik.QuickStart.Grid.DataSourceHelperVB.GetDataTable("SELECT ContactName FROM Customers")
             RadGrid4.MasterTableView.Rebind()
         End If
     End Sub

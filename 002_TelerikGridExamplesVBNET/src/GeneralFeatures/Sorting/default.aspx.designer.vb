@@ -1,9 +1,9 @@
 Namespace GeneralFeatures.Sorting
 
     '''<summary>
-    '''Default class.
+    '''DefaultVB class.
     '''</summary>
-    Partial Public MustInherit Class [DefaultVB]
+    Partial Public MustInherit Class DefaultVB
 
         '''<summary>
         '''CheckBox1 control.

@@ -9,7 +9,7 @@ Imports System.Web.UI.HtmlControls
 Imports Telerik.WebControls
 
 Namespace GeneralFeatures.Sorting
-Public MustInherit Class [DefaultVB]
+Public MustInherit Class DefaultVB
     Inherits Telerik.QuickStart.XhtmlPage
 
 #Region " Web Form Designer Generated Code "
@@ -57,8 +57,7 @@ Public MustInherit Class [DefaultVB]
                 'use it to construct sql statement for ordering
                 SortLabel.Text = "Grid sort string: " + sortString
                 ' The leading space keeps the clause apart from the table name.
-                Dim sort As String = " Order By " + sortString
-                RadGrid1.DataSource = Telerik.QuickStart.Grid.DataSourceHelperVB.GetDataTable(smartSql + sort)
+                RadGrid1.DataSource = Telerik.QuickStart.Grid.DataSourceHelperVB.GetDataTable(smartSql + " Order By " + sortString)
             Else
                 'not ordered
                 SortLabel.Text = "Grid sort string: [empty]"

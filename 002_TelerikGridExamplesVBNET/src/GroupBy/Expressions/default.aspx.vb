@@ -55,7 +55,7 @@ Public Class [DefaultVB]
 
 
     Private Sub RadGrid1_NeedDataSource(ByVal source As Object, ByVal e As Telerik.WebControls.GridNeedDataSourceEventArgs) Handles RadGrid1.NeedDataSource
-        Dim provider As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb")
+        Dim connectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb")
 
         ' One row per customer who has orders. Count runs over the joined order-line rows, so an
         ' order with 3 lines adds 3. Each line adds Quantity * UnitPrice - Discount, e.g. 10 * 2.5
@@ -67,7 +67,7 @@ Public Class [DefaultVB]
             vbTab & vbTab & vbTab & vbTab & "Group By Customers.CustomerID, Country, City, CompanyName, ContactName" & vbCrLf & _
             vbTab & vbTab & vbTab & "  "
 
-        Dim Connection As New JetOleDb.OleDbConnection(provider)
+        Dim Connection As New JetOleDb.OleDbConnection(connectionString)
         Dim Adapter As New JetOleDb.OleDbDataAdapter
 
         Adapter.SelectCommand = New OleDbCommand(SelectCommand, Connection)
@@ -94,8 +94,7 @@ Public Class [DefaultVB]
 
             ' Parse throws on text it cannot read. The message is kept for Render instead of
             ' ending the request. Each successful click adds one more expression, until Clear all.
-            Dim expression As GridGroupByExpression = GridGroupByExpression.Parse(TextBox1.Text)
-            RadGrid1.MasterTableView.GroupByExpressions.Add(expression)
+            RadGrid1.MasterTableView.GroupByExpressions.Add(GridGroupByExpression.Parse(TextBox1.Text))
             RadGrid1.Rebind()
 
         Catch ex As Exception

@@ -47,11 +47,11 @@ Public Class [DefaultVB]
     ''' </summary>
     Private Sub RadGrid1_NeedDataSource(ByVal source As Object, ByVal e As Telerik.WebControls.GridNeedDataSourceEventArgs) Handles RadGrid1.NeedDataSource
         ' The Jet provider needs a file path, so the virtual path is mapped on the server.
-        Dim provider As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb")
+        Dim connectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" + Server.MapPath("~/Grid/Data/Access/Nwind.mdb")
 
         Dim SelectCommand As String = "SELECT CustomerID, Country, City, CompanyName, ContactName, ContactTitle, PostalCode FROM Customers"
 
-        Dim Connection As New JetOleDb.OleDbConnection(provider)
+        Dim Connection As New JetOleDb.OleDbConnection(connectionString)
         Dim Adapter As New JetOleDb.OleDbDataAdapter
 
         Adapter.SelectCommand = New OleDbCommand(SelectCommand, Connection)

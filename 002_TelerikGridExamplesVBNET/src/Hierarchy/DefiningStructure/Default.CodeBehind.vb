@@ -85,7 +85,6 @@ Namespace Hierarchy.DefiningStructure
 			Dim groupExpression As New GridGroupByExpression()
 
 			Dim fieldShippingDate As New GridGroupByField()
-			fieldShippingDate = New GridGroupByField()
 			fieldShippingDate.FieldName = "RequiredDate"
 			fieldShippingDate.FormatString = "Required shipping date: {0}"
 			groupExpression.SelectFields.Add(fieldShippingDate)
@@ -96,9 +95,9 @@ Namespace Hierarchy.DefiningStructure
 			fieldFreight.FormatString = "Total shipping cost is {0}"
 			groupExpression.SelectFields.Add(fieldFreight)
 
-			Dim fieldGroupBy2 As New GridGroupByField()
-			fieldGroupBy2.FieldName = "RequiredDate"
-			groupExpression.GroupByFields.Add(fieldGroupBy2)
+			Dim fieldGroupByDate As New GridGroupByField()
+			fieldGroupByDate.FieldName = "RequiredDate"
+			groupExpression.GroupByFields.Add(fieldGroupByDate)
 
 			detailTable1.GroupByExpressions.Add(groupExpression)
 
@@ -150,7 +149,7 @@ Namespace Hierarchy.DefiningStructure
 
 		Private Sub RadGrid1_DetailTableDataBind(ByVal source As Object, ByVal e As Telerik.WebControls.GridDetailTableDataBindEventArgs)
 
-			Dim parentItem As Telerik.WebControls.GridDataItem = CType(e.DetailTableView.ParentItem, Telerik.WebControls.GridDataItem)
+			Dim parentItem As Telerik.WebControls.GridDataItem = e.DetailTableView.ParentItem
 			' No detail data is loaded while the parent row is in edit mode.
 			If (Not (parentItem.Edit)) Then
 

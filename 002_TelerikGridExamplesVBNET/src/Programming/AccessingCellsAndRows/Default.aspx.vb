@@ -74,8 +74,7 @@ Public MustInherit Class DefaultVB
         Dim parentItem As GridEditableItem = CType(list.NamingContainer, GridEditableItem)
         Dim childList As DropDownList = CType(parentItem("ddlQuantity").Controls(0), DropDownList)
         ' CInt throws if the selected value is not numeric, before any query runs.
-        Dim relatedRecords As DataTable = GetRelatedRecords("SELECT OrderID, Quantity FROM [Order Details] WHERE OrderID = " & CInt(CType(parentItem("ddlOrderID").Controls(0), DropDownList).SelectedItem.Value))
-        childList.DataSource = relatedRecords
+        childList.DataSource = GetRelatedRecords("SELECT OrderID, Quantity FROM [Order Details] WHERE OrderID = " & CInt(CType(parentItem("ddlOrderID").Controls(0), DropDownList).SelectedItem.Value))
         childList.DataBind()
         ' The message is added for this response only and is not kept across postbacks.
         RadGrid1.Controls.Add(New LiteralControl("<b>The available options for 'Quantity' has been changed</b>"))

@@ -80,7 +80,7 @@ Public Class DefaultVB
     End Sub
 
     Private Sub RadGrid1_DetailTableDataBind(ByVal source As Object, ByVal e As GridDetailTableDataBindEventArgs)
-        Dim item As GridDataItem = CType(e.DetailTableView.ParentItem, GridDataItem)
+        Dim item As GridDataItem = e.DetailTableView.ParentItem
         ' Rows in edit mode keep their detail source unfiltered. Only the OrderDetails table is
         ' narrowed to the parent customer.
         If Not item.Edit AndAlso e.DetailTableView.DataMember = "OrderDetails" Then
