@@ -95,12 +95,12 @@ namespace Telerik.GridExamplesCSharp.Client.Scrolling
 			if (!IsPostBack) {
 				// The item order must match the indexes used in DropDownListChanged and in the
 				// switch below.
-				ArrayList o = new ArrayList();
-				o.Add("Top");
-				o.Add("Bottom");
-				o.Add("TopAndBottom");
+				ArrayList pagerPositions = new ArrayList();
+				pagerPositions.Add("Top");
+				pagerPositions.Add("Bottom");
+				pagerPositions.Add("TopAndBottom");
 
-				DropDownList1.DataSource = o;
+				DropDownList1.DataSource = pagerPositions;
 				// DataBind must come before SelectedIndex is set, because the list has no items
 				// until it is bound.
 				DropDownList1.DataBind();

@@ -87,7 +87,7 @@ namespace Telerik.GridExamplesCSharp.GeneralFeatures.Sorting
 
 		private void RadGrid1_ColumnCreated(object sender, Telerik.WebControls.GridColumnCreatedEventArgs e)
 		{
-			//'Customize CustomerID'
+			//Customize CustomerID
 			if (e.Column is Telerik.WebControls.GridBoundColumn && (e.Column as GridBoundColumn).DataField == "CustomerID")
 				(e.Column as GridBoundColumn).HeaderText = "Customized";
 		}

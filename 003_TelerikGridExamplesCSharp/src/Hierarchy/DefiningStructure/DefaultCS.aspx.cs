@@ -50,19 +50,18 @@ namespace Telerik.GridExamplesCSharp.Hierarchy.DefiningStructure
             RadGrid1.GroupPanel.PanelStyle.CssClass = "GroupPanel";
 
             //Defining the master table view columns
-            GridBoundColumn masterBoundColumn = new GridBoundColumn();
-            masterBoundColumn.DataField = "CustomerID";
-            masterBoundColumn.HeaderText = "CustomerID";
-            RadGrid1.MasterTableView.Columns.Add(masterBoundColumn);
+            GridBoundColumn boundColumn = new GridBoundColumn();
+            boundColumn.DataField = "CustomerID";
+            boundColumn.HeaderText = "CustomerID";
+            RadGrid1.MasterTableView.Columns.Add(boundColumn);
 
-			masterBoundColumn = new GridBoundColumn();
-			masterBoundColumn.DataField = "ContactName";
-			masterBoundColumn.HeaderText = "Contact Name";
-            RadGrid1.MasterTableView.Columns.Add(masterBoundColumn);
+			boundColumn = new GridBoundColumn();
+			boundColumn.DataField = "ContactName";
+			boundColumn.HeaderText = "Contact Name";
+            RadGrid1.MasterTableView.Columns.Add(boundColumn);
 
 			//Defining the expand button column
-			GridExpandColumn expandColumn = new GridExpandColumn();
-            RadGrid1.MasterTableView.Columns.Add(expandColumn);
+            RadGrid1.MasterTableView.Columns.Add(new GridExpandColumn());
 
             //Master Table Group-By
             RadGrid1.MasterTableView.GroupByExpressions.Add(new GridGroupByExpression("Country Group By Country"));
@@ -79,9 +78,6 @@ namespace Telerik.GridExamplesCSharp.Hierarchy.DefiningStructure
             GridGroupByExpression groupByExpr = new GridGroupByExpression();
 
             GridGroupByField groupByField = new GridGroupByField();
-            // Replaces the instance created on the line above; only this second instance is filled
-            // and used.
-            groupByField = new GridGroupByField();
             groupByField.FieldName = "RequiredDate";
             groupByField.FormatString = "Required shipping date: {0}";                        
             // SelectFields decide what the group header shows; GroupByFields, added below, decide
@@ -102,30 +98,30 @@ namespace Telerik.GridExamplesCSharp.Hierarchy.DefiningStructure
             tableViewOrders.GroupByExpressions.Add(groupByExpr);
 
             //Defining the grid columns for child table.
-			masterBoundColumn = new GridBoundColumn();
-			masterBoundColumn.DataField = "OrderID";
-			masterBoundColumn.HeaderText = "OrderID";
-            tableViewOrders.Columns.Add(masterBoundColumn);
+			boundColumn = new GridBoundColumn();
+			boundColumn.DataField = "OrderID";
+			boundColumn.HeaderText = "OrderID";
+            tableViewOrders.Columns.Add(boundColumn);
 
-			masterBoundColumn = new GridBoundColumn();
-			masterBoundColumn.DataField = "OrderDate";
-			masterBoundColumn.HeaderText = "Date Ordered";
-            tableViewOrders.Columns.Add(masterBoundColumn);
+			boundColumn = new GridBoundColumn();
+			boundColumn.DataField = "OrderDate";
+			boundColumn.HeaderText = "Date Ordered";
+            tableViewOrders.Columns.Add(boundColumn);
 
 			GridTableView tableViewOrderDetails = new GridTableView(RadGrid1);	
 
 			tableViewOrderDetails.DataMember = "OrderDetails";
 			tableViewOrders.DetailTables.Add(tableViewOrderDetails);
 
-			masterBoundColumn = new GridBoundColumn();
-			masterBoundColumn.DataField = "UnitPrice";
-			masterBoundColumn.HeaderText = "Unit Price";
-            tableViewOrderDetails.Columns.Add(masterBoundColumn);
+			boundColumn = new GridBoundColumn();
+			boundColumn.DataField = "UnitPrice";
+			boundColumn.HeaderText = "Unit Price";
+            tableViewOrderDetails.Columns.Add(boundColumn);
 
-			masterBoundColumn = new GridBoundColumn();
-			masterBoundColumn.DataField = "Quantity";
-			masterBoundColumn.HeaderText = "Quantity";
-            tableViewOrderDetails.Columns.Add(masterBoundColumn);
+			boundColumn = new GridBoundColumn();
+			boundColumn.DataField = "Quantity";
+			boundColumn.HeaderText = "Quantity";
+            tableViewOrderDetails.Columns.Add(boundColumn);
             // Added last, after the whole hierarchy of tables and columns is defined.
             PlaceHolder1.Controls.Add(RadGrid1);
 
@@ -134,7 +130,7 @@ namespace Telerik.GridExamplesCSharp.Hierarchy.DefiningStructure
 		protected override void OnInit(System.EventArgs e)
 		{
 			//
-			// CODEGEN: he following call is required by the ASP.NET Web Form Designer.
+			// CODEGEN: The following call is required by the ASP.NET Web Form Designer.
 			//
 			DefineGridStructure();
 			InitializeComponent();

@@ -31,7 +31,7 @@ namespace Telerik.GridExamplesCSharp.Programming.Appearance
 		protected override void OnInit(System.EventArgs e)
 		{
 			//
-			// CODEGEN: he following call is required by the ASP.NET Web Form Designer.
+			// CODEGEN: The following call is required by the ASP.NET Web Form Designer.
 			//
 			InitializeComponent();
 			base.OnInit(e);

@@ -23,7 +23,7 @@ namespace Telerik.GridExamplesCSharp.Programming.CommandItem
 		protected override void OnInit(System.EventArgs e)
 		{
 			//
-			// CODEGEN: he following call is required by the ASP.NET Web Form Designer.
+			// CODEGEN: The following call is required by the ASP.NET Web Form Designer.
 			//
 			InitializeComponent();
 			base.OnInit(e);
@@ -90,7 +90,7 @@ namespace Telerik.GridExamplesCSharp.Programming.CommandItem
 					{                        
 						// UpdateItem clears each row's edit mode after trying to update it, so the
 						// rebind below shows those rows read-only.
-						UpdateItem((GridEditableItem)item);                        
+						UpdateItem(item);                        
 					}
 					e.Item.OwnerTableView.Rebind();
 					break;				
@@ -99,7 +99,7 @@ namespace Telerik.GridExamplesCSharp.Programming.CommandItem
 
 					foreach (GridDataItem item in RadGrid1.SelectedItems)
 					{
-						DeleteItem((GridEditableItem)item);
+						DeleteItem(item);
 					}
 					e.Item.OwnerTableView.Rebind();
 					break;
@@ -117,10 +117,9 @@ namespace Telerik.GridExamplesCSharp.Programming.CommandItem
 
 		private void UpdateItem(GridEditableItem editedItem)
 		{
-			DataTable table = CustomersTable;
 			// Quotes in the key are doubled for the DataTable.Select filter syntax. If no row or
 			// more than one row matches, nothing changes.
-			DataRow[] rows = table.Select("CustomerID = '" + editedItem.GetDataKeyValue("CustomerID").ToString().Replace("'", "''") + "'");
+			DataRow[] rows = CustomersTable.Select("CustomerID = '" + editedItem.GetDataKeyValue("CustomerID").ToString().Replace("'", "''") + "'");
 			if (rows.Length != 1) return;
 			Hashtable newValues = new Hashtable();
 			editedItem.OwnerTableView.ExtractValuesFromItem(newValues, editedItem);

@@ -113,9 +113,7 @@ namespace Telerik.GridExamplesCSharp.Programming.CustomPaging
         private void RadGrid1_DeleteCommand(object source, GridCommandEventArgs e)
         {
             GridDataItem item = e.Item as GridDataItem;
-            int id = int.Parse(item["ID"].Text);
-
-            MyDataLayer.DeleteItem(id);
+            MyDataLayer.DeleteItem(int.Parse(item["ID"].Text));
             // The virtual count is lowered so the pager shows the reduced page count.
             RadGrid1.MasterTableView.VirtualItemCount = MyDataLayer.Count;
 

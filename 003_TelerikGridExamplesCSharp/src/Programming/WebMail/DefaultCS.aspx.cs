@@ -25,9 +25,9 @@ namespace Telerik.GridExamplesCSharp.Programming.WebMail
 		{
 			get
 			{
-				object tempObject = ViewState["CurrFolder"];
-				if(tempObject != null)
-					return (string)tempObject;
+				object folder = ViewState["CurrFolder"];
+				if(folder != null)
+					return (string)folder;
 				else
 					return "Inbox";
 			}
@@ -51,7 +51,7 @@ namespace Telerik.GridExamplesCSharp.Programming.WebMail
 			// Paging resets to page 0 because the new folder may have fewer pages than the current
 			// index.
 			this.CurrFolder = "Inbox";
-			// Row index 3 is the row this page selects as Inbox. grid_PreRender uses the same
+			// Row index 3 is the row this page selects as Inbox. Page_PreRender uses the same
 			// index, so both must change together.
 			this.FoldersTree.Items[3].Selected = true;
 			RadGrid1.CurrentPageIndex = 0;
@@ -76,7 +76,7 @@ namespace Telerik.GridExamplesCSharp.Programming.WebMail
             this.FoldersTree.SelectedIndexChanged += new System.EventHandler(this.FoldersTree_SelectedIndexChanged);
 			RadGrid1.NeedDataSource += new Telerik.WebControls.GridNeedDataSourceEventHandler(RadGrid1_NeedDataSource);
 			this.Load += new System.EventHandler(this.Page_Load);
-			this.PreRender += new System.EventHandler(this.grid_PreRender);
+			this.PreRender += new System.EventHandler(this.Page_PreRender);
 		}
 		#region MasterTable
 		private void FoldersTree_NeedDataSource(object source, Telerik.WebControls.GridNeedDataSourceEventArgs e)
@@ -91,7 +91,7 @@ namespace Telerik.GridExamplesCSharp.Programming.WebMail
 		/// </summary>
 		private void FoldersTree_DetailTableDataBind(object source, Telerik.WebControls.GridDetailTableDataBindEventArgs e)
 		{
-			Telerik.WebControls.GridDataItem dataItem = (Telerik.WebControls.GridDataItem)e.DetailTableView.ParentItem;
+			Telerik.WebControls.GridDataItem dataItem = e.DetailTableView.ParentItem;
 
 		
 			switch (e.DetailTableView.DataMember)
@@ -106,7 +106,7 @@ namespace Telerik.GridExamplesCSharp.Programming.WebMail
 		}
 		#endregion
 
-		private void grid_PreRender(object sender, System.EventArgs e)
+		private void Page_PreRender(object sender, System.EventArgs e)
 		{
 			// Only the first request sets the default selection. On postbacks the selection comes
 			// from the grid's own state.
@@ -118,8 +118,7 @@ namespace Telerik.GridExamplesCSharp.Programming.WebMail
 		{
 			// The folder name is read from the LinkButton in cell 3 of the first selected row.
 			// This depends on the column layout and on at least one row being selected.
-			string folderName = ((FoldersTree.SelectedItems[0] as GridItem).Cells[3].Controls[0] as LinkButton).Text;
-			this.CurrFolder = folderName;
+			this.CurrFolder = (FoldersTree.SelectedItems[0].Cells[3].Controls[0] as LinkButton).Text;
 			RadGrid1.CurrentPageIndex = 0;
 			RadGrid1.Rebind();
 		}
