@@ -1,4 +1,4 @@
-// Tests of the 003 pages that edit, insert, delete or select rows (issue 8).
+// Tests of the 003 pages that edit, insert, delete or select rows.
 using System.Collections.Generic;
 using System.Linq;
 using System.Text.RegularExpressions;

@@ -1,4 +1,4 @@
-' Tests of the 001 and 002 pages that edit, insert, delete or select rows (issue 8).
+' Tests of the 001 and 002 pages that edit, insert, delete or select rows.
 Imports System.Text.RegularExpressions
 Imports NUnit.Framework
 Imports Tests

@@ -10,7 +10,6 @@ Public Class GroupingTests
 	' values of the top-level groups.
 	Friend Shared Function AssertGroups(rows As List(Of String()), fields As String(), columns As Integer()) As List(Of String)
 		Dim current(fields.Length - 1) As String
-		Dim seen As New List(Of String)
 		Dim top As New List(Of String)
 		For Each row In rows
 			If row.Length = 1 Then
